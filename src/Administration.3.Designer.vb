@@ -1,0 +1,4 @@
+Partial Class Administration
+    Inherits Journal.BaseForm
+
+End Class

@@ -1,0 +1,5 @@
+Partial Class Administration
+    Inherits Journal.BaseForm
+    Implements Common.Bll.IPVForm
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class Administration
+    Inherits Torritix.Journal.BaseForm
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class Appointments
+    Inherits Journal.BaseForm
+
+    Friend WithEvents StorageRosterAppointmentsByEmployee As DevExpress.XtraScheduler.SchedulerStorage
+    Friend WithEvents BarButtonItemRefresh As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemMySchedule As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
+    Friend WithEvents SimpleLabelItemAppointmentEditorHeader As DevExpress.XtraLayout.SimpleLabelItem
+    Friend WithEvents CheckedComboBoxEditDepartments As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItemDeptsSelect As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ComboBoxEditClinics As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItemClinics As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CheckEditShowPeopleNotAtWork As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LayoutControlItemShowOffDuty As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CheckEditShowClosedFunctions As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LayoutControlItemShowClosedFunctions As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents BarSubItemGroupBy As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents ButtonEditPID As DevExpress.XtraEditors.ButtonEdit
+    Friend WithEvents LayoutControlItemPID As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ComboBoxEditResource As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItemResourceSelect As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents BarSubItem1 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem2 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem3 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarButtonItemDelegees As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarSubItemSettings As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItemShowReminders As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarCheckItemShowAllReminders As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BarCheckItemShowMyOwnReminders As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BarCheckItemMyOwnAndMyDelegatorsReminders As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents StoragePublicHolidays As DevExpress.XtraScheduler.SchedulerStorage
+    Friend WithEvents BarButtonItemFindFreeTime As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents LayoutControlItem1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents PopupContainerEditAnimal As DevExpress.XtraEditors.PopupContainerEdit
+    Friend WithEvents LayoutControlItemAnimal As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents PopupContainerControlAnimal As DevExpress.XtraEditors.PopupContainerControl
+    Friend WithEvents SimpleButtonPopupCancel As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButtonPopupOK As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents ListViewAnimals As System.Windows.Forms.ListView
+    Friend WithEvents SearchableGridLookUpEditCustomer As Torritix.Controls.MultiColumnGridLookupEditBase.SearchableGridLookUpEdit
+    Friend WithEvents SearchableGridViewCustomers As Torritix.Controls.SearchableGridView
+    Friend WithEvents LayoutControlItemCustomer As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents BindingSourceCustomers As System.Windows.Forms.BindingSource
+    Friend WithEvents PanelControlHeaderInfo As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControlInfoBar As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControlCloseInfoBar As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents LabelInfo As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents BarButtonItemSearch As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemSearchAppointment As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PanelControl2 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControl3 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl
+End Class

@@ -1,0 +1,57 @@
+Partial Class EmployeeForm
+    Inherits Torritix.Journal.BaseForm
+
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents Bar2 As DevExpress.XtraBars.Bar
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents NewEmployeeBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SaveEmployeeBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ImageCollection1 As DevExpress.Utils.ImageCollection
+    Friend WithEvents DeleteBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarStaticItem1 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents OpenImageFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents DxValidationProvider1 As DevExpress.XtraEditors.DXErrorProvider.DXValidationProvider
+    Friend WithEvents LayoutControlBasicInfo As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents CheckEditInactivated As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents TextEditMaxConcurrentFunctions As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents TextEditMaxConcurrentApts As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents TextEditEmployeeFirstName As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents PictureEditEmployeePicture As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents TextEditEmployeeLastName As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LookUpEditClinicUser As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents ListViewEmployeesFunctions As System.Windows.Forms.ListView
+    Friend WithEvents LayoutControlGroupBasicInfo As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItemFirstName As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItemUser As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItemImage As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItemFunctions As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItemLastName As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItemMaxFunctions As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItemConcurrentApts As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItemInactive As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem1 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents GridControlDelegates As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridViewDelegates As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridColumnDelegator As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumnDelegee As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemLookUpEditDelegee As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+    Friend WithEvents GridColumnAddCustomerApt As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEditAddCustomerApt As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents GridColumnEditCustomerAppointments As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEditEditCustomerApt As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents GridColumnDeleteCustomerApt As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEditDeleteCustomerApt As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents GridColumnViewPrivateApt As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEditViewPrivateApt As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents GridColumnAddPrivateApt As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEditAddPrivateApt As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents GridColumnEditPrivateApt As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEditEditPrivateApt As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents GridColumnDeletePrivateApt As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEditDeletePrivateApt As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents RepositoryItemLookUpEditDepartment As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+End Class

@@ -1,0 +1,4 @@
+''' <summary>
+''' Carries no arguments, so listeners must fetch the employee list again.
+''' </summary>
+Public Delegate Sub EmployeeListHasChangedHandler()
