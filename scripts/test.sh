@@ -1,0 +1,29 @@
+#!/usr/bin/env bash
+# Installs what is missing, builds the solution and runs the tests under Mono.
+# Ends with "N passed, N failed"; exits non-zero when the build or a test fails.
+set -u
+cd "$(dirname "$0")/.."
+need=()
+command -v mono >/dev/null || need+=(mono-complete)
+command -v Xvfb >/dev/null || need+=(xvfb)
+if [ ${#need[@]} -gt 0 ]; then
+  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null || exit 1
+fi
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :91 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  xvfb=$!; trap 'kill $xvfb 2>/dev/null' EXIT
+  export DISPLAY=:91
+fi
+export MONO_IOMAP=all
+dotnet build TorritixRoster.sln -nologo -v q || exit 1
+runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+out=$(mktemp)
+mono "$runner" tests/Torritix.Roster.Tests/bin/Debug/net48/Torritix.Roster.Tests.dll -noappdomain -nologo | tee "$out"
+rc=${PIPESTATUS[0]}
+total=$(grep -oE 'Total: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
+failed=$(grep -oE 'Failed: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
+errors=$(grep -oE 'Errors: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
+skipped=$(grep -oE 'Skipped: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
+total=${total:-0}; failed=$(( ${failed:-0} + ${errors:-0} )); skipped=${skipped:-0}
+echo "$((total - failed - skipped)) passed, $failed failed, $skipped skipped"
+[ "$rc" -eq 0 ] && [ "$total" -gt 0 ] || exit 1
