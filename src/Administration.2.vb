@@ -86,13 +86,15 @@ Partial Public Class Administration
             m_SuspendRefresh = value
         End Set
     End Property
+#If False Then ' older Reloader, left out: the Structure in Administration.11.vb serves
     Public Enum Reloader
         None
         Employees
         Functions
     End Enum
+#End If
     Private m_AppointmentType As Torritix.Common.DevTypes.AppointmentTypes = Torritix.Common.DevTypes.AppointmentTypes.EmployeeAppointment
-    Private MyReloader As Reloader = Reloader.None
+    Private MyReloader As Reloader
     Private m_AppDragedOrMoved As Boolean = False
     Private m_OpenAfterDelReload As Boolean
     Private m_AppointmentAlreadyHasConflict As Boolean = False

@@ -18,10 +18,12 @@ Partial Public Class Appointments
 
 #Region "Properties"
 
+#If False Then ' older Reloader, left out: the Structure in Appointments.14.vb serves
     Private Class Reloader
         Public Property Finished As Boolean
         Public Property MustReload As Boolean
     End Class
+#End If
 
     Public Property OnAppointmentInserted As Action(Of Integer)
 

@@ -29,7 +29,9 @@ Partial Public Class Appointments
     Implements IPVForm
 
     'vCard
+#If False Then ' left out: the WithEvents field in Appointments.vb serves the Handles clauses
     Private Property m_CustomerAndAnimalSearchHandler As CustomerAndAnimalSearchHandler
+#End If
 
     ''' <summary>
     ''' Returns False when there is no card, when the card is empty, or after the user accepts a

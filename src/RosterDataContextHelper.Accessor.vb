@@ -151,7 +151,7 @@ Public Class Accessor
         Return db.LinkedAppointments(pAppointment)
     End Function
 
-    Public Shared Function GetAppointmentsByType(ByVal pAppointmentType As Enumerators.AppointmentTypes, Optional ByVal pUseSharedContext As Boolean = True) As IEnumerable(Of tbl_RosterAppointment)
+    Public Shared Function GetAppointmentsByType(ByVal pAppointmentType As AppointmentTypes, Optional ByVal pUseSharedContext As Boolean = True) As IEnumerable(Of tbl_RosterAppointment)
         Dim db = Context(pUseSharedContext)
         Return db.GetAppointmentsByType(pAppointmentType)
     End Function
@@ -164,25 +164,25 @@ Public Class Accessor
     ''' <returns>Returns appointments queryable. </returns>
     ''' <remarks>To be used with linq statements when appointment Include() is needed. Results is passed for secondary querying using Take, Skip methods. 
     ''' Use this one when creating read only heavy loaded reports. </remarks>
-    Public Shared Function GetAppointmentsByTypeReadOnly(ByVal pAppointmentType As Enumerators.AppointmentTypes, ByVal pContext As RosterDataContextHelper) As IQueryable(Of tbl_RosterAppointment)
+    Public Shared Function GetAppointmentsByTypeReadOnly(ByVal pAppointmentType As AppointmentTypes, ByVal pContext As RosterDataContextHelper) As IQueryable(Of tbl_RosterAppointment)
         ' The result is deferred, so pContext must stay undisposed until the caller has
         ' enumerated it. The caller owns that context.
         Dim db = pContext.GetAppointmentsByTypeReadOnly(pAppointmentType)
         Return db
     End Function
 
-    Public Shared Function GetAppointmentsByTypes(ByVal pTypes As List(Of Enumerators.AppointmentTypes), ByVal pFromDate As Date, ByVal pToDate As Date, Optional ByVal pUseSharedContext As Boolean = True) As IQueryable(Of tbl_RosterAppointment)
+    Public Shared Function GetAppointmentsByTypes(ByVal pTypes As List(Of AppointmentTypes), ByVal pFromDate As Date, ByVal pToDate As Date, Optional ByVal pUseSharedContext As Boolean = True) As IQueryable(Of tbl_RosterAppointment)
         Dim db = Context(pUseSharedContext)
         Return db.GetAppointmentsByTypes(pTypes, pFromDate, pToDate)
     End Function
 
-    Public Shared Function GetAppointmentsByTypesReadOnly(ByVal pTypes As List(Of Enumerators.AppointmentTypes), ByVal pFromDate As Date, ByVal pToDate As Date, ByVal pContext As RosterDataContextHelper) As IQueryable(Of tbl_RosterAppointment)
+    Public Shared Function GetAppointmentsByTypesReadOnly(ByVal pTypes As List(Of AppointmentTypes), ByVal pFromDate As Date, ByVal pToDate As Date, ByVal pContext As RosterDataContextHelper) As IQueryable(Of tbl_RosterAppointment)
         ' Deferred as well; pContext must outlive enumeration of the result.
         Dim db = pContext
         Return db.GetAppointmentsByTypes(pTypes, pFromDate, pToDate)
     End Function
 
-    Public Shared Function GetAppointmentsByTypesReadOnly(ByVal pTypes As List(Of Enumerators.AppointmentTypes), ByVal pContext As RosterDataContextHelper) As IQueryable(Of tbl_RosterAppointment)
+    Public Shared Function GetAppointmentsByTypesReadOnly(ByVal pTypes As List(Of AppointmentTypes), ByVal pContext As RosterDataContextHelper) As IQueryable(Of tbl_RosterAppointment)
         Dim db = pContext
         Return db.GetAppointmentsByTypes(pTypes)
     End Function
@@ -194,7 +194,7 @@ Public Class Accessor
     ''' <param name="pToDate"></param>
     ''' <returns></returns>
     ''' <remarks>Not optimized.</remarks>
-    Public Shared Function GetAppointmentsByType(ByVal pAppointmentType As Enumerators.AppointmentTypes, ByVal pFromDate As Date, ByVal pToDate As Date, Optional ByVal pUseSharedContext As Boolean = True) As IEnumerable(Of tbl_RosterAppointment)
+    Public Shared Function GetAppointmentsByType(ByVal pAppointmentType As AppointmentTypes, ByVal pFromDate As Date, ByVal pToDate As Date, Optional ByVal pUseSharedContext As Boolean = True) As IEnumerable(Of tbl_RosterAppointment)
         Dim db = Context(pUseSharedContext)
         Return db.GetAppointmentsByType(pAppointmentType, pFromDate, pToDate)
     End Function
@@ -336,7 +336,7 @@ Public Class Accessor
         End Get
     End Property
 
-    Public Shared Function InsertChangeLogEntry(ByVal pAffectedRowID As Integer, ByVal pCRUDType As CRUDType, ByVal pUserID As Integer, ByVal pAppointmentType As Enumerators.AppointmentTypes, Optional ByVal pUseSharedContext As Boolean = True) As tbl_RosterAppointmentsChangelog
+    Public Shared Function InsertChangeLogEntry(ByVal pAffectedRowID As Integer, ByVal pCRUDType As CRUDType, ByVal pUserID As Integer, ByVal pAppointmentType As AppointmentTypes, Optional ByVal pUseSharedContext As Boolean = True) As tbl_RosterAppointmentsChangelog
         Try
             ' Only builds the entry. It is not added to any table here, so the caller must
             ' insert and submit it for it to be saved. The timestamp is the local clock at

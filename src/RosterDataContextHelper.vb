@@ -17,7 +17,7 @@ Partial Public Class RosterDataContextHelper
         End Try
     End Function
 
-    Public Function GetAppointmentsByType(ByVal pAppointmentType As Enumerators.AppointmentTypes) As IEnumerable(Of tbl_RosterAppointment)
+    Public Function GetAppointmentsByType(ByVal pAppointmentType As AppointmentTypes) As IEnumerable(Of tbl_RosterAppointment)
         Try
             Dim aAppointments As IQueryable(Of tbl_RosterAppointment) = From a In Me.tbl_RosterAppointments _
             Where (a.col_AppointmentTypeID = CInt(pAppointmentType)) _
@@ -32,7 +32,7 @@ Partial Public Class RosterDataContextHelper
     End Function
 
 
-    Public Function GetAppointmentsByTypeReadOnly(ByVal pAppointmentType As Enumerators.AppointmentTypes) As IQueryable(Of tbl_RosterAppointment)
+    Public Function GetAppointmentsByTypeReadOnly(ByVal pAppointmentType As AppointmentTypes) As IQueryable(Of tbl_RosterAppointment)
         ' The query runs only when enumerated, and then against this context.
         Dim aAppointments As IQueryable(Of tbl_RosterAppointment) = From a In Me.tbl_RosterAppointments _
             Where (a.col_AppointmentTypeID = CInt(pAppointmentType)) _
@@ -40,7 +40,7 @@ Partial Public Class RosterDataContextHelper
         Return aAppointments
     End Function
 
-    Public Function GetAppointmentsByType(ByVal pAppointmentType As Enumerators.AppointmentTypes, ByVal pFromDate As Date, ByVal pToDate As Date) As IQueryable(Of tbl_RosterAppointment)
+    Public Function GetAppointmentsByType(ByVal pAppointmentType As AppointmentTypes, ByVal pFromDate As Date, ByVal pToDate As Date) As IQueryable(Of tbl_RosterAppointment)
         Try
             Dim aAppointments As IQueryable(Of tbl_RosterAppointment) = From a In Me.tbl_RosterAppointments _
             Where (a.col_AppointmentTypeID = CInt(pAppointmentType) AndAlso a.col_StartDate >= pFromDate AndAlso a.col_StartDate <= pToDate Or _
@@ -53,7 +53,7 @@ Partial Public Class RosterDataContextHelper
         End Try
     End Function
 
-    Public Function GetAppointmentsByTypes(ByVal pTypes As List(Of Enumerators.AppointmentTypes), ByVal pFromDate As Date, ByVal pToDate As Date) As IQueryable(Of tbl_RosterAppointment)
+    Public Function GetAppointmentsByTypes(ByVal pTypes As List(Of AppointmentTypes), ByVal pFromDate As Date, ByVal pToDate As Date) As IQueryable(Of tbl_RosterAppointment)
         Try
             ' Same two-way test as the single-type overload, matched against any type in
             ' pTypes, with results in ascending id order.

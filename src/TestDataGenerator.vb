@@ -21,11 +21,11 @@ Public Class TestDataGenerator
     ''' to Integer.
     ''' </summary>
     Private Sub InitTypeCombo()
-        Dim vAppontmentType As Enumerators.AppointmentTypes
+        Dim vAppontmentType As AppointmentTypes
 
         Try
 
-            For Each vAppontmentType In [Enum].GetValues(GetType(Enumerators.AppointmentTypes))
+            For Each vAppontmentType In [Enum].GetValues(GetType(AppointmentTypes))
 
                 With CType(Me.ComboBoxEditTypeAppointments.Properties, DevExpress.XtraEditors.Repository.RepositoryItemComboBox)
                     .Items.Add(vAppontmentType)
@@ -53,23 +53,23 @@ Public Class TestDataGenerator
         ' selected, CInt(Nothing) is 0, so no branch runs unless a member of AppointmentTypes
         ' equals 0.
         Select Case CInt(Me.ComboBoxEditTypeAppointments.SelectedItem)
-            Case Enumerators.AppointmentTypes.Roster
+            Case AppointmentTypes.Roster
 
                 Me.AddRosterAppointments()
 
-            Case Enumerators.AppointmentTypes.EmployeeWorktime
+            Case AppointmentTypes.EmployeeWorktime
 
                 Me.AddEmployeeWorktimeAppointments()
 
-            Case Enumerators.AppointmentTypes.FunctionWorktime
+            Case AppointmentTypes.FunctionWorktime
 
                 Me.AddFunctionWorkTimeAppointments()
 
-            Case Enumerators.AppointmentTypes.Customer
+            Case AppointmentTypes.Customer
 
                 Me.AddCustomerAppointments()
 
-            Case Enumerators.AppointmentTypes.Private
+            Case AppointmentTypes.Private
 
                 Me.AddPrivateAppointments()
 
@@ -422,7 +422,7 @@ Public Class TestDataGenerator
                 vAppointments = New DBAppointmentList
                 ' Only appointments from the From date to one day later are loaded. That single
                 ' day is the template copied to each later day up to the End date.
-                vAppointments.AddRange(Accessor.GetAppointmentsByType(Enumerators.AppointmentTypes.Roster, Me.DateEditFromDate.DateTime.Date, Me.DateEditFromDate.DateTime.Date.AddDays(1), True))
+                vAppointments.AddRange(Accessor.GetAppointmentsByType(AppointmentTypes.Roster, Me.DateEditFromDate.DateTime.Date, Me.DateEditFromDate.DateTime.Date.AddDays(1), True))
 
                 vFunctionList = New List(Of tbl_RosterFunction)
                 vFunctionList.AddRange(Accessor.Functions(True).ToArray)
@@ -491,7 +491,7 @@ Public Class TestDataGenerator
             vAppointments = New DBAppointmentList
             ' Worktimes are loaded with no date range, so every stored employee worktime is a
             ' source and is shifted from its own start.
-            vAppointments.AddRange(Accessor.GetAppointmentsByType(Enumerators.AppointmentTypes.EmployeeWorktime, True))
+            vAppointments.AddRange(Accessor.GetAppointmentsByType(AppointmentTypes.EmployeeWorktime, True))
 
             vEmployeeList = New List(Of tbl_RosterEmployee)
             vEmployeeList.AddRange(Accessor.Employees(True).ToArray)
@@ -550,7 +550,7 @@ Public Class TestDataGenerator
             vAppointments = New DBAppointmentList
             ' As for employee worktimes, every stored function worktime is a source, with no date
             ' range.
-            vAppointments.AddRange(Accessor.GetAppointmentsByType(Enumerators.AppointmentTypes.FunctionWorktime, True))
+            vAppointments.AddRange(Accessor.GetAppointmentsByType(AppointmentTypes.FunctionWorktime, True))
 
             vFunctionList = New List(Of tbl_RosterFunction)
             vFunctionList.AddRange(Accessor.Functions(True).ToArray)
@@ -620,7 +620,7 @@ Public Class TestDataGenerator
 
             Try
                 vAppointments = New DBAppointmentList
-                vAppointments.AddRange(Accessor.GetAppointmentsByType(Enumerators.AppointmentTypes.Private, Me.DateEditFromDate.DateTime.Date, Me.DateEditFromDate.DateTime.Date.AddDays(1), True))
+                vAppointments.AddRange(Accessor.GetAppointmentsByType(AppointmentTypes.Private, Me.DateEditFromDate.DateTime.Date, Me.DateEditFromDate.DateTime.Date.AddDays(1), True))
 
                 vEmployeeList = New List(Of tbl_RosterEmployee)
                 vEmployeeList.AddRange(Accessor.Employees(True).ToArray)
@@ -683,7 +683,7 @@ Public Class TestDataGenerator
 
             Try
                 vAppointments = New DBAppointmentList
-                vAppointments.AddRange(Accessor.GetAppointmentsByType(Enumerators.AppointmentTypes.Customer, Me.DateEditFromDate.DateTime.Date, Me.DateEditFromDate.DateTime.Date.AddDays(1), True))
+                vAppointments.AddRange(Accessor.GetAppointmentsByType(AppointmentTypes.Customer, Me.DateEditFromDate.DateTime.Date, Me.DateEditFromDate.DateTime.Date.AddDays(1), True))
 
                 vFunctionList = New List(Of tbl_RosterFunction)
                 vFunctionList.AddRange(Accessor.Functions(True).ToArray)
@@ -749,7 +749,7 @@ Public Class TestDataGenerator
 
             Try
                 vAppointments = New DBAppointmentList
-                vAppointments.AddRange(Accessor.GetAppointmentsByType(Enumerators.AppointmentTypes.Private, Me.DateEditFromDate.DateTime.Date, Me.DateEditFromDate.DateTime.Date.AddDays(1), True))
+                vAppointments.AddRange(Accessor.GetAppointmentsByType(AppointmentTypes.Private, Me.DateEditFromDate.DateTime.Date, Me.DateEditFromDate.DateTime.Date.AddDays(1), True))
 
                 vEmployeeList = New List(Of tbl_RosterEmployee)
                 vEmployeeList.AddRange(Accessor.Employees(True).ToArray)

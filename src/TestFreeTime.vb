@@ -57,7 +57,7 @@ Public Class TestFreeTime
                 .CustomFieldMappings.Add(New AppointmentCustomFieldMapping("EmployeeID", "col_EmployeeID"))
                 .CustomFieldMappings.Add(New AppointmentCustomFieldMapping("FunctionID", "col_FunctionID"))
 
-                appointments.AddRange(Accessor.GetAppointmentsByType(Torritix.Enumerators.AppointmentTypes.Roster, True))
+                appointments.AddRange(Accessor.GetAppointmentsByType(AppointmentTypes.Roster, True))
                 .DataSource = appointments
             End With
         Catch ex As Exception
