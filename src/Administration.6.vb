@@ -361,8 +361,8 @@ Partial Public Class Administration
 
     Private Sub DefaultWorktimeEditAppointmentFormShowing(sender As Object, e As EventArgs)
         Dim lApt As Appointment = SchedulerControl1.Storage.CreateAppointment(AppointmentType.Normal,
-                                                                              SchedulerControl1.SelectedInterval.End,
-                                                                              SchedulerControl1.SelectedInterval.Start)
+                                                                              SchedulerControl1.SelectedInterval.Start,
+                                                                              SchedulerControl1.SelectedInterval.End)
         Dim lAptForm As WorktimeAppointmentEditForm = Nothing
 
         Try
