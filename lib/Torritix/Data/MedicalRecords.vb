@@ -30,11 +30,11 @@ Namespace Torritix.Data.MedicalRecords
                 Throw New AnimalIsHospitalizedException(animal.col_Name)
             End If
             If Not pKeepOpenRecords Then CloseOpenRecords(pAnimalId)
-            Dim journal As New tbl_Journal With {.col_AnimalID = pAnimalId, .col_DepartmentID = pDepartmentId, .col_Date = pRegistrationDate,
+            Dim vJournal As New tbl_Journal With {.col_AnimalID = pAnimalId, .col_DepartmentID = pDepartmentId, .col_Date = pRegistrationDate,
                                                  .col_ResponsibleUserID = pResponsibleUserId, .col_IsHospitalized = pHospitalize}
-            m_Context.tbl_Journals.InsertOnSubmit(journal)
+            m_Context.tbl_Journals.InsertOnSubmit(vJournal)
             m_Context.SubmitChanges()
-            Return journal
+            Return vJournal
         End Function
 
         ''' <summary>The open record under which the animal is hospitalized, or -1 when there is none.</summary>
@@ -57,8 +57,8 @@ Namespace Torritix.Data.MedicalRecords
         End Function
 
         Private Sub CloseOpenRecords(ByVal pAnimalId As Integer)
-            For Each journal In m_Context.tbl_Journals.Where(Function(j) j.col_AnimalID = pAnimalId AndAlso Not j.col_IsClosed AndAlso Not j.col_IsHospitalized).ToList
-                journal.col_IsClosed = True
+            For Each vJournal In m_Context.tbl_Journals.Where(Function(j) j.col_AnimalID = pAnimalId AndAlso Not j.col_IsClosed AndAlso Not j.col_IsHospitalized).ToList
+                vJournal.col_IsClosed = True
             Next
             m_Context.SubmitChanges()
         End Sub

@@ -48,9 +48,9 @@ Namespace Torritix.Data
                 Dim priceIds = rates.Where(Function(r) r.OneTimeChargePrice.HasValue).Select(Function(r) r.OneTimeChargePrice.Value).Distinct.ToList
                 If priceIds.Count > 0 Then
                     Dim names = ctx.GetTable(Of tbl_Price)().Where(Function(p) priceIds.Contains(p.col_ID)).ToDictionary(Function(p) p.col_ID, Function(p) p.col_PriceText)
-                    For Each rate In rates.Where(Function(r) r.OneTimeChargePrice.HasValue)
+                    For Each vRate In rates.Where(Function(r) r.OneTimeChargePrice.HasValue)
                         Dim name As String = Nothing
-                        If names.TryGetValue(rate.OneTimeChargePrice.Value, name) Then rate.OneTimeChargePriceName = name
+                        If names.TryGetValue(vRate.OneTimeChargePrice.Value, name) Then vRate.OneTimeChargePriceName = name
                     Next
                 End If
                 Return rates
