@@ -14,7 +14,7 @@ Namespace Torritix.Data
         <Column(IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)> Public Property col_ID As Integer
         <Column> Public Property col_Name As String
         ''' <summary>The day the user stopped working; Nothing while active.</summary>
-        <Column> Public Property col_EndDate As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_EndDate As Date?
         ''' <summary>1 when the user is a responsible person (a veterinarian), else 0.</summary>
         <Column> Public Property col_IsResponsiblePersonal As Integer
 
@@ -146,7 +146,7 @@ Namespace Torritix.Data
         <Column> Public Property col_VisitAddress As String
         <Column> Public Property col_ZipCodeID As Integer?
         <Column> Public Property col_PersonalNumber As String
-        <Column> Public Property col_BirthDate As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_BirthDate As Date?
         ''' <summary>1 when the customer was referred to the practice by another one.</summary>
         <Column> Public Property col_IsReferred As Integer
         ''' <summary>The customer's preferred veterinarian (a user).</summary>
@@ -312,7 +312,7 @@ Namespace Torritix.Data
         <Column(IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)> Public Property col_ID As Integer
         <Column> Public Property col_AnimalID As Integer
         <Column> Public Property col_DepartmentID As Integer?
-        <Column> Public Property col_Date As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_Date As Date?
         <Column> Public Property col_ResponsibleUserID As Integer?
         ''' <summary>Closed records are no longer open for new entries.</summary>
         <Column> Public Property col_IsClosed As Boolean
@@ -361,14 +361,14 @@ Namespace Torritix.Data
         <Column> Public Property col_AnimalID As Integer
         <Column> Public Property col_JournalID As Integer?
         <Column> Public Property col_UserID As Integer?
-        <Column> Public Property col_RDate As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_RDate As Date?
     End Class
 
     <Table(Name:="tbl_Referrals")>
     Public Class tbl_Referral
         <Column(IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)> Public Property col_ID As Integer
         <Column> Public Property col_AnimalID As Integer
-        <Column> Public Property col_Answered As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_Answered As Date?
         <Column> Public Property col_JournalID As Integer?
     End Class
 
@@ -420,8 +420,8 @@ Namespace Torritix.Data
     <Table(Name:="tbl_TimeReservations")>
     Public Class tbl_TimeReservation
         <Column(IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)> Public Property col_ID As Integer
-        <Column> Public Property col_Start As Date
-        <Column> Public Property col_End As Date
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_Start As Date
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_End As Date
         <Column> Public Property col_Subject As String
         <Column> Public Property col_Description As String
         <Column> Public Property col_TimeReservationUserID As Integer?

@@ -13,10 +13,10 @@ Namespace Torritix.Data
 
         <Column(IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)> Public Property col_ID As Integer
         <Column> Public Property col_AppointmentTypeID As Integer
-        <Column> Public Property col_StartDate As Date
-        <Column> Public Property col_EndDate As Date
-        <Column> Public Property col_RecurrenceStart As Date?
-        <Column> Public Property col_RecurrenceEnd As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_StartDate As Date
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_EndDate As Date
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_RecurrenceStart As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_RecurrenceEnd As Date?
         <Column> Public Property col_RecurrenceInfo As String
         <Column> Public Property col_ReminderInfo As String
         <Column> Public Property col_Subject As String
@@ -33,15 +33,15 @@ Namespace Torritix.Data
         <Column> Public Property col_AnimalID As String
         <Column> Public Property col_UserID As Integer?
         <Column> Public Property col_CreatedByID As Integer?
-        <Column> Public Property col_Date As Date?
-        <Column> Public Property col_LastUpdateDate As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_Date As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_LastUpdateDate As Date?
         <Column> Public Property col_Deleted As Boolean
         <Column> Public Property col_LinkedAppointments As String
         <Column> Public Property col_SmsIsSent As Boolean
         <Column> Public Property col_SMSText As String
         <Column> Public Property col_VisitEnded As Boolean
         <Column> Public Property col_OneTimeChargePrice As Integer?
-        <Column> Public Property col_PricePercentage As Decimal?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_PricePercentage As Decimal?
 
         ' Held in memory for the scheduler's custom fields; not stored.
         Public Property IsValidated As Boolean
@@ -66,7 +66,7 @@ Namespace Torritix.Data
         <Column> Public Property col_AppointmentTypeID As Integer
         ''' <summary>Update = 0, Insert = 1, Delete = 2.</summary>
         <Column> Public Property col_CRUDAction As Integer
-        <Column> Public Property col_Timestamp As Date
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_Timestamp As Date
         <Column> Public Property col_UserID As Integer
     End Class
 
@@ -113,7 +113,7 @@ Namespace Torritix.Data
         <Column> Public Property col_Inactivated As Boolean
         <Column> Public Property col_ConcurrentAppointments As Integer?
         <Column> Public Property col_ConcurrentFunctions As Integer?
-        <Column(DbType:="LongBlob", UpdateCheck:=UpdateCheck.Never)> Public Property col_Image As Byte()
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_Image As Byte()
         <Column> Public Property col_UseInAppointments As Boolean?
         <Column> Public Property col_UserID As Integer?
         <Column> Public Property col_OldID As Integer?

@@ -24,8 +24,16 @@ Namespace Torritix.Data
             deceased = 3
         End Enum
 
+        ' The connection the context made for itself; it is closed with the context.
+        Private ReadOnly m_OwnConnection As DbConnection
+
         Public Sub New()
-            MyBase.New(CreateConnection(), s_Mapping)
+            Me.New(CreateConnection())
+        End Sub
+
+        Private Sub New(ByVal pConnection As DbConnection)
+            MyBase.New(pConnection, s_Mapping)
+            m_OwnConnection = pConnection
         End Sub
 
         Private Shared Function CreateConnection() As DbConnection
@@ -42,15 +50,10 @@ Namespace Torritix.Data
         Public ReadOnly Property IsDisposed As Boolean
 
         Protected Overrides Sub Dispose(disposing As Boolean)
-            If Not _IsDisposed Then
-                _IsDisposed = True
-                ' The context made the connection itself, so it closes it as well.
-                Dim connection = If(disposing, MyBase.Connection, Nothing)
-                MyBase.Dispose(disposing)
-                If connection IsNot Nothing Then connection.Dispose()
-            Else
-                MyBase.Dispose(disposing)
-            End If
+            Dim wasDisposed = _IsDisposed
+            _IsDisposed = True
+            MyBase.Dispose(disposing)
+            If disposing AndAlso Not wasDisposed Then m_OwnConnection.Dispose()
         End Sub
 
 #Region "Tables"
@@ -296,7 +299,7 @@ Namespace Torritix.Data
         <Column> Public Property col_FirstName As String
         <Column> Public Property col_LastName As String
         <Column> Public Property col_DepartmentID As Integer?
-        <Column> Public Property col_EndDate As Date?
+        <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_EndDate As Date?
         ''' <summary>Ticked in the import list.</summary>
         Public Property ImportThisUser As Boolean
     End Class
