@@ -1,3 +1,4 @@
+Namespace Global.Torritix.Data
 Public Class ShortDepartment
     Public Property col_ID As Integer
     Public Property col_Name As String
@@ -10,3 +11,4 @@ Public Class ShortDepartment
         Return col_Name
     End Function
 End Class
+End Namespace
