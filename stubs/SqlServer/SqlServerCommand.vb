@@ -84,9 +84,7 @@ Namespace SqlServer
             If CommandType <> CommandType.Text Then
                 Throw New NotSupportedException("SqlServer stand-in: only CommandType.Text is rewritten for MariaDB; call a stored procedure with EXEC.")
             End If
-            Dim connection = mConnection
-            Dim transaction = mTransaction
-            result = TSqlRewriter.Rewrite(CommandText, Function(name) connection.ProcedureParameters(name, transaction))
+            result = TSqlRewriter.Rewrite(CommandText, New Schema(Me))
             Dim cmd As New MySqlCommand(result.Text, mConnection.Inner) With {.CommandTimeout = CommandTimeout}
             If mTransaction IsNot Nothing Then cmd.Transaction = mTransaction.Inner
             For Each p As MySqlParameter In mParameters
@@ -100,12 +98,11 @@ Namespace SqlServer
                         Else
                             cmd.Parameters.Add(p.Clone())
                         End If
-                    Case ParameterDirection.ReturnValue
-                        If Not String.Equals(p.ParameterName, result.ReturnValue, StringComparison.OrdinalIgnoreCase) Then
-                            Throw New NotSupportedException("SqlServer stand-in: return value parameter " & p.ParameterName & " is not set by the command.")
-                        End If
                     Case Else
-                        Throw New NotSupportedException("SqlServer stand-in: output parameter " & p.ParameterName & " has no counterpart in a MariaDB statement.")
+                        ' LINQ to SQL passes EXEC @RETURN_VALUE = ... an output parameter; no other has a counterpart.
+                        If Not String.Equals(p.ParameterName, result.ReturnValue, StringComparison.OrdinalIgnoreCase) Then
+                            Throw New NotSupportedException("SqlServer stand-in: MariaDB has no counterpart for the output parameter " & p.ParameterName & ".")
+                        End If
                 End Select
             Next
             Return cmd
@@ -115,9 +112,36 @@ Namespace SqlServer
         Private Sub Finish(result As TSqlRewriter.Result)
             If result.ReturnValue Is Nothing Then Return
             For Each p As MySqlParameter In mParameters
-                If p.Direction = ParameterDirection.ReturnValue Then p.Value = 0
+                If String.Equals(p.ParameterName, result.ReturnValue, StringComparison.OrdinalIgnoreCase) Then p.Value = 0
             Next
         End Sub
+
+        Private NotInheritable Class Schema
+            Implements TSqlRewriter.ISchema
+
+            Private ReadOnly mCommand As SqlServerCommand
+
+            Public Sub New(command As SqlServerCommand)
+                mCommand = command
+            End Sub
+
+            Public Function ProcedureParameters(name As String) As List(Of String) Implements TSqlRewriter.ISchema.ProcedureParameters
+                Return mCommand.mConnection.ProcedureParameters(name, mCommand.mTransaction)
+            End Function
+
+            Public Function ColumnType(table As String, column As String) As Char Implements TSqlRewriter.ISchema.ColumnType
+                Return mCommand.mConnection.ColumnType(table, column, mCommand.mTransaction)
+            End Function
+
+            Public Function ParameterType(name As String) As Char Implements TSqlRewriter.ISchema.ParameterType
+                Dim i = mCommand.mParameters.IndexOf(name)
+                Dim value = If(i < 0, Nothing, mCommand.mParameters(i).Value)
+                If TypeOf value Is String OrElse TypeOf value Is Char Then Return "S"c
+                If TypeOf value Is Integer OrElse TypeOf value Is Long OrElse TypeOf value Is Short OrElse TypeOf value Is Byte Then Return "I"c
+                Return "?"c
+            End Function
+
+        End Class
 
     End Class
 

@@ -45,20 +45,32 @@ Namespace SqlServer
             End Function
         End Class
 
+        ' What the rewriting needs to know of the database and the command.
+        Friend Interface ISchema
+            ' A stored procedure's parameter names in declaration order.
+            Function ProcedureParameters(name As String) As List(Of String)
+            ' "S" for a text column, "I" for an integer one, "?" otherwise.
+            Function ColumnType(table As String, column As String) As Char
+            Function ParameterType(name As String) As Char
+        End Interface
+
         Private ReadOnly mToks As List(Of Tok)
         Private ReadOnly mResult As Result
+        Private ReadOnly mSchema As ISchema
+        Private mAliases As Dictionary(Of String, String)
+        Private mCastType As Char
 
-        Private Sub New(toks As List(Of Tok), result As Result)
+        Private Sub New(toks As List(Of Tok), result As Result, schema As ISchema)
             mToks = toks
             mResult = result
+            mSchema = schema
         End Sub
 
-        ' procedureParameters gives a stored procedure's parameter names in declaration order.
-        Public Shared Function Rewrite(sql As String, procedureParameters As Func(Of String, List(Of String))) As Result
+        Public Shared Function Rewrite(sql As String, schema As ISchema) As Result
             Dim result As New Result
             Dim texts As New List(Of String)
             For Each toks In Split(Tokenize(If(sql, "")))
-                texts.Add(New TSqlRewriter(toks, result).Statement(procedureParameters))
+                texts.Add(New TSqlRewriter(toks, result, schema).Statement())
             Next
             result.Text = String.Join(";" & vbLf, texts)
             Return result
@@ -269,7 +281,7 @@ Namespace SqlServer
 
 #Region "Statements"
 
-        Private Function Statement(procedureParameters As Func(Of String, List(Of String))) As String
+        Private Function Statement() As String
             Dim first = mToks(0)
             If first.IsWord("SELECT", "INSERT", "UPDATE", "USE") Then Return Expr(0, mToks.Count)
             If first.IsWord("DELETE") Then
@@ -278,7 +290,7 @@ Namespace SqlServer
                 If TokAt(k).IsWord("FROM") OrElse HasWordAtTop(k, "FROM") Then Return Expr(0, mToks.Count)
                 Return "DELETE FROM " & Expr(k, mToks.Count)
             End If
-            If first.IsWord("EXEC", "EXECUTE") Then Return Exec(procedureParameters)
+            If first.IsWord("EXEC", "EXECUTE") Then Return Exec()
             Throw Unsupported("the statement '" & Raw(0, mToks.Count) & "'")
         End Function
 
@@ -293,7 +305,7 @@ Namespace SqlServer
         End Function
 
         ' EXEC [@RETURN_VALUE =] [dbo].[proc] [@name =] value, ... -> CALL proc(value, ...) in declaration order.
-        Private Function Exec(procedureParameters As Func(Of String, List(Of String))) As String
+        Private Function Exec() As String
             Dim k = NextSig(0)
             If TokAt(k).Kind = Kind.Variable AndAlso TokAt(NextSig(k)).IsSymbol("=") Then
                 mResult.ReturnValue = mToks(k).Value
@@ -330,7 +342,7 @@ Namespace SqlServer
                 End If
             Next
             If named.Count > 0 Then
-                Dim declared = procedureParameters(name)
+                Dim declared = mSchema.ProcedureParameters(name)
                 For Each p In declared
                     Dim value As String = Nothing
                     If Not named.TryGetValue(p.TrimStart("@"c), value) Then
@@ -350,10 +362,28 @@ Namespace SqlServer
 
 #Region "Expressions"
 
-        ' The tokens from a to b (exclusive) in MariaDB SQL; a parenthesised part is rewritten on its own,
-        ' so that TOP (n) becomes the LIMIT of its own SELECT.
+        ' A piece of rewritten SQL with what is known of its type: "S" text, "I" integer, "+" or "/" an operator,
+        ' "o" another operator, " " a space, "?" unknown; a column's type is looked up only when it matters.
+        Private NotInheritable Class Piece
+            Public Text As String
+            Public Type As Char
+            Public Table As String
+            Public Column As String
+            Public Sub New(text As String, type As Char)
+                Me.Text = text
+                Me.Type = type
+            End Sub
+        End Class
+
         Private Function Expr(a As Integer, b As Integer) As String
-            Dim sb As New StringBuilder
+            Return Expr(a, b, Nothing)
+        End Function
+
+        ' The tokens from a to b (exclusive) in MariaDB SQL; a parenthesised part is rewritten on its own,
+        ' so that TOP (n) becomes the LIMIT of its own SELECT. type: the type of the whole, when one piece.
+        Private Function Expr(a As Integer, b As Integer, ByRef type As Char) As String
+            Dim ps As New List(Of Piece)
+            Dim add = Sub(text As String, t As Char) ps.Add(New Piece(text, t))
             Dim limit As String = Nothing
             Dim selects = 0
             Dim i = a
@@ -361,26 +391,42 @@ Namespace SqlServer
                 Dim t = mToks(i)
                 Select Case t.Kind
                     Case Kind.Space
-                        sb.Append(" ")
+                        add(" ", " "c)
                     Case Kind.Name, Kind.Word
                         If String.Equals(t.Value, "dbo", StringComparison.OrdinalIgnoreCase) AndAlso TokAt(i + 1).IsSymbol(".") Then
                             i += 2
                             Continue While
                         End If
                         If t.Kind = Kind.Name Then
-                            sb.Append(QuoteName(t.Value))
-                        ElseIf TokAt(NextSig(i)).IsSymbol("(") AndAlso IsFunction(t.Value) Then
+                            ' [alias].[column], [column] or [table]
+                            Dim qualifier As String = Nothing
+                            Dim name = t.Value
+                            Dim text = QuoteName(t.Value)
+                            While TokAt(i + 1).IsSymbol(".") AndAlso (TokAt(i + 2).Kind = Kind.Name OrElse TokAt(i + 2).Kind = Kind.Word)
+                                qualifier = name
+                                name = mToks(i + 2).Value
+                                text &= "." & If(mToks(i + 2).Kind = Kind.Name, QuoteName(name), name)
+                                i += 2
+                            End While
+                            ps.Add(New Piece(text, "?"c) With {.Table = TableOf(qualifier), .Column = name})
+                        ElseIf TokAt(NextSig(i)).IsSymbol("(") AndAlso (IsFunction(t.Value) OrElse TextFunctions.Contains(t.Value) OrElse t.IsWord("COUNT")) Then
                             Dim open = NextSig(i)
                             Dim close = Matching(open)
-                            sb.Append(FunctionCall(t.Value.ToUpperInvariant, Args(open, close)))
+                            Dim u = t.Value.ToUpperInvariant
+                            If IsFunction(u) Then
+                                mCastType = "?"c
+                                add(FunctionCall(u, Args(open, close)), If(IntFunctions.Contains(u), "I"c, If(u = "CONVERT" OrElse u = "CAST", mCastType, If(u = "STUFF" OrElse u = "REPLICATE", "S"c, "?"c))))
+                            Else
+                                add(t.Value & "(" & Expr(open + 1, close) & ")", If(u = "COUNT", "I"c, "S"c))
+                            End If
                             i = close + 1
                             Continue While
                         ElseIf t.IsWord("SELECT") Then
                             selects += 1
-                            sb.Append(t.Value)
+                            add(t.Value, "?"c)
                             Dim k = NextSig(i)
                             If TokAt(k).IsWord("DISTINCT", "ALL") Then
-                                sb.Append(" ").Append(mToks(k).Value)
+                                add(" " & mToks(k).Value, "?"c)
                                 i = k
                                 k = NextSig(k)
                             End If
@@ -389,47 +435,122 @@ Namespace SqlServer
                                 i = Top(k, limit)
                             End If
                         ElseIf t.IsWord("DEFAULT") AndAlso TokAt(NextSig(i)).IsWord("VALUES") Then
-                            sb.Append("() VALUES ()")
+                            add("() VALUES ()", "?"c)
                             i = NextSig(i)
                         ElseIf t.IsWord("LIKE") Then
-                            sb.Append(t.Value).Append(" ")
+                            Dim sb As New StringBuilder(t.Value & " ")
                             i = Pattern(NextSig(i), b, sb)
+                            add(sb.ToString, "o"c)
                             Continue While
                         ElseIf t.IsWord("APPLY", "OUTPUT", "COLLATE", "PIVOT", "UNPIVOT", "MERGE", "OFFSET") Then
                             Throw Unsupported(t.Value.ToUpperInvariant & " in '" & Raw(a, b) & "'")
                         Else
-                            sb.Append(t.Value)
+                            add(t.Value, "?"c)
                         End If
                     Case Kind.SystemVariable
                         Select Case t.Value.ToUpperInvariant
                             Case "@@IDENTITY"
-                                sb.Append("LAST_INSERT_ID()")
+                                add("LAST_INSERT_ID()", "I"c)
                             Case "@@ROWCOUNT"
-                                sb.Append("ROW_COUNT()")
+                                add("ROW_COUNT()", "I"c)
                             Case "@@DATEFIRST"
                                 ' SQL Server's default (us_english): weeks start on Sunday, as DAYOFWEEK counts them.
-                                sb.Append("7")
+                                add("7", "I"c)
                             Case Else
                                 Throw Unsupported(t.Value)
                         End Select
                     Case Kind.Symbol
                         If t.Value = "(" Then
                             Dim close = Matching(i)
-                            sb.Append("(").Append(Expr(i + 1, close)).Append(")")
+                            Dim inner As Char = "?"c
+                            add("(" & Expr(i + 1, close, inner) & ")", inner)
                             i = close + 1
                             Continue While
                         End If
-                        sb.Append(t.Value)
+                        add(t.Value, If(t.Value = "+" OrElse t.Value = "/", t.Value(0), If("-*%".Contains(t.Value), "o"c, "?"c)))
+                    Case Kind.Literal
+                        add(t.Value, "S"c)
+                    Case Kind.Number
+                        add(t.Value, If(t.Value.IndexOfAny({"."c, "e"c, "E"c}) < 0, "I"c, "?"c))
+                    Case Kind.Variable
+                        add(t.Value, mSchema.ParameterType(t.Value))
                     Case Else
-                        sb.Append(t.Value)
+                        add(t.Value, "?"c)
                 End Select
                 i += 1
             End While
+            Operators(ps)
+            Dim solid = ps.Where(Function(p) p.Type <> " "c).ToList
+            type = If(solid.Count = 1, PieceType(solid(0)), "?"c)
+            Dim result = String.Concat(ps.Select(Function(p) p.Text))
             If limit IsNot Nothing Then
                 If selects > 1 Then Throw Unsupported("TOP in a SELECT that a UNION follows")
-                sb.Append(" LIMIT ").Append(limit)
+                result &= " LIMIT " & limit
             End If
-            Return sb.ToString
+            Return result
+        End Function
+
+        ' T-SQL's + joins texts when one side is text, and / divides integers without a fraction.
+        Private Sub Operators(ps As List(Of Piece))
+            Dim solid = ps.Where(Function(p) p.Type <> " "c).ToList
+            Dim k = 1
+            While k < solid.Count - 1
+                Dim op = solid(k).Type
+                Dim before = If(k >= 2, solid(k - 2).Type, " "c)
+                If op = "+"c AndAlso before <> "o"c AndAlso before <> "/"c Then
+                    Dim e = k + 1
+                    While e + 2 < solid.Count AndAlso solid(e + 1).Type = "+"c
+                        e += 2
+                    End While
+                    Dim after = If(e + 1 < solid.Count, solid(e + 1).Type, " "c)
+                    Dim operands = Enumerable.Range(0, (e - k + 1) \ 2 + 1).Select(Function(n) solid(k - 1 + 2 * n)).ToList
+                    If after <> "o"c AndAlso after <> "/"c AndAlso operands.Any(Function(p) PieceType(p) = "S"c) Then
+                        Dim joined As New Piece("CONCAT(" & String.Join(", ", operands.Select(Function(p) p.Text)) & ")", "S"c)
+                        Dim first = ps.IndexOf(solid(k - 1))
+                        ps.RemoveRange(first, ps.IndexOf(solid(e)) - first + 1)
+                        ps.Insert(first, joined)
+                        solid.RemoveRange(k - 1, e - k + 2)
+                        solid.Insert(k - 1, joined)
+                        Continue While
+                    End If
+                    k = e + 2
+                    Continue While
+                End If
+                If op = "/"c AndAlso before <> "o"c AndAlso before <> "/"c AndAlso PieceType(solid(k - 1)) = "I"c AndAlso PieceType(solid(k + 1)) = "I"c Then
+                    solid(k).Text = "DIV"
+                End If
+                k += 1
+            End While
+        End Sub
+
+        Private Function PieceType(p As Piece) As Char
+            If p.Type = "?"c AndAlso p.Table IsNot Nothing Then
+                p.Type = mSchema.ColumnType(p.Table, p.Column)
+                p.Table = Nothing
+            End If
+            Return p.Type
+        End Function
+
+        ' The table that an alias (or, without one, the statement's only table) stands for.
+        Private Function TableOf(qualifier As String) As String
+            If mAliases Is Nothing Then
+                mAliases = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                For k = 0 To mToks.Count - 1
+                    If Not mToks(k).IsWord("FROM", "JOIN", "UPDATE", "INTO") Then Continue For
+                    Dim j = NextSig(k)
+                    If TokAt(j).Value.Equals("dbo", StringComparison.OrdinalIgnoreCase) AndAlso TokAt(j + 1).IsSymbol(".") Then j += 2
+                    Dim tt = TokAt(j)
+                    If tt.Kind <> Kind.Name AndAlso tt.Kind <> Kind.Word Then Continue For
+                    mAliases(tt.Value) = tt.Value
+                    If mAliases.ContainsKey("") Then mAliases("") = Nothing Else mAliases("") = tt.Value
+                    Dim n = NextSig(j)
+                    If TokAt(n).IsWord("AS") Then n = NextSig(n)
+                    If TokAt(n).Kind = Kind.Name Then mAliases(TokAt(n).Value) = tt.Value
+                Next
+            End If
+            Dim table As String = Nothing
+            mAliases.TryGetValue(If(qualifier, ""), table)
+            Return table
         End Function
 
         ' TOP (n) or TOP n, n a number or a parameter; gives the index of the last token of the clause.
@@ -503,6 +624,13 @@ Namespace SqlServer
             "GETDATE", "GETUTCDATE", "SYSDATETIME", "SYSUTCDATETIME", "NEWID", "ISNULL", "SQUARE", "ATN2", "REPLICATE",
             "COUNT_BIG", "LOG", "ROUND", "STUFF", "PATINDEX", "DATENAME", "FORMAT", "CHECKSUM", "DIFFERENCE", "SOUNDEX", "EOMONTH"}
 
+        Private Shared ReadOnly IntFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "SCOPE_IDENTITY", "LEN", "DATALENGTH", "CHARINDEX", "DATEPART", "DATEDIFF", "COUNT_BIG"}
+
+        ' Functions that MariaDB has as they are and that give text.
+        Private Shared ReadOnly TextFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "REPLACE", "SUBSTRING", "LTRIM", "RTRIM", "UPPER", "LOWER", "LEFT", "RIGHT", "REVERSE", "SPACE"}
+
         Private Shared Function IsFunction(name As String) As Boolean
             Return Functions.Contains(name)
         End Function
@@ -527,7 +655,10 @@ Namespace SqlServer
                     ' LEN leaves out trailing spaces.
                     Return "CHAR_LENGTH(RTRIM(" & arg(0) & "))"
                 Case "DATALENGTH"
-                    Return "OCTET_LENGTH(" & arg(0) & ")"
+                    ' LINQ to SQL's strings are nvarchar: two bytes a character.
+                    Dim type As Char = "?"c
+                    Dim x = Expr(a(0)(0), a(0)(1), type).Trim
+                    Return If(type = "S"c, "(CHAR_LENGTH(" & x & ") * 2)", "OCTET_LENGTH(" & x & ")")
                 Case "CHARINDEX"
                     Return "LOCATE(" & String.Join(", ", a.Select(Function(x, n) arg(n))) & ")"
                 Case "ISNULL"
@@ -661,6 +792,14 @@ Namespace SqlServer
             Next
             If words.Count = 0 Then Throw Unsupported("CONVERT without a type")
             Dim size = If(words.Count > 1, words(1), Nothing)
+            Select Case words(0)
+                Case "INT", "INTEGER", "BIGINT", "SMALLINT", "TINYINT"
+                    mCastType = "I"c
+                Case "NVARCHAR", "VARCHAR", "NCHAR", "CHAR", "NTEXT", "TEXT", "SYSNAME", "XML"
+                    mCastType = "S"c
+                Case Else
+                    mCastType = "?"c
+            End Select
             Select Case words(0)
                 Case "INT", "INTEGER", "BIGINT", "SMALLINT", "TINYINT"
                     ' T-SQL cuts the fraction off; MariaDB's CAST would round it.
