@@ -1,5 +1,6 @@
 #!/usr/bin/env bash
-# Installs what is missing, builds the solution and runs the tests under Mono.
+# Installs what is missing, starts MariaDB and creates the tests' database afresh from db/ (the "TorriTix"
+# connection string of tests/Torritix.Roster.Tests/App.config), builds the solution and runs the tests under Mono.
 # Ends with "N passed, N failed"; exits non-zero when the build or a test fails.
 set -u
 cd "$(dirname "$0")/.."
@@ -14,11 +15,14 @@ if [ -z "${DISPLAY:-}" ]; then
   xvfb=$!; trap 'kill $xvfb 2>/dev/null' EXIT
   export DISPLAY=:91
 fi
+. scripts/mariadb.sh
+mariadb_ready tests/Torritix.Roster.Tests/App.config fresh || exit 1
 export MONO_IOMAP=all
 dotnet build TorritixRoster.sln -nologo -v q || exit 1
 runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)
-mono "$runner" tests/Torritix.Roster.Tests/bin/Debug/net48/Torritix.Roster.Tests.dll -noappdomain -nologo | tee "$out"
+# The tests run in their own app domain, so that they read Torritix.Roster.Tests.dll.config (the connection string).
+mono "$runner" tests/Torritix.Roster.Tests/bin/Debug/net48/Torritix.Roster.Tests.dll -nologo | tee "$out"
 rc=${PIPESTATUS[0]}
 total=$(grep -oE 'Total: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
 failed=$(grep -oE 'Failed: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
