@@ -95,6 +95,13 @@ Namespace SqlServer
                             Dim copy = p.Clone()
                             copy.Value = TSqlRewriter.LikePattern(CStr(p.Value), escape)
                             cmd.Parameters.Add(copy)
+                        ElseIf TypeOf p.Value Is Date AndAlso CDate(p.Value).Ticks Mod TimeSpan.TicksPerMillisecond <> 0 Then
+                            ' As SQL Server's datetime, the DATETIME(3) columns keep milliseconds: a parameter is
+                            ' compared and stored at that precision.
+                            Dim copy = p.Clone()
+                            Dim d = CDate(p.Value)
+                            copy.Value = New Date(d.Ticks - d.Ticks Mod TimeSpan.TicksPerMillisecond, d.Kind)
+                            cmd.Parameters.Add(copy)
                         Else
                             cmd.Parameters.Add(p.Clone())
                         End If
