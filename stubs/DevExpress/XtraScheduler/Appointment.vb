@@ -393,6 +393,11 @@ Namespace DevExpress.XtraScheduler
             c.AddRange(ExceptionList)
             Return c
         End Function
+        Public ReadOnly Property Interval As TimeInterval
+            Get
+                Return New TimeInterval(m_Start, m_End)
+            End Get
+        End Property
         Public ReadOnly Property LongerThanADay As Boolean
             Get
                 Return Duration > TimeSpan.FromDays(1)

@@ -34,6 +34,12 @@ Namespace DevExpress.XtraScheduler
         Public Function GetSourceObject(storage As SchedulerStorage) As Object Implements IPersistentObject.GetSourceObject
             Return Source
         End Function
+        Public Function GetColor() As Color
+            Return Color
+        End Function
+        Public Function GetImage() As Image
+            Return Image
+        End Function
         Public Overrides Function ToString() As String
             Return Caption
         End Function

@@ -68,6 +68,9 @@ Namespace DevExpress.XtraScheduler
             If Duration = TimeSpan.Zero Then Return m_Start >= other.Start AndAlso m_Start <= other.End
             Return other.Start < m_End AndAlso other.End > m_Start
         End Function
+        Public Function OverlapsWith(other As TimeInterval) As Boolean
+            Return IntersectsWithExcludingBounds(other)
+        End Function
         Public Function IntersectsWithExcludingBounds(other As TimeInterval) As Boolean
             Return other IsNot Nothing AndAlso other.Start < m_End AndAlso other.End > m_Start
         End Function
