@@ -731,23 +731,23 @@ Namespace DevExpress.XtraScheduler
             If m_UpdateLevel > 0 Then Return
             Dim g = e.Graphics
             Dim L = GetLayout()
-            Using gridPen As New Pen(Color.FromArgb(218, 218, 218)), font As New Font(Font.FontFamily, 8.25F), bold As New Font(Font.FontFamily, 8.25F, FontStyle.Bold)
+            Using gridPen As New Pen(Color.FromArgb(218, 218, 218)), fnt As New Font(Me.Font.FontFamily, 8.25F), boldFnt As New Font(Me.Font.FontFamily, 8.25F, FontStyle.Bold)
                 For Each kv In L.RulerRows
                     g.FillRectangle(SystemBrushes.Control, kv.Key)
                     g.DrawLine(gridPen, kv.Key.Left, kv.Key.Top, kv.Key.Right, kv.Key.Top)
                     Dim t = Date.Today + kv.Value
-                    g.DrawString(t.ToString("HH:mm"), font, Brushes.Black, kv.Key.Left + 4, kv.Key.Top + 3)
+                    g.DrawString(t.ToString("HH:mm"), fnt, Brushes.Black, kv.Key.Left + 4, kv.Key.Top + 3)
                 Next
                 For Each c In L.Cells
                     Dim cell = c
                     cell.Selected = cell.Resource Is m_SelectedResource AndAlso Not cell.AllDay AndAlso m_SelectedInterval.Contains(cell.Interval) AndAlso SelectedAppointments.Count = 0
-                    Dim ev As New CustomDrawObjectEventArgs(cell, cell.Bounds, g, Sub() DrawCell(g, cell, gridPen, font))
+                    Dim ev As New CustomDrawObjectEventArgs(cell, cell.Bounds, g, Sub() DrawCell(g, cell, gridPen, fnt))
                     RaiseEvent CustomDrawTimeCell(Me, ev)
                     If Not ev.Handled AndAlso Not ev.DefaultDrawn Then ev.DrawDefault()
                 Next
                 For Each h In L.Headers
                     Dim hdr = h
-                    Dim ev As New CustomDrawObjectEventArgs(hdr, hdr.Bounds, g, Sub() DrawHeader(g, hdr, gridPen, bold))
+                    Dim ev As New CustomDrawObjectEventArgs(hdr, hdr.Bounds, g, Sub() DrawHeader(g, hdr, gridPen, boldFnt))
                     If TypeOf hdr Is DayHeader Then
                         RaiseEvent CustomDrawDayHeader(Me, ev)
                     Else
@@ -757,7 +757,7 @@ Namespace DevExpress.XtraScheduler
                 Next
                 For Each a In L.Appointments
                     Dim vi = a
-                    Dim ev As New CustomDrawObjectEventArgs(vi, vi.Bounds, g, Sub() DrawAppointment(g, vi, font))
+                    Dim ev As New CustomDrawObjectEventArgs(vi, vi.Bounds, g, Sub() DrawAppointment(g, vi, fnt))
                     RaiseEvent CustomDrawAppointment(Me, ev)
                     If Not ev.Handled AndAlso Not ev.DefaultDrawn Then ev.DrawDefault()
                 Next
