@@ -76,3 +76,12 @@ Namespace Torritix.Common.DevTypes
     End Enum
 
 End Namespace
+
+Namespace Torritix.Common.DevTypes
+
+    ''' <summary>The form of the program that opened another (e.g. the SMS form).</summary>
+    Public Enum TorriTixForm
+        Main = 0
+    End Enum
+
+End Namespace
