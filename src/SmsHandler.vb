@@ -8,12 +8,15 @@ Imports TorriTix.Journal.bll.CustomerDataSet
 Imports TorriTix.Data
 Imports Torritix.Security
 
+Namespace Global.Torritix.Communication.Appointments
+
 Public Class SmsHandler
     Implements IDisposable
 
-    Public Event ShowAlertInfo As EventHandler(Of TimeReservationSmsHandlerAlertEventArgs)
+    Public Event ShowAlertInfo As EventHandler(Of SmsHandlerAlertEventArgs)
 
     Private m_Main As IFormControl
+    Private m_MessageType As SmsMessageType = SmsMessageType.ReminderOfAppointment
     Private WithEvents m_SendSms As SendSms
 
     ''' <summary>
@@ -61,6 +64,35 @@ Public Class SmsHandler
     ''' </summary>
     Public Sub New()
         m_SendSms = New SendSms(SmsServiceClientUsedFor.Kalendar)
+    End Sub
+    ''' <summary>
+    ''' The gateway's answers are handled on pSynchronizationContext (the caller's GUI thread).
+    ''' </summary>
+    Public Sub New(ByVal pSynchronizationContext As Threading.SynchronizationContext)
+        m_SendSms = New SendSms(SmsServiceClientUsedFor.Kalendar, pSynchronizationContext)
+    End Sub
+
+    ''' <summary>
+    ''' As SendSms(pAppointment), the messages being of pMessageType from now on.
+    ''' </summary>
+    Public Sub SendSms(ByVal pAppointment As tbl_RosterAppointment, ByVal pMessageType As SmsMessageType)
+        m_MessageType = pMessageType
+        SendSms(pAppointment)
+    End Sub
+
+    ''' <summary>
+    ''' As DeletePossibleSmsMessagesForAppointment(pAppointment); a failure is thrown as an
+    ''' InvalidOperationException when pThrowException is True, else logged and raised as ShowAlertInfo.
+    ''' </summary>
+    Public Sub DeletePossibleSmsMessagesForAppointment(ByVal pAppointment As tbl_RosterAppointment, ByVal pThrowException As Boolean)
+        Try
+            DeletePossibleSmsMessagesForAppointment(pAppointment)
+        Catch ex As Exception When pThrowException
+            Throw New InvalidOperationException(ex.Message, ex)
+        Catch ex As Exception
+            ExceptionHandler.LogError(ex)
+            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(ex))
+        End Try
     End Sub
 
     ''' <summary>
@@ -187,7 +219,7 @@ Public Class SmsHandler
             Next
         Catch ex As Exception
             ExceptionHandler.LogError(ex)
-            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(ex))
+            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(ex))
         End Try
 
     End Sub
@@ -296,9 +328,9 @@ Public Class SmsHandler
         Dim animalIds As List(Of Integer) = Utility.AnimalXMLDeserializeToList(pAppointment.col_AnimalID)
         'set the message text depending on if the customer has multiple selected animals to print in one sms
         If animalIds.Count > 1 Then
-            pMessage.MessageMember = m_SendSms.CreateTextForAppoinmentMessageWithMultiAnimalSelection(pAppointment.col_CustomerID, animalIds, pAppointment.col_StartDate)
+            pMessage.MessageMember = m_SendSms.CreateTextForAppoinmentMessageWithMultiAnimalSelection(pAppointment.col_CustomerID, animalIds, pAppointment.col_StartDate, pAppointment.col_SMSText)
         Else
-            pMessage.MessageMember = m_SendSms.CreateTextForAppoinmentMessage(pAppointment.col_CustomerID, animalIds(0), pAppointment.col_StartDate)
+            pMessage.MessageMember = m_SendSms.CreateTextForAppoinmentMessage(pAppointment.col_CustomerID, animalIds(0), pAppointment.col_StartDate, pAppointment.col_SMSText)
         End If
         
         ' For example, a start at 14:00 on the 10th gives DeliverAt 14:00 on the 9th and
@@ -306,7 +338,7 @@ Public Class SmsHandler
         pMessage.DeliverAt = pAppointment.col_StartDate.AddDays(-1)
         pMessage.LastDeliverAt = pAppointment.col_StartDate
 
-        pMessage.MessageType = m_SendSms.GetMessageType(SmsMessageType.ReminderOfAppointment)
+        pMessage.MessageType = m_SendSms.GetMessageType(m_MessageType)
 
     End Sub
     Private Function GetCustomerMobileInfoForMessage(pMessage As Journal.WebServiceClient.SmsService_v1_1.Message) As MobileInfo
@@ -389,7 +421,7 @@ Public Class SmsHandler
         Catch ex As Exception
             pIgnoreError = False
             ExceptionHandler.LogError(ex)
-            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(ex))
+            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(ex))
             Exit Sub
         End Try
     End Sub
@@ -405,7 +437,7 @@ Public Class SmsHandler
 
             If e.Error IsNot Nothing Then
                 ExceptionHandler.LogError(e.Error)
-                RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(e.Error))
+                RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(e.Error))
                 Exit Sub
             End If
 
@@ -424,7 +456,7 @@ Public Class SmsHandler
                             ' This alert is shown but not logged. The replacement message is
                             ' created next.
                             Dim exception2 As New TorriTixException(LanguageLib.GetErrorResText(ErrorsResKeys.SmsError_SmsMessageDoNotExistOnServer))
-                            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(exception2))
+                            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(exception2))
                             ignoreError = True
                             CreateReplacementMessageForAppointment(e.SendSmsResult.MessageGuid)
                         Case Else
@@ -433,12 +465,12 @@ Public Class SmsHandler
                             '
                             Dim exception3 As New TorriTixException(String.Format(LanguageLib.GetErrorResText(ErrorsResKeys.SmsErrorXMarkedMessage), m_SendSms.GetErrorMessageForFailureCode(e.SendSmsResult.FailureCode)))
                             ExceptionHandler.LogError(exception3)
-                            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(exception3))
+                            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(exception3))
                     End Select
                 Else
                     Dim exception2 As New TorriTixException(LanguageLib.GetErrorResText(ErrorsResKeys.SmsErrorXMarkedMessage))
                     ExceptionHandler.LogError(exception2)
-                    RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(exception2))
+                    RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(exception2))
                 End If
                 If Not ignoreError Then
                     Dim param As New SendSmsResultFormParameter(e.SendSmsResult)
@@ -450,7 +482,7 @@ Public Class SmsHandler
 
         Catch ex As Exception
             ExceptionHandler.LogError(ex)
-            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(ex))
+            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(ex))
         End Try
     End Sub
 
@@ -465,7 +497,7 @@ Public Class SmsHandler
 
             If e.Error IsNot Nothing Then
                 ExceptionHandler.LogError(e.Error)
-                RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(e.Error))
+                RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(e.Error))
                 Exit Sub
             End If
 
@@ -480,12 +512,12 @@ Public Class SmsHandler
                         Case Else
                             Dim exception As New TorriTixException(String.Format(LanguageLib.GetErrorResText(ErrorsResKeys.SmsErrorXOccuredWhenDeletingSmsOn), m_SendSms.GetErrorMessageForFailureCode(e.DeleteSmsResult.FailureCode)))
                             ExceptionHandler.LogError(exception)
-                            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(exception))
+                            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(exception))
                     End Select
                 Else
                     Dim exception As New TorriTixException(LanguageLib.GetErrorResText(ErrorsResKeys.SmsErrorOccuredWhenDeletingSmsOnServer))
                     ExceptionHandler.LogError(exception)
-                    RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(exception))
+                    RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(exception))
                 End If
                 If Not ignoreError Then
                     Exit Sub
@@ -508,7 +540,7 @@ Public Class SmsHandler
 
         Catch ex As Exception
             ExceptionHandler.LogError(ex)
-            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(ex))
+            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(ex))
         End Try
 
     End Sub
@@ -519,7 +551,7 @@ Public Class SmsHandler
 
             If e.Error IsNot Nothing Then
                 ExceptionHandler.LogError(e.Error)
-                RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(e.Error))
+                RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(e.Error))
                 Exit Sub
             End If
 
@@ -534,7 +566,7 @@ Public Class SmsHandler
             If Not m_SmsMessagesToUpdate.ContainsKey(e.GetSmsResult.SmsMessage.Guid) Then
                 Dim ex As New TorriTixException(LanguageLib.GetErrorResText(ErrorsResKeys.SmsErrorRetrievedMessageFromServerDoNotMatch))
                 ExceptionHandler.LogError(ex)
-                RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(ex))
+                RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(ex))
                 Exit Sub
             End If
 
@@ -555,7 +587,7 @@ Public Class SmsHandler
 
         Catch ex As Exception
             ExceptionHandler.LogError(ex)
-            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(ex))
+            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(ex))
         End Try
     End Sub
 
@@ -564,7 +596,7 @@ Public Class SmsHandler
             StdLib.EnsureMainGuiThread()
             If e.Error IsNot Nothing Then
                 ExceptionHandler.LogError(e.Error)
-                RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(e.Error))
+                RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(e.Error))
                 Exit Sub
             End If
 
@@ -581,14 +613,14 @@ Public Class SmsHandler
 
         Catch ex As Exception
             ExceptionHandler.LogError(ex)
-            RaiseEvent ShowAlertInfo(Me, New TimeReservationSmsHandlerAlertEventArgs(ex))
+            RaiseEvent ShowAlertInfo(Me, New SmsHandlerAlertEventArgs(ex))
         End Try
     End Sub
 
     ''' <summary>
     ''' Lets derived classes raise ShowAlertInfo.
     ''' </summary>
-    Protected Sub OnShowAlertInfo(ByVal e As TimeReservationSmsHandlerAlertEventArgs)
+    Protected Sub OnShowAlertInfo(ByVal e As SmsHandlerAlertEventArgs)
         RaiseEvent ShowAlertInfo(Me, e)
     End Sub
 
@@ -598,7 +630,7 @@ Public Class SmsHandler
     ''' endpoint-not-found errors into a settings message whose click opens the system settings
     ''' form. Other exceptions keep their own message.
     ''' </summary>
-    Public Class TimeReservationSmsHandlerAlertEventArgs : Inherits EventArgs
+    Public Class SmsHandlerAlertEventArgs : Inherits EventArgs
 
         Public Sub New(ByVal pAlertText As String)
             m_AlertText = pAlertText
@@ -723,3 +755,5 @@ Public Class SmsHandler
 #End Region
 
 End Class
+
+End Namespace

@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Data.Linq
 Imports Torritix.Communication
-Imports Torritix.Common.DevTypes
+Imports Torritix.Common
 Imports Torritix.Data
 
 Namespace Torritix.Journal.Bll
