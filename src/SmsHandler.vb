@@ -325,7 +325,7 @@ Public Class SmsHandler
 
         ' col_AnimalID holds a serialized list of animal ids. The single-animal branch reads
         ' animalIds(0), so at least one id is needed.
-        Dim animalIds As List(Of Integer) = Utility.AnimalXMLDeserializeToList(pAppointment.col_AnimalID)
+        Dim animalIds As List(Of Integer) = Roster.Utility.AnimalXMLDeserializeToList(pAppointment.col_AnimalID)
         'set the message text depending on if the customer has multiple selected animals to print in one sms
         If animalIds.Count > 1 Then
             pMessage.MessageMember = m_SendSms.CreateTextForAppoinmentMessageWithMultiAnimalSelection(pAppointment.col_CustomerID, animalIds, pAppointment.col_StartDate, pAppointment.col_SMSText)
@@ -639,7 +639,7 @@ Public Class SmsHandler
         Public Sub New(ByVal pException As Exception)
             ' The text set here is replaced at once by SetAlertTextByException.
             Me.New(String.Empty)
-            m_Image = My.Resources.Resources.warning
+            m_Image = Roster.My.Resources.Resources.warning
             SetAlertTextByException(pException)
         End Sub
 
