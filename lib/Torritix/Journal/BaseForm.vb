@@ -8,7 +8,7 @@ Namespace Torritix.Journal
     ''' changes are announced by WindowStateChanging and WindowsStateChanged (always in pairs).
     ''' </summary>
     Public Class BaseForm
-        Inherits System.Windows.Forms.Form
+        Inherits DevExpress.XtraEditors.XtraForm
         Implements IPVForm
 
         Private Const WM_SYSCOMMAND As Integer = &H112
@@ -185,6 +185,43 @@ Namespace Torritix.Journal
         End Sub
 
         Public Overridable Sub FormValue(ByRef values() As Object, Optional setValue As Boolean = True) Implements IPVForm.FormValue
+        End Sub
+
+#End Region
+
+#Region " Editors "
+
+        ''' <summary>Shows and edits the date in the user's short date format.</summary>
+        Protected Sub FormatDateEdit(pEdit As DevExpress.XtraEditors.DateEdit)
+            SetFormat(pEdit.Properties, Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)
+        End Sub
+
+        ''' <summary>Shows and edits the time in the user's short time format.</summary>
+        Protected Sub FormatTimeEdit(pEdit As DevExpress.XtraEditors.TimeEdit)
+            SetFormat(pEdit.Properties, Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortTimePattern)
+        End Sub
+
+        Private Shared Sub SetFormat(pProperties As DevExpress.XtraEditors.Repository.RepositoryItem, pPattern As String)
+            pProperties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
+            pProperties.DisplayFormat.FormatString = pPattern
+            pProperties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
+            pProperties.EditFormat.FormatString = pPattern
+        End Sub
+
+        ''' <summary>Empties every editor in pContainer and its children, except those in pExcept.</summary>
+        Protected Sub ClearControls(pContainer As Control, pExcept As IEnumerable(Of Control))
+            For Each child As Control In pContainer.Controls
+                If pExcept IsNot Nothing AndAlso pExcept.Contains(child) Then Continue For
+                Dim edit = TryCast(child, DevExpress.XtraEditors.BaseEdit)
+                If edit IsNot Nothing Then
+                    edit.EditValue = Nothing
+                ElseIf TypeOf child Is TextBoxBase Then
+                    child.Text = String.Empty
+                ElseIf TypeOf child Is CheckBox Then
+                    DirectCast(child, CheckBox).Checked = False
+                End If
+                If edit Is Nothing AndAlso child.HasChildren Then ClearControls(child, pExcept)
+            Next
         End Sub
 
 #End Region
