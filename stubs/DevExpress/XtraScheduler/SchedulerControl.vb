@@ -646,20 +646,23 @@ Namespace DevExpress.XtraScheduler
                 Next
                 Dim span As New TimeInterval(days(0), days(days.Count - 1).AddDays(1))
                 Dim apts = AppointmentsFor(all, span, r)
-                Dim lanes As New List(Of Date)
+                Dim lanes As New List(Of Integer)
                 For Each a In apts
-                    Dim lane = lanes.FindIndex(Function(e) e <= a.Start)
+                    Dim s0 = If(a.Start < span.Start, span.Start, a.Start)
+                    Dim e0 = If(a.End > span.End, span.End, a.End)
+                    Dim x1 = left + CInt(Math.Floor((s0 - span.Start).TotalDays)) * colW + 1
+                    Dim x2 = left + CInt(Math.Ceiling((e0 - span.Start).TotalDays)) * colW - 1
+                    If x2 <= x1 Then x2 = x1 + colW - 2
+                    Dim lane = lanes.FindIndex(Function(e) e <= x1)
                     If lane < 0 Then
-                        lanes.Add(a.End)
+                        lanes.Add(x2)
                         lane = lanes.Count - 1
                     Else
-                        lanes(lane) = a.End
+                        lanes(lane) = x2
                     End If
-                    Dim x1 = left + CInt((If(a.Start < span.Start, span.Start, a.Start) - span.Start).TotalDays * colW)
-                    Dim x2 = left + CInt((If(a.End > span.End, span.End, a.End) - span.Start).TotalDays * colW)
                     Dim h = 16
                     If 2 + (lane + 1) * h > rowH Then Continue For
-                    AddAppointmentBox(L, a, r, New Rectangle(x1, y + 2 + lane * h, Math.Max(6, x2 - x1), h - 1))
+                    AddAppointmentBox(L, a, r, New Rectangle(x1, y + 2 + lane * h, x2 - x1, h - 1))
                 Next
             Next
         End Sub
