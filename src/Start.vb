@@ -1,0 +1,34 @@
+Imports Torritix.Data
+Imports Torritix.Security
+
+''' <summary>
+''' The start: signs in the user named in App.config (the plain stand-in for the program's login),
+''' creates the main window and opens the screen named on the command line, Appointments when none is.
+''' </summary>
+Module Start
+
+    <STAThread>
+    Public Sub Main(ByVal pArgs As String())
+        Application.EnableVisualStyles()
+        Application.SetCompatibleTextRenderingDefault(False)
+
+        Dim userName As String = Configuration.ConfigurationManager.AppSettings("UserName")
+        Using ctx As New TorriTixDataContext()
+            Dim user As tbl_User = ctx.tbl_Users.FirstOrDefault(Function(u) u.col_Name = userName)
+            If user Is Nothing Then
+                MessageBox.Show("The user '" & userName & "' named in the configuration is not in tbl_Users.", "Roster", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
+            End If
+            Dim account As tbl_UserAccountClient = user.tbl_UserAccountClients.FirstOrDefault()
+            User.SignIn(user.col_ID, If(account Is Nothing, 0, account.col_DepartmentID), user.col_Name)
+        End Using
+
+        Dim screen As Type = GetType(Appointments)
+        If pArgs.Length > 0 AndAlso String.Equals(pArgs(0), "Administration", StringComparison.OrdinalIgnoreCase) Then screen = GetType(Administration)
+
+        Dim mainWindow As New Torritix.Host.Main()
+        AddHandler mainWindow.Shown, Sub() mainWindow.MainHandler.OpenSingleInstance(screen, "", False, False, False)
+        Application.Run(mainWindow)
+    End Sub
+
+End Module
