@@ -1,15 +1,16 @@
 Imports System.Data
 Imports System.Data.Linq
-Imports Torritix.Communication
 Imports Torritix.Common
+Imports Torritix.Communication
 Imports Torritix.Data
 
 Namespace Torritix.Journal.Bll
 
     ''' <summary>
     ''' Typed DataSet over the customer tables the SMS code reads and writes: tbl_CustomerContactLogs,
-    ''' tbl_Customers and tbl_ContactCustomers. Each Get fills its table from the database (through
-    ''' TorriTixDataContext); UpdateCustomerContactLog2 writes a changed or deleted contact log row back.
+    ''' tbl_Customers and tbl_ContactCustomers. Each Get reads the database (through
+    ''' TorriTixDataContext) into a new table of its kind; UpdateCustomerContactLog2 writes a changed
+    ''' or deleted contact log row back.
     ''' </summary>
     Partial Public Class CustomerDataSet
         Inherits DataSet
@@ -22,29 +23,28 @@ Namespace Torritix.Journal.Bll
 
         Public Function GetCustomerContactLogByTimeReservationId(ByVal pTimeReservationId As Integer) As tbl_CustomerContactLogDataTable
             Using ctx As New TorriTixDataContext
-                Fill(Tables("tbl_CustomerContactLog"), ctx.tbl_CustomerContactLogs.Where(Function(l) l.col_TimeReservationID = pTimeReservationId).ToList())
+                Return DirectCast(Fill("tbl_CustomerContactLog", ctx.tbl_CustomerContactLogs.Where(Function(l) l.col_TimeReservationID = pTimeReservationId).ToList()), tbl_CustomerContactLogDataTable)
             End Using
-            Return DirectCast(Tables("tbl_CustomerContactLog"), tbl_CustomerContactLogDataTable)
         End Function
 
         ''' <summary>The contact log row of a sent message, or Nothing.</summary>
         Public Function GetCustomerContactLogByMessageGuid(ByVal pMessageGuid As Guid) As tbl_CustomerContactLogRow
             Dim guidText = pMessageGuid.ToString()
             Using ctx As New TorriTixDataContext
-                Return DirectCast(Fill(Tables("tbl_CustomerContactLog"), ctx.tbl_CustomerContactLogs.Where(Function(l) l.col_MessageGuid = guidText).ToList()), tbl_CustomerContactLogRow)
+                Return DirectCast(FirstRow(Fill("tbl_CustomerContactLog", ctx.tbl_CustomerContactLogs.Where(Function(l) l.col_MessageGuid = guidText).ToList())), tbl_CustomerContactLogRow)
             End Using
         End Function
 
         Public Function GetCustomerById(ByVal pCustomerId As Integer) As tbl_CustomerRow
             Using ctx As New TorriTixDataContext
-                Return DirectCast(Fill(Tables("tbl_Customer"), ctx.tbl_Customers.Where(Function(c) c.col_ID = pCustomerId).ToList()), tbl_CustomerRow)
+                Return DirectCast(FirstRow(Fill("tbl_Customer", ctx.tbl_Customers.Where(Function(c) c.col_ID = pCustomerId).ToList())), tbl_CustomerRow)
             End Using
         End Function
 
         ''' <summary>The first contact of the customer holding the value, or Nothing.</summary>
         Public Function GetContactCustomerByValueOnlyOne(ByVal pContactValue As String, ByVal pCustomerId As Integer) As tbl_ContactCustomerRow
             Using ctx As New TorriTixDataContext
-                Return DirectCast(Fill(Tables("tbl_ContactCustomer"), ctx.tbl_ContactCustomers.Where(Function(c) c.col_CustomerID = pCustomerId AndAlso c.col_ContactValue = pContactValue).Take(1).ToList()), tbl_ContactCustomerRow)
+                Return DirectCast(FirstRow(Fill("tbl_ContactCustomer", ctx.tbl_ContactCustomers.Where(Function(c) c.col_CustomerID = pCustomerId AndAlso c.col_ContactValue = pContactValue).Take(1).ToList())), tbl_ContactCustomerRow)
             End Using
         End Function
 
@@ -81,17 +81,21 @@ Namespace Torritix.Journal.Bll
             pRow.AcceptChanges()
         End Sub
 
-        ''' <summary>Replaces the table's rows with the entities' values (columns match properties by name); returns the first row.</summary>
-        Private Shared Function Fill(Of T)(ByVal pTable As DataTable, ByVal pEntities As List(Of T)) As DataRow
-            pTable.Clear()
+        ''' <summary>A new table of the named table's kind holding the entities' values (columns match properties by name).</summary>
+        Private Function Fill(Of T)(ByVal pTableName As String, ByVal pEntities As List(Of T)) As DataTable
+            Dim table = Tables(pTableName).Clone()
             For Each entity In pEntities
-                Dim row = pTable.NewRow()
-                For Each column As DataColumn In pTable.Columns
+                Dim row = table.NewRow()
+                For Each column As DataColumn In table.Columns
                     row(column) = If(GetType(T).GetProperty(column.ColumnName).GetValue(entity), DBNull.Value)
                 Next
-                pTable.Rows.Add(row)
+                table.Rows.Add(row)
             Next
-            pTable.AcceptChanges()
+            table.AcceptChanges()
+            Return table
+        End Function
+
+        Private Shared Function FirstRow(ByVal pTable As DataTable) As DataRow
             Return If(pTable.Rows.Count > 0, pTable.Rows(0), Nothing)
         End Function
 
