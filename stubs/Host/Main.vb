@@ -144,16 +144,12 @@ Namespace Torritix.Host
             m_WaitWindow = Nothing
         End Sub
 
-        ''' <summary>A plain alert; when it names a form, its Open button opens that form at the record.</summary>
+        ''' <summary>A plain alert; when it names a screen, its Open button says which screen and record it would open.</summary>
         Public Sub ShowAlert(ByVal pText As String, ByVal pAlertType As iMDIParent.AlertTypeEnums, ByVal pFormType As Type, ByVal pRecordId As Integer, ByVal pArgument As String) Implements IFormControl.ShowAlert
             m_Status.Text = pAlertType.ToString() & ": " & pText
             Dim window As New RequestWindow(pAlertType.ToString(), pText, Line("Form", If(pFormType Is Nothing, Nothing, pFormType.Name)), Line("Record", pRecordId), Line("Argument", pArgument))
-            If pFormType IsNot Nothing AndAlso GetType(Form).IsAssignableFrom(pFormType) Then
-                window.AddButton("Open", Sub()
-                                             Dim form = DirectCast(Activator.CreateInstance(pFormType), Form)
-                                             If TypeOf form Is IPVForm Then DirectCast(form, IPVForm).GotoRec(pRecordId)
-                                             form.Show(Me)
-                                         End Sub)
+            If pFormType IsNot Nothing Then
+                window.AddButton("Open", Sub() Call New RecordWindow(pFormType.Name, pRecordId, pArgument).Show(Me))
             End If
             window.Show(Me)
         End Sub

@@ -1,5 +1,5 @@
 ' Stand-in for the record forms of the practice program's other modules (customer card, animal card,
-' overdue bills): a plain BaseForm that says which record it was opened on; GetID gives that id, or 0.
+' the screen an alert names): a plain BaseForm that says which record it was opened on; GetID gives that id, or 0.
 Imports Torritix.Journal
 
 Namespace Torritix.Host
@@ -44,19 +44,6 @@ Namespace Torritix.Host
             Close()
         End Sub
 
-    End Class
-
-End Namespace
-
-Namespace Torritix.Economics
-
-    ''' <summary>Stand-in for the economics module's list of a customer's overdue bills.</summary>
-    Public Class AccountsReceivablesOverdue
-        Inherits Global.Torritix.Host.RecordWindow
-
-        Public Sub New()
-            MyBase.New("Overdue bills of customer", 0)
-        End Sub
     End Class
 
 End Namespace
