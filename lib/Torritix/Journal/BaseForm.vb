@@ -155,10 +155,7 @@ Namespace Torritix.Journal
 
         ''' <summary>True when the value names a record: not empty and, when numeric, above 0.</summary>
         Public Shared Function IsEditValueValid(pValue As Object) As Boolean
-            If pValue Is Nothing OrElse IsDBNull(pValue) Then Return False
-            If TypeOf pValue Is String Then Return CStr(pValue).Trim.Length > 0
-            If IsNumeric(pValue) Then Return CDec(pValue) > 0
-            Return True
+            Return Torritix.Common.StdLib.IsEditValueValid(pValue)
         End Function
 
         ''' <summary>The screen and record that a task made from this form points at; Nothing when the form has none.</summary>
