@@ -278,7 +278,7 @@ Namespace DevExpress.XtraScheduler.UI
 
     ' Edits the recurrence rule of a pattern: daily, weekly with week days, monthly, yearly; periodicity; end by count, date or none.
     Public Class AppointmentRecurrenceForm
-        Inherits Form
+        Inherits DevExpress.XtraEditors.XtraForm
         Private ReadOnly m_Pattern As Appointment
         Private ReadOnly m_Type As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
         Private ReadOnly m_Every As New NumericUpDown With {.Minimum = 1, .Maximum = 999}
@@ -380,7 +380,7 @@ Namespace DevExpress.XtraScheduler.UI
 
     ' The form shown when no handler of EditAppointmentFormShowing shows its own.
     Public Class AppointmentForm
-        Inherits Form
+        Inherits DevExpress.XtraEditors.XtraForm
         Private ReadOnly m_Controller As AppointmentFormController
         Private ReadOnly m_Subject As New TextBox With {.Width = 300}
         Private ReadOnly m_Location As New TextBox With {.Width = 300}
@@ -448,7 +448,7 @@ End Namespace
 Namespace DevExpress.XtraScheduler.Forms
     ' The reminders window: lists the alerts; Dismiss, Snooze and Open.
     Public Class RemindersForm
-        Inherits Form
+        Inherits DevExpress.XtraEditors.XtraForm
         Private ReadOnly m_Control As SchedulerControl
         Private ReadOnly m_List As New ListBox With {.Dock = DockStyle.Fill, .IntegralHeight = False}
         Private ReadOnly m_Alerts As New List(Of ReminderAlertNotification)

@@ -28,8 +28,8 @@ Namespace DevExpress.XtraScheduler
         Private m_Layout As LayoutInfo
         Private m_FirstResource As Integer
         Private ReadOnly m_Services As New Dictionary(Of Type, Object)
-        Private ReadOnly m_VScroll As New VScrollBar With {.Dock = DockStyle.Right, .Visible = False}
-        Private ReadOnly m_HScroll As New HScrollBar With {.Dock = DockStyle.Bottom, .Visible = False}
+        Private ReadOnly m_VScroll As New DevExpress.XtraEditors.VScrollBar With {.Dock = DockStyle.Right, .Visible = False}
+        Private ReadOnly m_HScroll As New DevExpress.XtraEditors.HScrollBar With {.Dock = DockStyle.Bottom, .Visible = False}
 
         Public Sub New()
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw Or ControlStyles.Selectable, True)
@@ -66,6 +66,7 @@ Namespace DevExpress.XtraScheduler
                     AddHandler m_Storage.DataChanged, AddressOf StorageChanged
                     AddHandler m_Storage.ReminderAlert, AddressOf StorageReminderAlert
                 End If
+                RaiseEvent ResourcesChanged(Me, EventArgs.Empty)
                 LayoutChanged()
             End Set
         End Property
@@ -181,6 +182,7 @@ Namespace DevExpress.XtraScheduler
         Public ReadOnly Property PrintStyles As New Printing.SchedulerPrintStyleCollection
         Public Property ToolTipController As DevExpress.Utils.ToolTipController
         Public Property MenuManager As Object
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel()
         Public ReadOnly Property Services As SchedulerServices
         Public ReadOnly Property SupportsRecurrence As Boolean
             Get
@@ -225,6 +227,8 @@ Namespace DevExpress.XtraScheduler
         Public Event InplaceEditorShowing As InplaceEditorEventHandler
         Public Event InitAppointmentDisplayText As AppointmentDisplayTextEventHandler
         Public Event AppointmentViewInfoCustomizing As AppointmentViewInfoCustomizingEventHandler
+        Friend Event ResourcesChanged As EventHandler
+        Friend ReadOnly ResourceFilters As New List(Of UI.ResourcesCheckedListBoxControl)
 #End Region
 
 #Region "Update, services, init"
@@ -268,6 +272,7 @@ Namespace DevExpress.XtraScheduler
                 Dim a = SelectedAppointments(i)
                 If a.Storage Is Nothing AndAlso Not a.IsOccurrence Then SelectedAppointments.RemoveAt(i)
             Next
+            RaiseEvent ResourcesChanged(Me, EventArgs.Empty)
             LayoutChanged()
         End Sub
         Friend Sub OnVisibleIntervalChanged()
@@ -413,7 +418,7 @@ Namespace DevExpress.XtraScheduler
         End Function
         Private Function ShownResources() As List(Of Resource)
             If m_GroupType = SchedulerGroupType.None Then Return New List(Of Resource) From {ResourceEmpty.Resource}
-            Dim all = VisibleResources()
+            Dim all = VisibleResources().Where(Function(r) ResourceFilters.All(Function(f) f.IsChecked(r))).ToList()
             If all.Count = 0 Then Return New List(Of Resource) From {ResourceEmpty.Resource}
             Dim per = ActiveView.ResourcesPerPage
             If per <= 0 OrElse all.Count <= per Then
