@@ -28,8 +28,8 @@ Namespace DevExpress.XtraScheduler
         Private m_Layout As LayoutInfo
         Private m_FirstResource As Integer
         Private ReadOnly m_Services As New Dictionary(Of Type, Object)
-        Private ReadOnly m_VScroll As New VScrollBar With {.Dock = DockStyle.Right, .Visible = False}
-        Private ReadOnly m_HScroll As New HScrollBar With {.Dock = DockStyle.Bottom, .Visible = False}
+        Private ReadOnly m_VScroll As New DevExpress.XtraEditors.VScrollBar With {.Dock = DockStyle.Right, .Visible = False}
+        Private ReadOnly m_HScroll As New DevExpress.XtraEditors.HScrollBar With {.Dock = DockStyle.Bottom, .Visible = False}
 
         Public Sub New()
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw Or ControlStyles.Selectable, True)
@@ -66,6 +66,7 @@ Namespace DevExpress.XtraScheduler
                     AddHandler m_Storage.DataChanged, AddressOf StorageChanged
                     AddHandler m_Storage.ReminderAlert, AddressOf StorageReminderAlert
                 End If
+                RaiseEvent ResourcesChanged(Me, EventArgs.Empty)
                 LayoutChanged()
             End Set
         End Property
@@ -181,6 +182,7 @@ Namespace DevExpress.XtraScheduler
         Public ReadOnly Property PrintStyles As New Printing.SchedulerPrintStyleCollection
         Public Property ToolTipController As DevExpress.Utils.ToolTipController
         Public Property MenuManager As Object
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel()
         Public ReadOnly Property Services As SchedulerServices
         Public ReadOnly Property SupportsRecurrence As Boolean
             Get
@@ -225,6 +227,8 @@ Namespace DevExpress.XtraScheduler
         Public Event InplaceEditorShowing As InplaceEditorEventHandler
         Public Event InitAppointmentDisplayText As AppointmentDisplayTextEventHandler
         Public Event AppointmentViewInfoCustomizing As AppointmentViewInfoCustomizingEventHandler
+        Friend Event ResourcesChanged As EventHandler
+        Friend ReadOnly ResourceFilters As New List(Of UI.ResourcesCheckedListBoxControl)
 #End Region
 
 #Region "Update, services, init"
@@ -268,6 +272,7 @@ Namespace DevExpress.XtraScheduler
                 Dim a = SelectedAppointments(i)
                 If a.Storage Is Nothing AndAlso Not a.IsOccurrence Then SelectedAppointments.RemoveAt(i)
             Next
+            RaiseEvent ResourcesChanged(Me, EventArgs.Empty)
             LayoutChanged()
         End Sub
         Friend Sub OnVisibleIntervalChanged()
@@ -413,7 +418,7 @@ Namespace DevExpress.XtraScheduler
         End Function
         Private Function ShownResources() As List(Of Resource)
             If m_GroupType = SchedulerGroupType.None Then Return New List(Of Resource) From {ResourceEmpty.Resource}
-            Dim all = VisibleResources()
+            Dim all = VisibleResources().Where(Function(r) ResourceFilters.All(Function(f) f.IsChecked(r))).ToList()
             If all.Count = 0 Then Return New List(Of Resource) From {ResourceEmpty.Resource}
             Dim per = ActiveView.ResourcesPerPage
             If per <= 0 OrElse all.Count <= per Then
@@ -646,20 +651,23 @@ Namespace DevExpress.XtraScheduler
                 Next
                 Dim span As New TimeInterval(days(0), days(days.Count - 1).AddDays(1))
                 Dim apts = AppointmentsFor(all, span, r)
-                Dim lanes As New List(Of Date)
+                Dim lanes As New List(Of Integer)
                 For Each a In apts
-                    Dim lane = lanes.FindIndex(Function(e) e <= a.Start)
+                    Dim s0 = If(a.Start < span.Start, span.Start, a.Start)
+                    Dim e0 = If(a.End > span.End, span.End, a.End)
+                    Dim x1 = left + CInt(Math.Floor((s0 - span.Start).TotalDays)) * colW + 1
+                    Dim x2 = left + CInt(Math.Ceiling((e0 - span.Start).TotalDays)) * colW - 1
+                    If x2 <= x1 Then x2 = x1 + colW - 2
+                    Dim lane = lanes.FindIndex(Function(e) e <= x1)
                     If lane < 0 Then
-                        lanes.Add(a.End)
+                        lanes.Add(x2)
                         lane = lanes.Count - 1
                     Else
-                        lanes(lane) = a.End
+                        lanes(lane) = x2
                     End If
-                    Dim x1 = left + CInt((If(a.Start < span.Start, span.Start, a.Start) - span.Start).TotalDays * colW)
-                    Dim x2 = left + CInt((If(a.End > span.End, span.End, a.End) - span.Start).TotalDays * colW)
                     Dim h = 16
                     If 2 + (lane + 1) * h > rowH Then Continue For
-                    AddAppointmentBox(L, a, r, New Rectangle(x1, y + 2 + lane * h, Math.Max(6, x2 - x1), h - 1))
+                    AddAppointmentBox(L, a, r, New Rectangle(x1, y + 2 + lane * h, x2 - x1, h - 1))
                 Next
             Next
         End Sub
@@ -731,23 +739,23 @@ Namespace DevExpress.XtraScheduler
             If m_UpdateLevel > 0 Then Return
             Dim g = e.Graphics
             Dim L = GetLayout()
-            Using gridPen As New Pen(Color.FromArgb(218, 218, 218)), font As New Font(Font.FontFamily, 8.25F), bold As New Font(Font.FontFamily, 8.25F, FontStyle.Bold)
+            Using gridPen As New Pen(Color.FromArgb(218, 218, 218)), fnt As New Font(Me.Font.FontFamily, 8.25F), boldFnt As New Font(Me.Font.FontFamily, 8.25F, FontStyle.Bold)
                 For Each kv In L.RulerRows
                     g.FillRectangle(SystemBrushes.Control, kv.Key)
                     g.DrawLine(gridPen, kv.Key.Left, kv.Key.Top, kv.Key.Right, kv.Key.Top)
                     Dim t = Date.Today + kv.Value
-                    g.DrawString(t.ToString("HH:mm"), font, Brushes.Black, kv.Key.Left + 4, kv.Key.Top + 3)
+                    g.DrawString(t.ToString("HH:mm"), fnt, Brushes.Black, kv.Key.Left + 4, kv.Key.Top + 3)
                 Next
                 For Each c In L.Cells
                     Dim cell = c
                     cell.Selected = cell.Resource Is m_SelectedResource AndAlso Not cell.AllDay AndAlso m_SelectedInterval.Contains(cell.Interval) AndAlso SelectedAppointments.Count = 0
-                    Dim ev As New CustomDrawObjectEventArgs(cell, cell.Bounds, g, Sub() DrawCell(g, cell, gridPen, font))
+                    Dim ev As New CustomDrawObjectEventArgs(cell, cell.Bounds, g, Sub() DrawCell(g, cell, gridPen, fnt))
                     RaiseEvent CustomDrawTimeCell(Me, ev)
                     If Not ev.Handled AndAlso Not ev.DefaultDrawn Then ev.DrawDefault()
                 Next
                 For Each h In L.Headers
                     Dim hdr = h
-                    Dim ev As New CustomDrawObjectEventArgs(hdr, hdr.Bounds, g, Sub() DrawHeader(g, hdr, gridPen, bold))
+                    Dim ev As New CustomDrawObjectEventArgs(hdr, hdr.Bounds, g, Sub() DrawHeader(g, hdr, gridPen, boldFnt))
                     If TypeOf hdr Is DayHeader Then
                         RaiseEvent CustomDrawDayHeader(Me, ev)
                     Else
@@ -757,7 +765,7 @@ Namespace DevExpress.XtraScheduler
                 Next
                 For Each a In L.Appointments
                     Dim vi = a
-                    Dim ev As New CustomDrawObjectEventArgs(vi, vi.Bounds, g, Sub() DrawAppointment(g, vi, font))
+                    Dim ev As New CustomDrawObjectEventArgs(vi, vi.Bounds, g, Sub() DrawAppointment(g, vi, fnt))
                     RaiseEvent CustomDrawAppointment(Me, ev)
                     If Not ev.Handled AndAlso Not ev.DefaultDrawn Then ev.DrawDefault()
                 Next
