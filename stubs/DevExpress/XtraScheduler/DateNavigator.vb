@@ -60,6 +60,8 @@ Namespace DevExpress.XtraScheduler
         Public Property HotDate As Date?
         Public Property AllowAnimatedContentChange As Boolean
         Public Property ShowTodayButton As Boolean = True
+        Public Property HighlightHolidays As Boolean = True
+        Public Property CellStyleProvider As ICalendarCellStyleProvider
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel()
         Public Property BoldAppointmentDates As Boolean = True
 
@@ -205,9 +207,17 @@ Namespace DevExpress.XtraScheduler
                         Dim ce As New CustomDrawDayNumberCellEventArgs(g, b, d, selected)
                         RaiseEvent CustomDrawDayNumberCell(Me, ce)
                         If ce.Handled Then Continue For
-                        If selected Then g.FillRectangle(Brushes.LightSteelBlue, b)
+                        Dim style As New CalendarCellStyle(d, If(selected, DevExpress.Utils.Drawing.ObjectState.Selected, DevExpress.Utils.Drawing.ObjectState.Normal))
+                        If CellStyleProvider IsNot Nothing Then CellStyleProvider.UpdateAppearance(style)
+                        Dim back = If(style.Appearance.Options.UseBackColor AndAlso Not style.Appearance.BackColor.IsEmpty, style.Appearance.BackColor, If(selected, Color.LightSteelBlue, Color.Empty))
+                        If Not back.IsEmpty Then
+                            Using bb As New SolidBrush(back)
+                                g.FillRectangle(bb, b)
+                            End Using
+                        End If
                         If d = Date.Today Then g.DrawRectangle(Pens.Red, b.Left, b.Top, b.Width - 1, b.Height - 1)
-                        Dim fore = If(ce.Style.Options.UseForeColor AndAlso Not ce.Style.ForeColor.IsEmpty, ce.Style.ForeColor, If(d.DayOfWeek = DayOfWeek.Sunday OrElse d.DayOfWeek = DayOfWeek.Saturday, Color.DarkRed, Color.Black))
+                        Dim holiday = HighlightHolidays AndAlso m_Scheduler IsNot Nothing AndAlso m_Scheduler.WorkDays.IsHoliday(d)
+                        Dim fore = If(ce.Style.Options.UseForeColor AndAlso Not ce.Style.ForeColor.IsEmpty, ce.Style.ForeColor, If(style.Appearance.Options.UseForeColor AndAlso Not style.Appearance.ForeColor.IsEmpty, style.Appearance.ForeColor, If(holiday OrElse d.DayOfWeek = DayOfWeek.Sunday OrElse d.DayOfWeek = DayOfWeek.Saturday, Color.DarkRed, Color.Black)))
                         Using fb As New SolidBrush(fore)
                             g.DrawString(d.Day.ToString(), If(busy.Contains(d), bold, normal), fb, b, sf)
                         End Using

@@ -368,10 +368,13 @@ Namespace DevExpress.XtraScheduler
         Public Sub EndUpdate()
             If Changed IsNot Nothing Then Changed()
         End Sub
-        Public Overloads Sub Add(holiday As Holiday)
+        Public Overloads Sub Add(holiday As DevExpress.Schedule.Holiday)
             Holidays.Add(holiday)
         End Sub
-        Public ReadOnly Property Holidays As New List(Of Holiday)
+        Public ReadOnly Property Holidays As New List(Of DevExpress.Schedule.Holiday)
+        Public Function IsHoliday(d As Date) As Boolean
+            Return Holidays.Any(Function(h) h.Date.Date = d.Date)
+        End Function
         Public Function IsWorkDay(d As Date) As Boolean
             If Holidays.Any(Function(h) h.Date.Date = d.Date) Then Return False
             Dim wd = RecurrenceInfo.DayToWeekDays(d.DayOfWeek)
@@ -388,15 +391,6 @@ Namespace DevExpress.XtraScheduler
             MyBase.ClearItems()
             Holidays.Clear()
         End Sub
-    End Class
-
-    Public Class Holiday
-        Public Sub New([date] As Date, displayName As String)
-            Me.Date = [date]
-            Me.DisplayName = displayName
-        End Sub
-        Public Property [Date] As Date
-        Public Property DisplayName As String
     End Class
 
     Public Class NavigationButtonOptions
@@ -468,4 +462,15 @@ Namespace DevExpress.XtraScheduler
         End Sub
     End Class
 
+End Namespace
+
+Namespace DevExpress.Schedule
+    Public Class Holiday
+        Public Sub New([date] As Date, displayName As String)
+            Me.Date = [date]
+            Me.DisplayName = displayName
+        End Sub
+        Public Property [Date] As Date
+        Public Property DisplayName As String
+    End Class
 End Namespace
