@@ -230,6 +230,43 @@ Namespace DevExpress.XtraScheduler.UI
         End Sub
     End Class
 
+    ' Editor items (on a button until the bars stand-in has an edit item): the reminder item offers the durations of its editor.
+    Public Class ChangeAppointmentReminderItem
+        Inherits SchedulerCommandBarButtonItem
+        Public Property Edit As DevExpress.XtraEditors.Repository.RepositoryItem
+        Protected Overrides Sub Execute(c As SchedulerControl)
+            If c.SelectedAppointments.Count = 0 Then Return
+            Dim durations = TryCast(Edit, RepositoryItemDuration)
+            Dim menu As New ContextMenuStrip()
+            For Each item In If(durations, New RepositoryItemDuration()).Items.OfType(Of DurationItem)()
+                Dim d = item.Duration
+                menu.Items.Add(item.Text, Nothing, Sub()
+                                                       For Each a In c.SelectedAppointments.ToList()
+                                                           Dim t = If(a.IsOccurrence AndAlso a.RecurrencePattern IsNot Nothing, a.RecurrencePattern, a)
+                                                           t.BeginUpdate()
+                                                           t.HasReminder = True
+                                                           t.Reminder.TimeBeforeStart = d
+                                                           t.Touch()
+                                                           t.EndUpdate()
+                                                       Next
+                                                   End Sub)
+            Next
+            menu.Items.Add("None", Nothing, Sub()
+                                                For Each a In c.SelectedAppointments.ToList()
+                                                    a.HasReminder = False
+                                                Next
+                                            End Sub)
+            AddHandler menu.Closed, Sub() menu.BeginInvoke(New MethodInvoker(AddressOf menu.Dispose))
+            menu.Show(Control.MousePosition)
+        End Sub
+    End Class
+    Public Class ChangeScaleWidthItem
+        Inherits SchedulerCommandBarButtonItem
+        Public Property Edit As DevExpress.XtraEditors.Repository.RepositoryItem
+        Protected Overrides Sub Execute(c As SchedulerControl)
+        End Sub
+    End Class
+
     Public Class SwitchViewItemBase
         Inherits SchedulerCommandBarCheckItem
         Private ReadOnly m_Type As SchedulerViewType
