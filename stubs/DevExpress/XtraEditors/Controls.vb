@@ -531,3 +531,11 @@ Namespace DevExpress.XtraEditors.Calendar
 
     Public Delegate Sub CustomDrawDayNumberCellEventHandler(sender As Object, e As CustomDrawDayNumberCellEventArgs)
 End Namespace
+
+Namespace DevExpress.XtraEditors
+    Public Enum PopupFilterMode
+        [Default]
+        StartsWith
+        Contains
+    End Enum
+End Namespace
