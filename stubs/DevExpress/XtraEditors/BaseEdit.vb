@@ -362,7 +362,7 @@ Namespace DevExpress.XtraEditors
     Public Class ButtonEdit
         Inherits TextEdit
 
-        Private ReadOnly _buttons As New List(Of Button)
+        Private _buttons As List(Of Button)
 
         Public Event ButtonClick As ButtonPressedEventHandler
         Public Event ButtonPressed As ButtonPressedEventHandler
@@ -385,6 +385,7 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Private Sub RebuildButtons()
+            If _buttons Is Nothing Then _buttons = New List(Of Button)
             For Each b In _buttons
                 Controls.Remove(b)
                 b.Dispose()

@@ -124,7 +124,20 @@ Namespace DevExpress.XtraLayout
         Public Property CustomizationFormText As String = ""
         Public Property MinSize As Size
         Public Property MaxSize As Size
-        Public Property Padding As New Utils.Padding(2)
+        Private _padding As New Utils.Padding(2)
+        Friend PaddingSet As Boolean
+
+        Public Property Padding As Utils.Padding
+            Get
+                Return _padding
+            End Get
+            Set(value As Utils.Padding)
+                _padding = value
+                PaddingSet = True
+                Changed()
+            End Set
+        End Property
+
         Public Property Spacing As New Utils.Padding(0)
         Public Property SizeConstraintsType As SizeConstraintsType
         Public Property TextSize As Size
@@ -592,7 +605,9 @@ Namespace DevExpress.XtraLayout
                     w = Math.Max(w, i.Location.X + i.Size.Width)
                     h = Math.Max(h, i.Location.Y + i.Size.Height)
                 Next
-                If Size.Width <= 0 OrElse Size.Height <= 0 OrElse Items.Count = 0 Then
+                If PaddingSet AndAlso Not ShowsFrame() Then
+                    _insets = New System.Windows.Forms.Padding(Padding.Left, Padding.Top, Padding.Right, Padding.Bottom)
+                ElseIf Size.Width <= 0 OrElse Size.Height <= 0 OrElse Items.Count = 0 Then
                     _insets = If(ShowsFrame(), New System.Windows.Forms.Padding(5, 24, 5, 5), New System.Windows.Forms.Padding(Padding.Left, Padding.Top, Padding.Right, Padding.Bottom))
                 Else
                     Dim side = Math.Max(0, (Size.Width - w) \ 2)
