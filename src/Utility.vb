@@ -314,6 +314,50 @@ Public Class Utility
         Return l_Animals
     End Function
 
+    ''' <summary>
+    ''' Reads the integer attribute pAttribute of every pElement element at any depth, as
+    ''' AnimalXMLDeserializeToList does for Animal/AnimalID.
+    ''' </summary>
+    Public Shared Function XMLDeserializeToList(pCustomField As String, pElement As String, pAttribute As String) As List(Of Integer)
+        Dim l_Ids As New List(Of Integer)
+        If String.IsNullOrEmpty(pCustomField) Then Return l_Ids
+        Dim l_XMLDocument As New XmlDocument
+        l_XMLDocument.LoadXml(pCustomField)
+        For Each l_Node As XmlNode In l_XMLDocument.GetElementsByTagName(pElement)
+            If l_Node.Attributes(pAttribute) IsNot Nothing Then l_Ids.Add(CInt(l_Node.Attributes(pAttribute).Value))
+        Next
+        Return l_Ids
+    End Function
+
+    ''' <summary>
+    ''' Prints the customer's confirmation of the appointment: who, when, where and for which
+    ''' animals, in a print preview owned by pOwner.
+    ''' </summary>
+    Public Shared Sub PrintConfirmation(pAppointment As Appointment, pOwner As IWin32Window)
+        If pAppointment Is Nothing Then Return
+        Dim lines As New List(Of String) From {pAppointment.Subject, pAppointment.Start.ToString("f") & " - " & pAppointment.End.ToShortTimeString()}
+        If Not String.IsNullOrEmpty(pAppointment.Location) Then lines.Add(pAppointment.Location)
+        Using ctx As New TorriTixDataContext()
+            Dim customerId As Object = pAppointment.CustomFields("CustomerID")
+            If customerId IsNot Nothing AndAlso Not IsDBNull(customerId) Then
+                Dim customer = ctx.tbl_Customers.FirstOrDefault(Function(c) c.col_ID = CInt(customerId))
+                If customer IsNot Nothing Then lines.Insert(0, customer.col_Customer)
+            End If
+            Dim animalIds As List(Of Integer) = AnimalXMLDeserializeToList(If(pAppointment.CustomFields("AnimalID"), "").ToString())
+            lines.AddRange(From a In ctx.tbl_Animals Where animalIds.Contains(a.col_ID) Select a.col_Name)
+        End Using
+        If Not String.IsNullOrEmpty(pAppointment.Description) Then lines.Add(pAppointment.Description)
+        Using document As New Printing.PrintDocument(), preview As New PrintPreviewDialog()
+            AddHandler document.PrintPage, Sub(sender, e)
+                                               Using font As New Font("Arial", 12)
+                                                   e.Graphics.DrawString(String.Join(Environment.NewLine, lines), font, Brushes.Black, e.MarginBounds)
+                                               End Using
+                                           End Sub
+            preview.Document = document
+            preview.ShowDialog(pOwner)
+        End Using
+    End Sub
+
     ' Create visits from appointment
     Public Shared Function AnimalXMLDeserializeToAppointmentVisit(ByVal pCustomField As String, pAppointmentID As Integer) As List(Of tbl_AppointmentVisit)
         ' Builds one visit per Animal element. The visits are new objects and are not inserted
