@@ -118,6 +118,7 @@ Namespace DevExpress.XtraBars
         Public Property Description As String
         Public Property Manager As BarManager
         Public Property RibbonStyle As Ribbon.RibbonItemStyles = Ribbon.RibbonItemStyles.All
+        Public Property CausesValidation As Boolean
 
         Public Property Caption As String
             Get
@@ -682,5 +683,98 @@ Namespace DevExpress.XtraBars
             Next
         End Sub
     End Class
+
+End Namespace
+
+Namespace DevExpress.XtraBars
+
+    ''' <summary>An editor on a bar: each link shows an editor made from Edit; EditValue is shared by them.</summary>
+    Public Class BarEditItem
+        Inherits BarItem
+
+        Private m_EditValue As Object
+        Private m_Edit As DevExpress.XtraEditors.Repository.RepositoryItem
+        Private m_Syncing As Boolean
+
+        Public Event EditValueChanged As EventHandler
+        Public Event ShowingEditor As ItemCancelEventHandler
+        Public Event ShownEditor As ItemClickEventHandler
+        Public Event HiddenEditor As ItemClickEventHandler
+
+        Public Property EditWidth As Integer = 100
+        Public Property Width As Integer
+        Public Property EditHeight As Integer = -1
+
+        Public Property Edit As DevExpress.XtraEditors.Repository.RepositoryItem
+            Get
+                Return m_Edit
+            End Get
+            Set(ByVal value As DevExpress.XtraEditors.Repository.RepositoryItem)
+                m_Edit = value
+                For Each link In Links.ToArray()
+                    If link.Owner IsNot Nothing Then
+                        For Each v In link.Views.ToArray()
+                            v.Dispose()
+                        Next
+                    End If
+                Next
+            End Set
+        End Property
+
+        Public Property EditValue As Object
+            Get
+                Return m_EditValue
+            End Get
+            Set(ByVal value As Object)
+                If Object.Equals(m_EditValue, value) Then Return
+                m_EditValue = value
+                UpdateViews()
+                RaiseEvent EditValueChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
+
+        Friend Overrides Function CreateView(ByVal link As BarItemLink, ByVal inMenu As Boolean) As ToolStripItem
+            If m_Edit Is Nothing Then Return MyBase.CreateView(link, inMenu)
+            Dim editor As DevExpress.XtraEditors.BaseEdit = m_Edit.CreateEditor()
+            editor.Width = If(Width > 0, Width, EditWidth)
+            editor.EditValue = m_EditValue
+            AddHandler editor.EditValueChanged, Sub()
+                                                    If m_Syncing Then Return
+                                                    EditValue = editor.EditValue
+                                                End Sub
+            Return New ToolStripControlHost(editor) With {.AutoSize = False, .Width = editor.Width}
+        End Function
+
+        Friend Overrides Sub ApplyView(ByVal link As BarItemLink, ByVal view As ToolStripItem)
+            Dim host As ToolStripControlHost = TryCast(view, ToolStripControlHost)
+            If host Is Nothing Then
+                MyBase.ApplyView(link, view)
+                Return
+            End If
+            host.ToolTipText = Caption
+            host.Enabled = Enabled
+            host.Visible = IsShown AndAlso link.Visible
+            Dim editor As DevExpress.XtraEditors.BaseEdit = TryCast(host.Control, DevExpress.XtraEditors.BaseEdit)
+            If editor IsNot Nothing AndAlso Not Object.Equals(editor.EditValue, m_EditValue) Then
+                m_Syncing = True
+                Try
+                    editor.EditValue = m_EditValue
+                Finally
+                    m_Syncing = False
+                End Try
+            End If
+        End Sub
+    End Class
+
+    Public Class ItemCancelEventArgs
+        Inherits System.ComponentModel.CancelEventArgs
+        Public Sub New(ByVal item As BarItem, ByVal link As BarItemLink)
+            Me.Item = item
+            Me.Link = link
+        End Sub
+        Public ReadOnly Property Item As BarItem
+        Public ReadOnly Property Link As BarItemLink
+    End Class
+    Public Delegate Sub ItemCancelEventHandler(ByVal sender As Object, ByVal e As ItemCancelEventArgs)
 
 End Namespace

@@ -337,6 +337,7 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
+        Public ReadOnly Property RepositoryItems As New List(Of DevExpress.XtraEditors.Repository.RepositoryItem)
         Public Property Form As Control
         Public Property DockManager As Docking.DockManager
         Public Property MainMenu As Bar

@@ -260,6 +260,12 @@ Namespace DevExpress.XtraBars.Ribbon
             End Get
         End Property
 
+        Public ReadOnly Property RepositoryItems As List(Of DevExpress.XtraEditors.Repository.RepositoryItem)
+            Get
+                Return m_Manager.RepositoryItems
+            End Get
+        End Property
+
         Public ReadOnly Property Categories As BarManagerCategoryCollection
             Get
                 Return m_Manager.Categories
