@@ -24,7 +24,7 @@ Imports Torritix.Utility
 
 Partial Public Class Appointments
     Inherits Torritix.Journal.BaseForm
-    Implements Torritix.Common.Bll.IPVForm
+    Implements Torritix.Common.Bll.IPVForm, CommonBll.IPVRProvider
 #Region "Prifvate variables in scheduler"
 
 #End Region

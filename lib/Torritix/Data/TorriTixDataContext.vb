@@ -36,12 +36,20 @@ Namespace Torritix.Data
             m_OwnConnection = pConnection
         End Sub
 
-        Private Shared Function CreateConnection() As DbConnection
+        ' Looked up once: Mono's DbProviderFactories fails now and then when several threads ask at once.
+        Private Shared ReadOnly s_Factory As New Lazy(Of DbProviderFactory)(Function() DbProviderFactories.GetFactory(ConnectionSetting().ProviderName))
+
+        Private Shared Function ConnectionSetting() As ConnectionStringSettings
             Dim setting = ConfigurationManager.ConnectionStrings(ConnectionStringName)
             If setting Is Nothing Then
                 Throw New ConfigurationErrorsException("The configuration file has no connection string named """ & ConnectionStringName & """.")
             End If
-            Dim connection = DbProviderFactories.GetFactory(setting.ProviderName).CreateConnection()
+            Return setting
+        End Function
+
+        Private Shared Function CreateConnection() As DbConnection
+            Dim setting = ConnectionSetting()
+            Dim connection = s_Factory.Value.CreateConnection()
             connection.ConnectionString = setting.ConnectionString
             Return connection
         End Function
