@@ -42,6 +42,10 @@ Namespace Torritix.Journal
         <System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Property Main As IFormControl
 
+        ''' <summary>The bounds and size the form had in its normal (not maximized, not docked) state; kept for the main window.</summary>
+        Public Property NormalBounds As Rectangle
+        Public Property NormalSize As Size
+
         ''' <summary>True when the main window may show this screen in a window of its own.</summary>
         <System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Property Undockable As Boolean

@@ -73,6 +73,9 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property YellowPageMatchFoundThroughOtherPhoneNo As String = "A customer with another phone number was found."
         Public Shared ReadOnly Property YellowPageNewNumber As String = "New number"
         Public Shared ReadOnly Property YellowPageNotFoundMessage As String = "{0} was not found."
+        Public Shared ReadOnly Property AppointmentFunctions As String = "Functions"
+        Public Shared ReadOnly Property AppointmentRoster As String = "Roster"
+        Public Shared ReadOnly Property AppointmentWorktime As String = "Work time"
     End Class
 
 End Namespace
