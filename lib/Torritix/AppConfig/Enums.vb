@@ -16,4 +16,9 @@ Namespace Torritix.AppConfig.Enums
         Night = 4
     End Enum
 
+    ''' <summary>The kind of a customer's contact (tbl_ContactTypes.col_ContactTypeEnumID); the numbers of Common.ContactTypeEnum.</summary>
+    Public Enum ContactType
+        TelePhoneNumber = 1
+    End Enum
+
 End Namespace

@@ -76,6 +76,7 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property AppointmentFunctions As String = "Functions"
         Public Shared ReadOnly Property AppointmentRoster As String = "Roster"
         Public Shared ReadOnly Property AppointmentWorktime As String = "Work time"
+        Public Shared ReadOnly Property AppointmentSettings As String = "Settings"
     End Class
 
 End Namespace

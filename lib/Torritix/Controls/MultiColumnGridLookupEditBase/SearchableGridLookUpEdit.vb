@@ -21,6 +21,16 @@ Namespace Torritix.Controls.MultiColumnGridLookupEditBase
             End Get
         End Property
 
+        ''' <summary>True: the value can be seen but not changed.</summary>
+        Public Property [ReadOnly] As Boolean
+            Get
+                Return Properties.ReadOnly
+            End Get
+            Set(value As Boolean)
+                Properties.ReadOnly = value
+            End Set
+        End Property
+
         Protected Overrides Sub OnTextTyped()
             MyBase.OnTextTyped()
             m_AutoSearchText = Box.Text
