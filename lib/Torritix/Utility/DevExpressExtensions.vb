@@ -6,6 +6,13 @@ Namespace Torritix.Utility
     ''' <summary>The value of an editor as a plain type.</summary>
     Public Module DevExpressExtensions
 
+        ''' <summary>True when the editor holds a value (not Nothing, not DBNull, not empty text).</summary>
+        <Extension>
+        Public Function HasValue(pEdit As BaseEdit) As Boolean
+            Dim value As Object = pEdit.EditValue
+            Return Not (value Is Nothing OrElse IsDBNull(value) OrElse (TypeOf value Is String AndAlso CStr(value).Length = 0))
+        End Function
+
         ''' <summary>The value as an Integer; pDefault when it is empty or not a number.</summary>
         <Extension>
         Public Function AsInteger(pEdit As BaseEdit, Optional pDefault As Integer = 0) As Integer

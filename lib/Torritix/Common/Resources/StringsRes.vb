@@ -77,6 +77,9 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property AppointmentRoster As String = "Roster"
         Public Shared ReadOnly Property AppointmentWorktime As String = "Work time"
         Public Shared ReadOnly Property AppointmentSettings As String = "Settings"
+        Public Shared ReadOnly Property AppointmentEmployees As String = "Employees"
+        Public Shared ReadOnly Property AppointmentHolidayCalendar As String = "Holiday calendar"
+        Public Shared ReadOnly Property AppointmentPublicHolidays As String = "Public holidays"
     End Class
 
 End Namespace
