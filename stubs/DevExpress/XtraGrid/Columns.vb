@@ -31,8 +31,8 @@ Namespace DevExpress.XtraGrid.Columns
             End Set
         End Property
         Public Property AllowFocus As Boolean = True
-        Public Property AllowSort As DevExpress.Utils.DefaultBoolean
-        Public Property AllowGroup As DevExpress.Utils.DefaultBoolean
+        Public Property AllowSort As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
+        Public Property AllowGroup As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
         Public Property AllowMove As Boolean = True
         Public Property AllowSize As Boolean = True
         Public Property AllowIncrementalSearch As Boolean = True

@@ -105,7 +105,6 @@ Namespace DevExpress.XtraGrid
         Public Sub New()
             Grid = New DataGridView() With {
                 .Dock = DockStyle.Fill,
-                .VirtualMode = True,
                 .AllowUserToAddRows = False,
                 .AllowUserToDeleteRows = False,
                 .AllowUserToResizeRows = False,

@@ -117,8 +117,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Property ShowFooter As Boolean
         Public Property ShowAutoFilterRow As Boolean
         Public Property ShowDetailButtons As Boolean = True
-        Public Property ShowHorizontalLines As DevExpress.Utils.DefaultBoolean
-        Public Property ShowVerticalLines As DevExpress.Utils.DefaultBoolean
+        Public Property ShowHorizontalLines As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
+        Public Property ShowVerticalLines As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
         Public Property ShowButtonMode As ShowButtonModeEnum
         Public Property RowAutoHeight As Boolean
         Public Property ColumnAutoWidth As Boolean = True
@@ -191,8 +191,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 If Owner IsNot Nothing Then Owner.ColumnsChanged()
             End Set
         End Property
-        Public Property AllowAddRows As DevExpress.Utils.DefaultBoolean
-        Public Property AllowDeleteRows As DevExpress.Utils.DefaultBoolean
+        Public Property AllowAddRows As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
+        Public Property AllowDeleteRows As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
         Public Property AutoPopulateColumns As Boolean = True
         Public Property AllowIncrementalSearch As Boolean
         Public Property AutoSelectAllInEditor As Boolean = True
