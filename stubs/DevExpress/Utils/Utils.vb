@@ -160,6 +160,25 @@ Namespace DevExpress.Utils
             RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
 
+        ''' Draws text turned by angle degrees (e.g. -90: bottom to top), centred in bounds.
+        Public Sub DrawVString(cache As DevExpress.Utils.Drawing.GraphicsCache, text As String, font As Font, foreBrush As Brush, bounds As Rectangle, format As StringFormat, angle As Integer)
+            Dim g = cache.Graphics
+            If g Is Nothing OrElse String.IsNullOrEmpty(text) Then Return
+            Dim state = g.Save()
+            Try
+                g.TranslateTransform(bounds.X + bounds.Width / 2.0F, bounds.Y + bounds.Height / 2.0F)
+                g.RotateTransform(angle)
+                Dim w As Single = If(angle Mod 180 = 0, bounds.Width, bounds.Height)
+                Dim h As Single = If(angle Mod 180 = 0, bounds.Height, bounds.Width)
+                Dim f As New StringFormat(format)
+                f.FormatFlags = f.FormatFlags And Not StringFormatFlags.DirectionRightToLeft
+                f.LineAlignment = StringAlignment.Center
+                g.DrawString(text, If(font, Me.Font), foreBrush, New RectangleF(-w / 2, -h / 2, w, h), f)
+            Finally
+                g.Restore(state)
+            End Try
+        End Sub
+
         ''' Puts the colours and font that are set onto a control.
         Friend Sub ApplyTo(c As Control)
             If Options.UseBackColor AndAlso Not _backColor.IsEmpty Then c.BackColor = _backColor

@@ -443,6 +443,14 @@ Namespace DevExpress.XtraScheduler
         Public Function GetSourceObject(storage As SchedulerStorage) As Object Implements IPersistentObject.GetSourceObject
             Return Source
         End Function
+        ' The data-source object of the appointment; an occurrence reads that of its series.
+        Public Function GetRow(storage As SchedulerStorage) As Object
+            If Source Is Nothing AndAlso Pattern IsNot Nothing Then Return Pattern.Source
+            Return Source
+        End Function
+        Public Function GetValue(storage As SchedulerStorage, columnName As String) As Object
+            Return SourceAccess.GetValue(GetRow(storage), columnName)
+        End Function
 
         ' The copy is a free appointment (no storage) with the same values; a pattern keeps its recurrence.
         Public Function Copy() As Appointment
@@ -596,6 +604,19 @@ Namespace DevExpress.XtraScheduler
                 Add(a)
             Next
         End Sub
+        Public Function Find(match As Predicate(Of Appointment)) As Appointment
+            For Each a In Items
+                If match(a) Then Return a
+            Next
+            Return Nothing
+        End Function
+        Public Function FindAll(match As Predicate(Of Appointment)) As AppointmentBaseCollection
+            Dim c As New AppointmentBaseCollection
+            For Each a In Items
+                If match(a) Then c.Add(a)
+            Next
+            Return c
+        End Function
         Protected Overrides Sub InsertItem(index As Integer, item As Appointment)
             MyBase.InsertItem(index, item)
             RaiseEvent CollectionChanged(Me, New DevExpress.Utils.CollectionChangedEventArgs(Of Appointment)(DevExpress.Utils.CollectionChangedAction.Add, item))

@@ -77,12 +77,12 @@ Namespace DevExpress.XtraScheduler
             Me.Bounds = bounds
             Me.Graphics = graphics
             m_DrawDefault = drawDefault
-            'CACHE Cache = New DevExpress.Utils.Drawing.GraphicsCache(graphics)
+            Cache = New DevExpress.Utils.Drawing.GraphicsCache(graphics)
         End Sub
         Public ReadOnly Property ObjectInfo As Object
         Public ReadOnly Property Bounds As Rectangle
         Public ReadOnly Property Graphics As Graphics
-        'CACHE Public ReadOnly Property Cache As DevExpress.Utils.Drawing.GraphicsCache
+        Public ReadOnly Property Cache As DevExpress.Utils.Drawing.GraphicsCache
         Public Property Handled As Boolean
         Friend DefaultDrawn As Boolean
         Public Sub DrawDefault()

@@ -31,7 +31,15 @@ Namespace DevExpress.XtraScheduler
         Public Property ParentId As Object
         Public ReadOnly Property CustomFields As New CustomFieldCollection
 
+        Public Shared ReadOnly Property Empty As Resource
+            Get
+                Return ResourceEmpty.Resource
+            End Get
+        End Property
         Public Function GetSourceObject(storage As SchedulerStorage) As Object Implements IPersistentObject.GetSourceObject
+            Return Source
+        End Function
+        Public Function GetRow(storage As SchedulerStorage) As Object
             Return Source
         End Function
         Public Function GetColor() As Color

@@ -330,7 +330,13 @@ Namespace DevExpress.XtraScheduler
         End Function
     End Module
 
+    ' The base of the appointment and resource storages: the objects built from a data source.
+    Public MustInherit Class PersistentObjectStorage(Of T)
+        Public MustOverride Property DataSource As Object
+    End Class
+
     Public Class AppointmentStorage
+        Inherits PersistentObjectStorage(Of Appointment)
         Private ReadOnly m_Owner As SchedulerStorage
         Private m_DataSource As Object
         Private m_Dirty As Boolean
@@ -355,7 +361,7 @@ Namespace DevExpress.XtraScheduler
                 Return m_Owner
             End Get
         End Property
-        Public Property DataSource As Object
+        Public Overrides Property DataSource As Object
             Get
                 Return m_DataSource
             End Get
@@ -659,6 +665,7 @@ Namespace DevExpress.XtraScheduler
     End Class
 
     Public Class ResourceStorage
+        Inherits PersistentObjectStorage(Of Resource)
         Private ReadOnly m_Owner As SchedulerStorage
         Private m_DataSource As Object
         Private m_Dirty As Boolean
@@ -676,7 +683,7 @@ Namespace DevExpress.XtraScheduler
             m_Owner.NotifyChanged()
         End Sub
 
-        Public Property DataSource As Object
+        Public Overrides Property DataSource As Object
             Get
                 Return m_DataSource
             End Get

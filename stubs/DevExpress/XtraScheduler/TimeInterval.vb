@@ -84,6 +84,17 @@ Namespace DevExpress.XtraScheduler
         Public Shared Function Union(a As TimeInterval, b As TimeInterval) As TimeInterval
             Return New TimeInterval(If(a.Start < b.Start, a.Start, b.Start), If(a.End > b.End, a.End, b.End))
         End Function
+        ' The parts of this interval that other does not cover (none, one or two).
+        Public Function Subtract(other As TimeInterval) As TimeIntervalCollection
+            Dim c As New TimeIntervalCollection
+            If other Is Nothing OrElse Not IntersectsWithExcludingBounds(other) Then
+                c.Add(Clone())
+                Return c
+            End If
+            If other.Start > m_Start Then c.Add(New TimeInterval(m_Start, other.Start))
+            If other.End < m_End Then c.Add(New TimeInterval(other.End, m_End))
+            Return c
+        End Function
         Public Function Clone() As TimeInterval
             Return New TimeInterval(m_Start, m_End)
         End Function
@@ -148,6 +159,17 @@ Namespace DevExpress.XtraScheduler
         Public Function IntersectsWith(interval As TimeInterval) As Boolean
             Return Me.Any(Function(i) i.IntersectsWith(interval))
         End Function
+    End Class
+
+    ' The visible intervals of a day view (one a day), of a week or month view, and of a timeline view.
+    Public Class DayIntervalCollection
+        Inherits TimeIntervalCollection
+    End Class
+    Public Class WeekIntervalCollection
+        Inherits TimeIntervalCollection
+    End Class
+    Public Class TimeScaleIntervalCollection
+        Inherits TimeIntervalCollection
     End Class
 
     ' Merges touching or overlapping intervals as they are added.

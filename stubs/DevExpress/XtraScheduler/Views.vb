@@ -155,7 +155,15 @@ Namespace DevExpress.XtraScheduler
         Public ReadOnly Property ViewInfo As Drawing.SchedulerViewInfoBase
 
         Public Function GetVisibleIntervals() As TimeIntervalCollection
-            Dim c As New TimeIntervalCollection
+            Dim c As TimeIntervalCollection
+            Select Case m_Type
+                Case SchedulerViewType.Week, SchedulerViewType.Month
+                    c = New WeekIntervalCollection
+                Case SchedulerViewType.Timeline, SchedulerViewType.Gantt
+                    c = New TimeScaleIntervalCollection
+                Case Else
+                    c = New DayIntervalCollection
+            End Select
             For Each d In Control.VisibleDays(Me)
                 c.Add(New TimeInterval(d, d.AddDays(1)))
             Next
