@@ -635,7 +635,7 @@ Namespace DevExpress.XtraScheduler
         End Sub
 
         Private Sub LayoutTimeline(L As LayoutInfo, days As List(Of Date), res As List(Of Resource), all As IList(Of Appointment), area As Rectangle)
-            Dim colW = Math.Max(10, (area.Width - RulerWidth * 2) \ Math.Max(1, days.Count))
+            Dim colW = If(TimelineView.ScaleWidth > 0, TimelineView.ScaleWidth, Math.Max(10, (area.Width - RulerWidth * 2) \ Math.Max(1, days.Count)))
             Dim rowH = Math.Max(24, Math.Min(80, (area.Height - HeaderHeight) \ Math.Max(1, res.Count)))
             Dim left = area.Left + RulerWidth * 2
             For c = 0 To days.Count - 1

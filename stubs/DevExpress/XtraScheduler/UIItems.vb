@@ -136,11 +136,14 @@ Namespace DevExpress.XtraScheduler.UI
             c.Zoom(True)
         End Sub
     End Class
+    ' The edit and delete items are menus of their occurrence and series items.
+    Public MustInherit Class SchedulerCommandBarSubItem
+        Inherits BarSubItem
+        Implements ISchedulerItem
+        Public Property SchedulerControl As SchedulerControl Implements ISchedulerItem.SchedulerControl
+    End Class
     Public Class EditAppointmentQueryItem
-        Inherits SchedulerCommandBarButtonItem
-        Protected Overrides Sub Execute(c As SchedulerControl)
-            If c.SelectedAppointments.Count > 0 Then c.ShowEditAppointmentForm(c.SelectedAppointments(0))
-        End Sub
+        Inherits SchedulerCommandBarSubItem
     End Class
     Public Class EditOccurrenceUICommandItem
         Inherits SchedulerCommandBarButtonItem
@@ -157,10 +160,7 @@ Namespace DevExpress.XtraScheduler.UI
         End Sub
     End Class
     Public Class DeleteAppointmentsItem
-        Inherits SchedulerCommandBarButtonItem
-        Protected Overrides Sub Execute(c As SchedulerControl)
-            c.DeleteSelectedAppointments()
-        End Sub
+        Inherits SchedulerCommandBarSubItem
     End Class
     Public Class DeleteOccurrenceItem
         Inherits SchedulerCommandBarButtonItem
@@ -230,40 +230,75 @@ Namespace DevExpress.XtraScheduler.UI
         End Sub
     End Class
 
-    ' Editor items (on a button until the bars stand-in has an edit item): the reminder item offers the durations of its editor.
+    ' Editor items: the reminder item sets the reminder of the selected appointments to the duration chosen in its
+    ' editor and shows that of the first one; the scale-width item sets the column width of the timeline view.
+    Public MustInherit Class SchedulerCommandBarEditItem
+        Inherits BarEditItem
+        Implements ISchedulerItem
+        Private m_Control As SchedulerControl
+        Private m_Syncing As Boolean
+        Public Property UseCommandCaption As Boolean
+        Public Property SchedulerControl As SchedulerControl Implements ISchedulerItem.SchedulerControl
+            Get
+                Return m_Control
+            End Get
+            Set(value As SchedulerControl)
+                If m_Control IsNot Nothing Then RemoveHandler m_Control.SelectionChanged, AddressOf Sync
+                m_Control = value
+                If m_Control IsNot Nothing Then
+                    AddHandler m_Control.SelectionChanged, AddressOf Sync
+                    Sync(Nothing, EventArgs.Empty)
+                End If
+            End Set
+        End Property
+        Public Sub New()
+            AddHandler EditValueChanged, Sub()
+                                             If Not m_Syncing AndAlso m_Control IsNot Nothing Then Apply(m_Control, EditValue)
+                                         End Sub
+        End Sub
+        Protected MustOverride Function Current(c As SchedulerControl) As Object
+        Protected MustOverride Sub Apply(c As SchedulerControl, value As Object)
+        Private Sub Sync(sender As Object, e As EventArgs)
+            m_Syncing = True
+            Try
+                EditValue = Current(m_Control)
+            Finally
+                m_Syncing = False
+            End Try
+        End Sub
+    End Class
+
     Public Class ChangeAppointmentReminderItem
-        Inherits SchedulerCommandBarButtonItem
-        Public Property Edit As DevExpress.XtraEditors.Repository.RepositoryItem
-        Protected Overrides Sub Execute(c As SchedulerControl)
-            If c.SelectedAppointments.Count = 0 Then Return
-            Dim durations = TryCast(Edit, RepositoryItemDuration)
-            Dim menu As New ContextMenuStrip()
-            For Each item In If(durations, New RepositoryItemDuration()).Items.OfType(Of DurationItem)()
-                Dim d = item.Duration
-                menu.Items.Add(item.Text, Nothing, Sub()
-                                                       For Each a In c.SelectedAppointments.ToList()
-                                                           Dim t = If(a.IsOccurrence AndAlso a.RecurrencePattern IsNot Nothing, a.RecurrencePattern, a)
-                                                           t.BeginUpdate()
-                                                           t.HasReminder = True
-                                                           t.Reminder.TimeBeforeStart = d
-                                                           t.Touch()
-                                                           t.EndUpdate()
-                                                       Next
-                                                   End Sub)
+        Inherits SchedulerCommandBarEditItem
+        Protected Overrides Function Current(c As SchedulerControl) As Object
+            If c.SelectedAppointments.Count = 0 Then Return Nothing
+            Dim a = c.SelectedAppointments(0)
+            If Not a.HasReminder Then Return Nothing
+            Return a.Reminder.TimeBeforeStart
+        End Function
+        Protected Overrides Sub Apply(c As SchedulerControl, value As Object)
+            For Each a In c.SelectedAppointments.ToList()
+                Dim t = If(a.IsOccurrence AndAlso a.RecurrencePattern IsNot Nothing, a.RecurrencePattern, a)
+                t.BeginUpdate()
+                If TypeOf value Is TimeSpan Then
+                    t.HasReminder = True
+                    t.Reminder.TimeBeforeStart = CType(value, TimeSpan)
+                    t.Touch()
+                Else
+                    t.HasReminder = False
+                End If
+                t.EndUpdate()
             Next
-            menu.Items.Add("None", Nothing, Sub()
-                                                For Each a In c.SelectedAppointments.ToList()
-                                                    a.HasReminder = False
-                                                Next
-                                            End Sub)
-            AddHandler menu.Closed, Sub() menu.BeginInvoke(New MethodInvoker(AddressOf menu.Dispose))
-            menu.Show(Control.MousePosition)
         End Sub
     End Class
     Public Class ChangeScaleWidthItem
-        Inherits SchedulerCommandBarButtonItem
-        Public Property Edit As DevExpress.XtraEditors.Repository.RepositoryItem
-        Protected Overrides Sub Execute(c As SchedulerControl)
+        Inherits SchedulerCommandBarEditItem
+        Protected Overrides Function Current(c As SchedulerControl) As Object
+            Return If(c.TimelineView.ScaleWidth > 0, CObj(CDec(c.TimelineView.ScaleWidth)), Nothing)
+        End Function
+        Protected Overrides Sub Apply(c As SchedulerControl, value As Object)
+            Dim w As Integer
+            If value IsNot Nothing AndAlso Integer.TryParse(Convert.ToString(value), w) Then c.TimelineView.ScaleWidth = w
         End Sub
     End Class
 

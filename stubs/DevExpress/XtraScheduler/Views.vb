@@ -321,6 +321,17 @@ Namespace DevExpress.XtraScheduler
             End Set
         End Property
         Public Property WorkTime As TimeOfDayInterval = New WorkTimeInterval()
+        Private m_ScaleWidth As Integer
+        ' The width of a column in pixels; 0: the columns share the width of the control.
+        Friend Property ScaleWidth As Integer
+            Get
+                Return m_ScaleWidth
+            End Get
+            Set(value As Integer)
+                m_ScaleWidth = Math.Max(0, value)
+                Control.LayoutChanged()
+            End Set
+        End Property
     End Class
 
     Public Class GanttView
