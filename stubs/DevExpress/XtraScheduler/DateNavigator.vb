@@ -64,6 +64,11 @@ Namespace DevExpress.XtraScheduler
         Public Property CellStyleProvider As ICalendarCellStyleProvider
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel()
         Public Property BoldAppointmentDates As Boolean = True
+        Public Property StyleController As DevExpress.XtraEditors.IStyleController
+        ' Ends a batch of changes: the navigator repaints.
+        Public Sub EndUpdate()
+            Invalidate()
+        End Sub
 
         Public Event EditValueChanged As EventHandler
         Public Event TodayClick As EventHandler

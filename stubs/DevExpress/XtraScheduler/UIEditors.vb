@@ -185,19 +185,23 @@ Namespace DevExpress.XtraScheduler.UI
         Private Sub Rebuild(sender As Object, e As EventArgs)
             If m_Control Is Nothing OrElse m_Control.Storage Is Nothing Then Return
             Dim resources = m_Control.Storage.Resources.Items.Where(Function(r) m_Control.Storage.IsResourceVisible(r)).ToList()
-            If resources.Select(Function(r) r.Id).SequenceEqual(Items.Cast(Of CheckedListBoxItem)().Select(Function(i) i.Value)) Then Return
-            Dim old = Items.Cast(Of CheckedListBoxItem)().ToDictionary(Function(i) If(i.Value, "").ToString(), Function(i) i.CheckState)
+            Dim current = Items.OfType(Of ResourceCheckedListBoxItem)().ToList()
+            If current.Count = Items.Count AndAlso resources.SequenceEqual(current.Select(Function(i) i.Resource)) Then Return
+            Dim old As New Dictionary(Of String, CheckState)
+            For Each i In current
+                old(If(i.Resource.Id, "").ToString()) = i.CheckState
+            Next
             Items.Clear()
             For Each r In resources
                 Dim st As CheckState = CheckState.Checked
                 If Not old.TryGetValue(If(r.Id, "").ToString(), st) Then st = CheckState.Checked
-                Items.Add(New CheckedListBoxItem(r.Id, r.Caption, st))
+                Items.Add(New ResourceCheckedListBoxItem(r, st))
             Next
         End Sub
 
         Friend Function IsChecked(r As Resource) As Boolean
-            For Each i As CheckedListBoxItem In Items
-                If Object.Equals(i.Value, r.Id) Then Return i.CheckState <> CheckState.Unchecked
+            For Each i In Items.OfType(Of ResourceCheckedListBoxItem)()
+                If i.Resource Is r OrElse Object.Equals(i.Resource.Id, r.Id) Then Return i.CheckState <> CheckState.Unchecked
             Next
             Return True
         End Function
@@ -225,6 +229,20 @@ Namespace DevExpress.XtraScheduler.UI
             Next
             If m_Control IsNot Nothing Then m_Control.Refresh()
         End Sub
+    End Class
+
+    ' An item of the resources list: its Value is the item itself, which names its resource.
+    Public Class ResourceCheckedListBoxItem
+        Inherits CheckedListBoxItem
+        Public Sub New(resource As Resource, checkState As CheckState)
+            MyBase.New(Nothing, resource.Caption, checkState)
+            Me.Resource = resource
+            Value = Me
+        End Sub
+        Public ReadOnly Property Resource As Resource
+        Public Overrides Function ToString() As String
+            Return Resource.Caption
+        End Function
     End Class
 
 End Namespace
