@@ -46,8 +46,12 @@ Namespace DevExpress.XtraScheduler.Drawing
         Public Property Selected As Boolean
     End Class
 
-    Public Class TimeCell
+    Public Class SchedulerViewCellBase
         Inherits SelectableIntervalViewInfo
+    End Class
+
+    Public Class TimeCell
+        Inherits SchedulerViewCellBase
         Public Property IsWorkTime As Boolean
         Public Property AllDay As Boolean
         Public ReadOnly Property [Date] As Date

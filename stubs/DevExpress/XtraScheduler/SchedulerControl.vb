@@ -855,6 +855,22 @@ Namespace DevExpress.XtraScheduler
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
             MouseService.OnMouseMove(e)
+            If ToolTipController IsNot Nothing AndAlso m_HintObject IsNot Nothing AndAlso m_HintObject IsNot CalcHitInfo(e.Location, False).HitObject Then
+                m_HintObject = Nothing
+                ToolTipController.HideHint()
+                ResetMouseEventArgs()
+            End If
+        End Sub
+        ' The tooltip controller shows a hint for the cell or appointment under the mouse (its ActiveObject).
+        Private m_HintObject As Object
+        Protected Overrides Sub OnMouseHover(e As EventArgs)
+            MyBase.OnMouseHover(e)
+            If ToolTipController Is Nothing Then Return
+            Dim hit = CalcHitInfo(PointToClient(Control.MousePosition), False)
+            Dim vi = TryCast(hit.HitObject, Drawing.SchedulerViewCellBaseInfo)
+            If vi Is Nothing OrElse hit.HitTest = Drawing.SchedulerHitTest.None Then Return
+            m_HintObject = vi
+            ToolTipController.ShowHint(New DevExpress.Utils.ToolTipControlInfo(vi, vi.ToolTipText))
         End Sub
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
             MyBase.OnMouseUp(e)
