@@ -196,9 +196,15 @@ Namespace DevExpress.XtraScheduler.UI
             End Set
         End Property
 
-        Public Sub SetStatus(status As AppointmentStatus)
+        Public Sub SetStatus(status As IAppointmentStatus)
             If status IsNot Nothing Then m_Copy.StatusKey = status.Id
         End Sub
+        ' A series takes its times from its recurrence, not from the form.
+        Public ReadOnly Property IsDateTimeEditable As Boolean
+            Get
+                Return m_Copy.Type <> AppointmentType.Pattern
+            End Get
+        End Property
         Public Function UpdateAppointmentStatus(status As Object) As AppointmentStatus
             Dim s = TryCast(status, AppointmentStatus)
             If s Is Nothing AndAlso Storage IsNot Nothing Then s = Storage.Appointments.Statuses.GetById(If(status, m_Copy.StatusKey))

@@ -31,10 +31,24 @@ Namespace DevExpress.XtraScheduler
             Me.DisplayName = displayName
             Me.MenuCaption = If(menuCaption, displayName)
         End Sub
+        Public Sub SetColor(color As Color)
+            Me.Color = color
+        End Sub
     End Class
+
+    Public Interface IAppointmentStatus
+        ReadOnly Property Id As Object
+        ReadOnly Property Type As AppointmentStatusType
+    End Interface
 
     Public Class AppointmentStatus
         Inherits UserInterfaceObject
+        Implements IAppointmentStatus
+        Private ReadOnly Property StatusId As Object Implements IAppointmentStatus.Id
+            Get
+                Return Id
+            End Get
+        End Property
         Public Sub New()
         End Sub
         Public Sub New(type As AppointmentStatusType, color As Color, displayName As String, Optional menuCaption As String = Nothing)
@@ -43,7 +57,7 @@ Namespace DevExpress.XtraScheduler
             Me.DisplayName = displayName
             Me.MenuCaption = If(menuCaption, displayName)
         End Sub
-        Public Property Type As AppointmentStatusType = AppointmentStatusType.Custom
+        Public Property Type As AppointmentStatusType = AppointmentStatusType.Custom Implements IAppointmentStatus.Type
         Public ReadOnly Property Brush As Brush
             Get
                 Return New SolidBrush(Color)
@@ -99,6 +113,10 @@ Namespace DevExpress.XtraScheduler
         Public Overloads Function Add(color As Color, displayName As String, menuCaption As String) As Integer
             Add(New AppointmentLabel(color, displayName, menuCaption))
             Return Count - 1
+        End Function
+        ' A label that is not yet in the collection.
+        Public Function CreateNewLabel(id As Object, displayName As String, menuCaption As String) As AppointmentLabel
+            Return New AppointmentLabel(Color.White, displayName, menuCaption) With {.Id = id}
         End Function
         Public Overloads Function Add(id As Object, displayName As String, menuCaption As String, color As Color) As AppointmentLabel
             Dim l = New AppointmentLabel(color, displayName, menuCaption) With {.Id = id}
