@@ -69,6 +69,16 @@ Namespace DevExpress.XtraScheduler
     End Class
     Public Delegate Sub AppointmentResizeEventHandler(sender As Object, e As AppointmentResizeEventArgs)
 
+    ' The data of an appointment dragged out of the scheduler.
+    Public Class SchedulerDragData
+        Public Sub New(apt As Appointment)
+            PrimaryAppointment = apt
+            Appointments.Add(apt)
+        End Sub
+        Public ReadOnly Property PrimaryAppointment As Appointment
+        Public ReadOnly Property Appointments As New AppointmentBaseCollection
+    End Class
+
     Public Class CustomDrawObjectEventArgs
         Inherits EventArgs
         Private ReadOnly m_DrawDefault As Action

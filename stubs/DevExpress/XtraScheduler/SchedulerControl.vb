@@ -954,7 +954,17 @@ Namespace DevExpress.XtraScheduler
                 End If
                 m_Drag.Active = True
             End If
-            If cell Is Nothing Then Return
+            If cell Is Nothing Then
+                ' Dragged out of the control: the appointment goes on as drag-and-drop data to other controls.
+                If Not m_Drag.Resize AndAlso Not ClientRectangle.Contains(e.Location) Then
+                    Dim data As New SchedulerDragData(m_Drag.Source)
+                    m_Drag = Nothing
+                    Cursor = Cursors.Default
+                    Invalidate()
+                    DoDragDrop(New DataObject(data), DragDropEffects.Move Or DragDropEffects.Copy)
+                End If
+                Return
+            End If
             Dim src = m_Drag.Source
             Dim edited = src.Copy()
             edited.IsCopy = True
