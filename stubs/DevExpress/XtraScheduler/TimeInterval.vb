@@ -192,6 +192,21 @@ Namespace DevExpress.XtraScheduler
             End While
             MyBase.InsertItem(pos, merged)
         End Sub
+        ' Cuts the interval out of the intervals (splitting one where it falls inside).
+        Public Shadows Function Remove(interval As TimeInterval) As Boolean
+            If interval Is Nothing Then Return False
+            Dim changed = False
+            For i = Count - 1 To 0 Step -1
+                Dim it = Me(i)
+                If Not it.IntersectsWithExcludingBounds(interval) Then Continue For
+                RemoveAt(i)
+                For Each part In it.Subtract(interval)
+                    Add(part)
+                Next
+                changed = True
+            Next
+            Return changed
+        End Function
     End Class
 
     Public Class TimeOfDayInterval
