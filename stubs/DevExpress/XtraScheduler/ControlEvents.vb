@@ -69,6 +69,16 @@ Namespace DevExpress.XtraScheduler
     End Class
     Public Delegate Sub AppointmentResizeEventHandler(sender As Object, e As AppointmentResizeEventArgs)
 
+    ' The data of an appointment dragged out of the scheduler.
+    Public Class SchedulerDragData
+        Public Sub New(apt As Appointment)
+            PrimaryAppointment = apt
+            Appointments.Add(apt)
+        End Sub
+        Public ReadOnly Property PrimaryAppointment As Appointment
+        Public ReadOnly Property Appointments As New AppointmentBaseCollection
+    End Class
+
     Public Class CustomDrawObjectEventArgs
         Inherits EventArgs
         Private ReadOnly m_DrawDefault As Action
@@ -77,12 +87,12 @@ Namespace DevExpress.XtraScheduler
             Me.Bounds = bounds
             Me.Graphics = graphics
             m_DrawDefault = drawDefault
-            'CACHE Cache = New DevExpress.Utils.Drawing.GraphicsCache(graphics)
+            Cache = New DevExpress.Utils.Drawing.GraphicsCache(graphics)
         End Sub
         Public ReadOnly Property ObjectInfo As Object
         Public ReadOnly Property Bounds As Rectangle
         Public ReadOnly Property Graphics As Graphics
-        'CACHE Public ReadOnly Property Cache As DevExpress.Utils.Drawing.GraphicsCache
+        Public ReadOnly Property Cache As DevExpress.Utils.Drawing.GraphicsCache
         Public Property Handled As Boolean
         Friend DefaultDrawn As Boolean
         Public Sub DrawDefault()

@@ -635,7 +635,7 @@ Namespace DevExpress.XtraScheduler
         End Sub
 
         Private Sub LayoutTimeline(L As LayoutInfo, days As List(Of Date), res As List(Of Resource), all As IList(Of Appointment), area As Rectangle)
-            Dim colW = Math.Max(10, (area.Width - RulerWidth * 2) \ Math.Max(1, days.Count))
+            Dim colW = If(TimelineView.ScaleWidth > 0, TimelineView.ScaleWidth, Math.Max(10, (area.Width - RulerWidth * 2) \ Math.Max(1, days.Count)))
             Dim rowH = Math.Max(24, Math.Min(80, (area.Height - HeaderHeight) \ Math.Max(1, res.Count)))
             Dim left = area.Left + RulerWidth * 2
             For c = 0 To days.Count - 1
@@ -855,6 +855,22 @@ Namespace DevExpress.XtraScheduler
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
             MouseService.OnMouseMove(e)
+            If ToolTipController IsNot Nothing AndAlso m_HintObject IsNot Nothing AndAlso m_HintObject IsNot CalcHitInfo(e.Location, False).HitObject Then
+                m_HintObject = Nothing
+                ToolTipController.HideHint()
+                ResetMouseEventArgs()
+            End If
+        End Sub
+        ' The tooltip controller shows a hint for the cell or appointment under the mouse (its ActiveObject).
+        Private m_HintObject As Object
+        Protected Overrides Sub OnMouseHover(e As EventArgs)
+            MyBase.OnMouseHover(e)
+            If ToolTipController Is Nothing Then Return
+            Dim hit = CalcHitInfo(PointToClient(Control.MousePosition), False)
+            Dim vi = TryCast(hit.HitObject, Drawing.SchedulerViewCellBaseInfo)
+            If vi Is Nothing OrElse hit.HitTest = Drawing.SchedulerHitTest.None Then Return
+            m_HintObject = vi
+            ToolTipController.ShowHint(New DevExpress.Utils.ToolTipControlInfo(vi, vi.ToolTipText))
         End Sub
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
             MyBase.OnMouseUp(e)
@@ -938,7 +954,17 @@ Namespace DevExpress.XtraScheduler
                 End If
                 m_Drag.Active = True
             End If
-            If cell Is Nothing Then Return
+            If cell Is Nothing Then
+                ' Dragged out of the control: the appointment goes on as drag-and-drop data to other controls.
+                If Not m_Drag.Resize AndAlso Not ClientRectangle.Contains(e.Location) Then
+                    Dim data As New SchedulerDragData(m_Drag.Source)
+                    m_Drag = Nothing
+                    Cursor = Cursors.Default
+                    Invalidate()
+                    DoDragDrop(New DataObject(data), DragDropEffects.Move Or DragDropEffects.Copy)
+                End If
+                Return
+            End If
             Dim src = m_Drag.Source
             Dim edited = src.Copy()
             edited.IsCopy = True

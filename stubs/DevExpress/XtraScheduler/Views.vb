@@ -155,7 +155,15 @@ Namespace DevExpress.XtraScheduler
         Public ReadOnly Property ViewInfo As Drawing.SchedulerViewInfoBase
 
         Public Function GetVisibleIntervals() As TimeIntervalCollection
-            Dim c As New TimeIntervalCollection
+            Dim c As TimeIntervalCollection
+            Select Case m_Type
+                Case SchedulerViewType.Week, SchedulerViewType.Month
+                    c = New WeekIntervalCollection
+                Case SchedulerViewType.Timeline, SchedulerViewType.Gantt
+                    c = New TimeScaleIntervalCollection
+                Case Else
+                    c = New DayIntervalCollection
+            End Select
             For Each d In Control.VisibleDays(Me)
                 c.Add(New TimeInterval(d, d.AddDays(1)))
             Next
@@ -313,6 +321,17 @@ Namespace DevExpress.XtraScheduler
             End Set
         End Property
         Public Property WorkTime As TimeOfDayInterval = New WorkTimeInterval()
+        Private m_ScaleWidth As Integer
+        ' The width of a column in pixels; 0: the columns share the width of the control.
+        Friend Property ScaleWidth As Integer
+            Get
+                Return m_ScaleWidth
+            End Get
+            Set(value As Integer)
+                m_ScaleWidth = Math.Max(0, value)
+                Control.LayoutChanged()
+            End Set
+        End Property
     End Class
 
     Public Class GanttView

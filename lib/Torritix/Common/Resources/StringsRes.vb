@@ -73,6 +73,13 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property YellowPageMatchFoundThroughOtherPhoneNo As String = "A customer with another phone number was found."
         Public Shared ReadOnly Property YellowPageNewNumber As String = "New number"
         Public Shared ReadOnly Property YellowPageNotFoundMessage As String = "{0} was not found."
+        Public Shared ReadOnly Property AppointmentFunctions As String = "Functions"
+        Public Shared ReadOnly Property AppointmentRoster As String = "Roster"
+        Public Shared ReadOnly Property AppointmentWorktime As String = "Work time"
+        Public Shared ReadOnly Property AppointmentSettings As String = "Settings"
+        Public Shared ReadOnly Property AppointmentEmployees As String = "Employees"
+        Public Shared ReadOnly Property AppointmentHolidayCalendar As String = "Holiday calendar"
+        Public Shared ReadOnly Property AppointmentPublicHolidays As String = "Public holidays"
     End Class
 
 End Namespace
