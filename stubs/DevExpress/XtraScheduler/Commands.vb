@@ -98,6 +98,19 @@ Namespace DevExpress.XtraScheduler
         Protected Function CreateSubMenuItem(caption As String, imageName As String) As DXSubMenuItem
             Return New DXSubMenuItem(caption)
         End Function
+        ' A check item for each resource of the storage: unchecking one hides it in the scheduler.
+        Protected Sub FillResourcesPopupMenu(e As PopupMenuShowingEventArgs)
+            If Control.Storage Is Nothing Then Return
+            For Each r In Control.Storage.Resources.Items
+                Dim res = r
+                Dim item As New DXMenuCheckItem(res.Caption, res.Visible)
+                AddHandler item.CheckedChanged, Sub()
+                                                    res.Visible = item.Checked
+                                                    Control.Refresh()
+                                                End Sub
+                e.Menu.Items.Add(item)
+            Next
+        End Sub
         Protected Function CreateMenuItem(command As Commands.SchedulerCommand) As DXMenuItem
             Return New Commands.SchedulerMenuItemCommandWinAdapter(command).CreateMenuItem(DXMenuItemPriority.Normal)
         End Function

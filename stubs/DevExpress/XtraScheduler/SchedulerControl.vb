@@ -734,9 +734,14 @@ Namespace DevExpress.XtraScheduler
             LayoutChanged()
         End Sub
 
+        ' Stops painting for good (the screen calls it as it closes).
+        Private m_DrawingSuspended As Boolean
+        Public Sub SuspendDrawing()
+            m_DrawingSuspended = True
+        End Sub
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
-            If m_UpdateLevel > 0 Then Return
+            If m_UpdateLevel > 0 OrElse m_DrawingSuspended Then Return
             Dim g = e.Graphics
             Dim L = GetLayout()
             Using gridPen As New Pen(Color.FromArgb(218, 218, 218)), fnt As New Font(Me.Font.FontFamily, 8.25F), boldFnt As New Font(Me.Font.FontFamily, 8.25F, FontStyle.Bold)
