@@ -623,25 +623,32 @@ Namespace DevExpress.XtraBars
             Next
         End Sub
 
-        ''' <summary>Puts a tool strip item for every link into items (separators where a group begins).</summary>
+        ''' <summary>Puts a tool strip item for every link into items, in place of what was there.</summary>
         Friend Sub Fill(ByVal items As ToolStripItemCollection, ByVal inMenu As Boolean)
             Dim old = items.Cast(Of ToolStripItem)().ToArray()
             items.Clear()
             For Each v In old
                 v.Dispose()
             Next
+            items.AddRange(CreateViews(inMenu).ToArray())
+        End Sub
+
+        ''' <summary>A tool strip item for every link, with separators where a group begins.</summary>
+        Friend Function CreateViews(ByVal inMenu As Boolean) As List(Of ToolStripItem)
+            Dim views As New List(Of ToolStripItem)
             For Each link In Me
-                If link.BeginGroup AndAlso items.Count > 0 Then items.Add(New ToolStripSeparator())
+                If link.BeginGroup AndAlso views.Count > 0 Then views.Add(New ToolStripSeparator())
                 Dim group As BarButtonGroup = TryCast(link.Item, BarButtonGroup)
                 If group IsNot Nothing AndAlso Not inMenu Then
                     For Each inner In group.ItemLinks
-                        items.Add(inner.Item.GetView(inner, False))
+                        views.Add(inner.Item.GetView(inner, False))
                     Next
                 Else
-                    items.Add(link.Item.GetView(link, inMenu))
+                    views.Add(link.Item.GetView(link, inMenu))
                 End If
             Next
-        End Sub
+            Return views
+        End Function
     End Class
 
     ''' <summary>The designer's list of links; each entry becomes a link at once.</summary>

@@ -121,7 +121,16 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Property ShowVerticalLines As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
         Public Property ShowButtonMode As ShowButtonModeEnum
         Public Property RowAutoHeight As Boolean
-        Public Property ColumnAutoWidth As Boolean = True
+        Private m_ColumnAutoWidth As Boolean = True
+        Public Property ColumnAutoWidth As Boolean
+            Get
+                Return m_ColumnAutoWidth
+            End Get
+            Set(ByVal value As Boolean)
+                m_ColumnAutoWidth = value
+                If Owner IsNot Nothing Then Owner.ApplyOptions()
+            End Set
+        End Property
         Public Property EnableAppearanceEvenRow As Boolean
         Public Property EnableAppearanceOddRow As Boolean
         Public Property GroupDrawMode As GroupDrawMode
@@ -419,6 +428,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             g.MultiSelect = m_OptionsSelection.MultiSelect
             g.AllowUserToDeleteRows = False
             If RowHeight > 0 Then g.RowTemplate.Height = RowHeight
+            g.AutoSizeColumnsMode = If(m_OptionsView.ColumnAutoWidth, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
         End Sub
 
         Protected Overrides Sub OnCellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)

@@ -419,14 +419,10 @@ Namespace DevExpress.XtraBars.Ribbon
                 For Each g In m_SelectedPage.Groups
                     If Not g.Visible OrElse g.ItemLinks.Count = 0 Then Continue For
                     If m_Content.Items.Count > 0 Then m_Content.Items.Add(New ToolStripSeparator())
-                    Dim before As Integer = m_Content.Items.Count
-                    Dim temp As New ToolStrip()
-                    g.ItemLinks.Fill(temp.Items, False)
-                    For Each v In temp.Items.Cast(Of ToolStripItem)().ToArray()
+                    For Each v In g.ItemLinks.CreateViews(False)
                         StyleView(v)
                         m_Content.Items.Add(v)
                     Next
-                    temp.Dispose()
                 Next
             End If
             m_Content.ResumeLayout()
