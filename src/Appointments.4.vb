@@ -261,7 +261,7 @@ Partial Public Class Appointments
         For Each lWorktimeAppointment In pWorktimeAptColl
             If lWorktimeAppointment.ResourceIds.Contains(pEmployee.Id) And lWorktimeAppointment.Start.Date >= pSelectedDateStart And lWorktimeAppointment.End.Date <= pSelectedDateEnd Then
                 If lWorktimeAppointment.CustomFields("FunctionID") IsNot Nothing Then
-                    Dim lWorktimeFunctionIds As Integer() = DeserializeResourceIds(lWorktimeAppointment.CustomFields("FunctionID").ToString)
+                    Dim lWorktimeFunctionIds As Integer() = DeserializeResourceIds(lWorktimeAppointment.CustomFields("FunctionID").ToString).ToArray
                     If lWorktimeFunctionIds.Any Then
                         ' SingleOrDefault throws if more than one known function matches the
                         ' listed ids.
@@ -286,7 +286,7 @@ Partial Public Class Appointments
     Private Function FunctionIsNotInDepartmentsList(ByVal pAppointment As Appointment) As Boolean
         If pAppointment.CustomFields("FunctionID") IsNot Nothing Then
 
-            Dim lAppointmentFunctionIds As Integer() = DeserializeResourceIds(pAppointment.CustomFields("FunctionID").ToString)
+            Dim lAppointmentFunctionIds As Integer() = DeserializeResourceIds(pAppointment.CustomFields("FunctionID").ToString).ToArray
             If lAppointmentFunctionIds.Any Then
                 Dim lFunction As tbl_RosterFunction = m_FunctionList.Where(Function(d) lAppointmentFunctionIds.Contains(d.col_ID)).SingleOrDefault
                 If lFunction IsNot Nothing Then

@@ -160,7 +160,7 @@ Partial Public Class Appointments
 #Region " Draw Rounded Rectangle "
 
     Private Sub FillRoundedRect(ByVal pGr As Graphics, ByVal pBr As Brush, ByVal pR As Rectangle, ByVal pRoundRadius As Integer)
-        Using rgn As New Drawing.Region(Utility.CreateRoundedRectPath(pR, pRoundRadius))
+        Using rgn As New Region(Utility.CreateRoundedRectPath(pR, pRoundRadius))
             pGr.FillRegion(pBr, rgn)
         End Using
     End Sub

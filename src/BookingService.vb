@@ -791,7 +791,7 @@ SkipSearchDate:
     Private Sub AddAppointmentToSchedulerStorage(vAppointmentDate As TimeInterval, pEmployeeId As Integer)
         Dim appt As Appointment
         appt = CustomerAppointmentsStorageByEmployee.CreateAppointment(AppointmentType.Normal)
-        appt.StatusKey = AppointmentStatus.Free
+        appt.StatusKey = Torritix.Common.DevTypes.AppointmentStatus.Free
         appt.CustomFields("AppointmentTypeID") = AppointmentTypes.Reminder
         appt.Start = vAppointmentDate.Start
         appt.End = vAppointmentDate.End

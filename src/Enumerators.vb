@@ -22,6 +22,12 @@ Public Class Enumerators
         QuickJournalRegistration = 4
     End Enum
 
+    Public Enum AppointmentSubjectFormatEnum
+        CustomerAnimalSubject = 0
+        AnimalSubject = 501
+        OwnerAnimalSubject = 502
+    End Enum
+
     Public Enum LabelType
         ''' <summary>
         ''' Negative values mark visit states. GetCustomLabels compares label types against these

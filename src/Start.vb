@@ -14,13 +14,13 @@ Module Start
 
         Dim userName As String = Configuration.ConfigurationManager.AppSettings("UserName")
         Using ctx As New TorriTixDataContext()
-            Dim user As tbl_User = ctx.tbl_Users.FirstOrDefault(Function(u) u.col_Name = userName)
-            If user Is Nothing Then
+            Dim account As tbl_User = ctx.tbl_Users.FirstOrDefault(Function(u) u.col_Name = userName)
+            If account Is Nothing Then
                 MessageBox.Show("The user '" & userName & "' named in the configuration is not in tbl_Users.", "Roster", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return
             End If
-            Dim account As tbl_UserAccountClient = user.tbl_UserAccountClients.FirstOrDefault()
-            User.SignIn(user.col_ID, If(account Is Nothing, 0, account.col_DepartmentID), user.col_Name)
+            Dim department As tbl_UserAccountClient = account.tbl_UserAccountClients.FirstOrDefault()
+            User.SignIn(account.col_ID, If(department Is Nothing, 0, department.col_DepartmentID), account.col_Name)
         End Using
 
         Dim screen As Type = GetType(Appointments)

@@ -347,7 +347,7 @@ Public Class Utility
             lines.AddRange(From a In ctx.tbl_Animals Where animalIds.Contains(a.col_ID) Select a.col_Name)
         End Using
         If Not String.IsNullOrEmpty(pAppointment.Description) Then lines.Add(pAppointment.Description)
-        Using document As New Printing.PrintDocument(), preview As New PrintPreviewDialog()
+        Using document As New System.Drawing.Printing.PrintDocument(), preview As New PrintPreviewDialog()
             AddHandler document.PrintPage, Sub(sender, e)
                                                Using font As New Font("Arial", 12)
                                                    e.Graphics.DrawString(String.Join(Environment.NewLine, lines), font, Brushes.Black, e.MarginBounds)

@@ -19,13 +19,17 @@ Namespace Torritix.Data.MedicalRecords
 
         ''' <summary>
         ''' Opens a new medical record for the animal and saves it. When pKeepOpenRecords is False the
-        ''' animal's other open records are closed first. Throws AnimalIsHospitalizedException while the
-        ''' animal is hospitalized under an open record.
+        ''' animal's other open records are closed first. Throws AnimalIsInactiveException for an animal
+        ''' that is not active, and AnimalIsHospitalizedException while the animal is hospitalized under
+        ''' an open record.
         ''' </summary>
         Public Function CreateNewMedicalRecord(ByVal pAnimalId As Integer, ByVal pDepartmentId As Integer?, ByVal pKeepOpenRecords As Boolean,
                                                ByVal pHospitalize As Boolean, ByVal pResponsibleUserId As Integer, ByVal pRegistrationDate As Date) As tbl_Journal
             Dim animal = m_Context.tbl_Animals.SingleOrDefault(Function(a) a.col_ID = pAnimalId)
             If animal Is Nothing Then Throw New ArgumentException("No animal has the id " & pAnimalId & ".", NameOf(pAnimalId))
+            If animal.tbl_AnimalStatus IsNot Nothing AndAlso animal.tbl_AnimalStatus.col_StatusTypeEnumID <> TorriTixDataContext.AnimalStatusTypeEnum.active Then
+                Throw New Torritix.Common.Bll.Exceptions.AnimalIsInactiveException(animal.col_Name)
+            End If
             If GetJournalIdUnderWhichTheAnimalIsHospitalized(pAnimalId) <> -1 Then
                 Throw New AnimalIsHospitalizedException(animal.col_Name)
             End If
