@@ -382,6 +382,8 @@ Namespace DevExpress.XtraBars
 
     Public Class BarButtonItem
         Inherits BarBaseButtonItem
+
+        Public Property Alignment As BarItemLinkAlignment
         Public Sub New()
         End Sub
         Public Sub New(ByVal manager As BarManager, ByVal caption As String)

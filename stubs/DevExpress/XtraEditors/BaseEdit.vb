@@ -522,6 +522,11 @@ Namespace DevExpress.XtraEditors
             If IsPopupOpen Then _dropDown.Close(ToolStripDropDownCloseReason.CloseCalled)
         End Sub
 
+        ''' Closes the popup as the user's cancel would.
+        Public Sub CancelPopup()
+            ClosePopup()
+        End Sub
+
         ''' The control shown in the popup; Nothing shows no popup.
         Protected Overridable Function CreatePopupContent() As Control
             Return Nothing

@@ -324,6 +324,10 @@ Namespace DevExpress.XtraEditors.Controls
             Return Add(CObj(New CheckedListBoxItem(value, description, state) With {.Enabled = enabled}))
         End Function
 
+        Public Function GetCheckedValues() As List(Of Object)
+            Return (From i In Me Where i.CheckState = CheckState.Checked Select i.Value).ToList()
+        End Function
+
         ''' Tells the owner that a check state changed.
         Friend Sub NotifyChanged()
             OnCollectionChanged()
@@ -341,17 +345,18 @@ Namespace DevExpress.XtraEditors.Controls
     End Class
 
     Public Class ComboBoxItem
+        Inherits ListItemBase
+
+        Public Sub New()
+        End Sub
+
         Public Sub New(value As Object)
             Me.Value = value
         End Sub
-        Public Property Value As Object
-        Public Overrides Function ToString() As String
-            Return If(Value Is Nothing, "", Value.ToString())
-        End Function
     End Class
 
     Public Class ImageComboBoxItem
-        Inherits ListItemBase
+        Inherits ComboBoxItem
 
         Public Sub New()
         End Sub
@@ -431,6 +436,12 @@ Namespace DevExpress.XtraEditors.Controls
             Me.Alignment = alignment
         End Sub
 
+        Public Sub New(fieldName As String, caption As String, width As Integer, formatType As FormatType, formatString As String, visible As Boolean, alignment As HorzAlignment, sortOrder As DevExpress.Data.ColumnSortOrder)
+            Me.New(fieldName, caption, width, formatType, formatString, visible, alignment)
+            Me.SortOrder = sortOrder
+        End Sub
+
+        Public Property SortOrder As DevExpress.Data.ColumnSortOrder
         Public Property FieldName As String = ""
         Public Property Caption As String = ""
         Public Property Width As Integer = 20

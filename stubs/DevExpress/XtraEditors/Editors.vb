@@ -508,6 +508,7 @@ Namespace DevExpress.XtraEditors
         End Property
 
         Protected Overrides Function CreatePopupContent() As Control
+            If Properties.PopupControl IsNot Nothing Then Properties.PopupControl.OwnerEdit = Me
             Return Properties.PopupControl
         End Function
     End Class
@@ -519,6 +520,9 @@ Namespace DevExpress.XtraEditors
         Public Sub New()
             Visible = False
         End Sub
+
+        ''' The editor whose popup shows this panel; set when it opens.
+        Public Property OwnerEdit As PopupContainerEdit
     End Class
 
     Public Class CheckEdit

@@ -10,6 +10,14 @@ Namespace DevExpress.XtraEditors.Repository
 
         Public Property AutoComplete As Boolean = True
         Public Property PopupFilterMode As PopupFilterMode
+        Public Property PopupFormSize As Size
+        Public Property PopupResizeMode As ResizeMode
+
+        Public Sub BeginUpdate()
+        End Sub
+
+        Public Sub EndUpdate()
+        End Sub
 
         ''' The grid view (DevExpress.XtraGrid.Views.Grid.GridView) whose visible columns the drop-down shows.
         Public Property View As Object

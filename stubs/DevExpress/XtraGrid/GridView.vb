@@ -385,11 +385,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Property LevelIndent As Integer = -1
         Public Property PaintStyleName As String = ""
 
-        Public ReadOnly Property GroupCount As Integer
-            Get
-                Return 0
-            End Get
-        End Property
+        Public Property GroupCount As Integer
 
         Protected Overrides ReadOnly Property AllowEdit As Boolean
             Get
