@@ -258,7 +258,7 @@ Partial Public Class Appointments
 
 #End Region
 
-    Private mSelectedInterval As TimeInterval
+    Private mSelectedInterval As New TimeInterval
     ''' <summary>
     ''' An IntPtr starts as IntPtr.Zero. The runtime neither tracks nor releases anything it refers
     ''' to.

@@ -23,6 +23,7 @@ Namespace Torritix.Host
             Name = "Main"
             Text = "Torritix"
             IsMdiContainer = True
+            Bounds = Screen.PrimaryScreen.WorkingArea
             WindowState = FormWindowState.Maximized
             Dim statusStrip As New StatusStrip
             statusStrip.Items.Add(m_Status)

@@ -426,6 +426,13 @@ Namespace DevExpress.XtraBars
     <ToolboxItem(False)>
     Public Class PopupMenu
         Inherits Component
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Private ReadOnly m_ItemLinks As BarItemLinkCollection
         Private ReadOnly m_LinksPersistInfo As LinksInfo

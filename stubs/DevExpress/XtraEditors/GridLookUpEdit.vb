@@ -20,7 +20,7 @@ Namespace DevExpress.XtraEditors.Repository
         End Sub
 
         ''' The grid view (DevExpress.XtraGrid.Views.Grid.GridView) whose visible columns the drop-down shows.
-        Public Property View As Object
+        Public Property View As DevExpress.XtraGrid.Views.Grid.GridView = New DevExpress.XtraGrid.Views.Grid.GridView()
 
         ''' The drop-down columns: the View's visible columns (FieldName, Caption), else DisplayMember.
         Friend Function PopupColumns() As List(Of LookUpColumnInfo)

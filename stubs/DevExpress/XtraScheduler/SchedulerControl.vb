@@ -10,7 +10,7 @@ Namespace DevExpress.XtraScheduler
     <DesignerCategory("Code")>
     Public Class SchedulerControl
         Inherits Control
-        Implements ISupportInitialize
+        Implements ISupportInitialize, IServiceProvider
 
         Private Const RulerWidth As Integer = 52
         Private Const HeaderHeight As Integer = 22
@@ -247,7 +247,7 @@ Namespace DevExpress.XtraScheduler
             m_Initializing = False
             LayoutChanged()
         End Sub
-        Public Shadows Function GetService(serviceType As Type) As Object
+        Public Shadows Function GetService(serviceType As Type) As Object Implements IServiceProvider.GetService
             Dim s As Object = Nothing
             If m_Services.TryGetValue(serviceType, s) Then Return s
             Return MyBase.GetService(serviceType)
