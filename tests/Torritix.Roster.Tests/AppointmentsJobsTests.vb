@@ -1,0 +1,179 @@
+Imports DevExpress.XtraBars
+Imports DevExpress.XtraScheduler
+Imports Torritix.AppConfig
+Imports Torritix.Common.DevTypes
+Imports Torritix.Data
+
+' The jobs of the Appointments screen, each through the screen's own handlers.
+<Collection("Database")>
+Public Class AppointmentsJobsTests
+
+    Private Shared ReadOnly Tomorrow As Date = Date.Today.AddDays(1)
+
+    <Fact>
+    Public Sub OpensWithTheEmployeesAsResourcesAndTheirAppointments()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Date.Today)
+        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddHours(10), Sub(a) a.col_EmployeeID = AppointmentsFixture.Ids(emp))
+        Dim screen = UiFixture.Open(Of Appointments)()
+        Try
+            Dim scheduler = AppointmentsFixture.Scheduler(screen)
+            Assert.Contains(scheduler.Storage.Resources.Items, Function(r) r.Id.ToString = emp.ToString)
+            Assert.Equal(emp.ToString, AppointmentsFixture.Shown(screen, aptId).ResourceId.ToString)
+            Assert.NotNull(UiFixture.Field(screen, "SqlChangeNotificationService1"))
+            Assert.NotNull(UiFixture.Field(screen, "m_CustomerAndAnimalSearchHandler"))
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RefreshShowsAppointmentsStoredSinceTheScreenOpened()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Date.Today)
+        Dim screen = UiFixture.Open(Of Appointments)()
+        Try
+            Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddHours(11), Sub(a) a.col_EmployeeID = AppointmentsFixture.Ids(emp))
+            Assert.Null(AppointmentsFixture.Shown(screen, aptId))
+            CType(UiFixture.Field(screen, "BarButtonItemRefresh"), BarButtonItem).PerformClick()
+            UiFixture.Pump()
+            Assert.NotNull(AppointmentsFixture.Shown(screen, aptId))
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MyScheduleShowsOnlyTheUsersEmployeeAndDelegees()
+        AppointmentsFixture.RosteredEmployee(Date.Today)
+        Dim delegee = AppointmentsFixture.RosteredEmployee(Date.Today, False)
+        Dim other = AppointmentsFixture.RosteredEmployee(Date.Today, False)
+        Dim screen = UiFixture.Open(Of Appointments)()
+        Try
+            Dim mine = Utility.GetCurrentUserResourceID(CType(UiFixture.Field(screen, "m_EmployeeList"), List(Of tbl_RosterEmployee)), AdminId())
+            DbFixture.Insert(New tbl_RosterEmployeeDelegate With {.col_Delegator = mine, .col_Delegee = delegee, .col_CanViewPrivateAppointments = True})
+            Dim visible = Function() AppointmentsFixture.Scheduler(screen).ActiveView.GetResources().Cast(Of Resource).Select(Function(r) CInt(r.Id)).ToList()
+            Dim item = CType(UiFixture.Field(screen, "BarButtonItemMySchedule"), BarButtonItem)
+
+            item.PerformClick()
+            UiFixture.Pump()
+            Assert.Equal({delegee, mine}.OrderBy(Function(i) i), visible().Where(Function(i) i = delegee OrElse i = mine OrElse i = other).OrderBy(Function(i) i))
+            Assert.All(visible(), Sub(i) Assert.True(i = mine OrElse Utility.GetCurrentUserDelegeeesList(mine).Contains(i)))
+
+            item.PerformClick()
+            UiFixture.Pump()
+            Assert.Contains(other, visible())
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GroupsByDateOrResourceAndByFunctionOrEmployee()
+        Dim functionId = DbFixture.Insert(New tbl_RosterFunction With {.col_Name = "Surgery " & DbFixture.Unique(), .col_UseInAppointments = True}).col_ID
+        Dim screen = UiFixture.Open(Of Appointments)()
+        Try
+            Dim scheduler = AppointmentsFixture.Scheduler(screen)
+            CType(UiFixture.Field(screen, "BarButtonItemGroupByDate"), BarButtonItem).PerformClick()
+            Assert.Equal(SchedulerGroupType.Date, scheduler.GroupType)
+            CType(UiFixture.Field(screen, "BarButtonItemGroupByResource"), BarButtonItem).PerformClick()
+            Assert.Equal(SchedulerGroupType.Resource, scheduler.GroupType)
+
+            Dim combo = CType(UiFixture.Field(screen, "ComboBoxEditResource"), DevExpress.XtraEditors.ComboBoxEdit)
+            combo.SelectedIndex = 0
+            UiFixture.Pump()
+            Assert.Equal(Enumerators.GroupByEnum.Function, UiFixture.Field(screen, "GroupBy"))
+            Assert.Contains(scheduler.Storage.Resources.Items, Function(r) r.Id.ToString = functionId.ToString)
+            combo.SelectedIndex = 1
+            UiFixture.Pump()
+            Assert.Equal(Enumerators.GroupByEnum.Employee, UiFixture.Field(screen, "GroupBy"))
+            Assert.DoesNotContain(scheduler.Storage.Resources.Items, Function(r) TypeOf r.GetSourceObject(scheduler.Storage) Is tbl_RosterFunction)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DragFromTheBookingPanelBooksTheAppointmentSilently()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim phone = "07" & DbFixture.Unique()
+        Dim customer = AppointmentsFixture.CustomerWithAnimal(phone)
+        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Settings.Enterprise.CreateAppointmentSilently = True
+        Try
+            CType(UiFixture.Field(screen, "ButtonEditPhone"), Control).Text = phone
+            UiFixture.CallPrivate(screen, "SearchForCustomerByPhoneNumber", phone)
+            UiFixture.Pump()
+            Dim animals = CType(UiFixture.Field(screen, "ListViewAnimals"), ListView)
+            For Each item As ListViewItem In animals.Items
+                item.Checked = True
+            Next
+            CType(UiFixture.Field(screen, "TextEditSubject"), Control).Text = "Vaccination " & customer.Item1
+            Dim scheduler = AppointmentsFixture.Scheduler(screen)
+            Dim pt = scheduler.PointToScreen(AppointmentsFixture.CellPoint(scheduler, emp, Tomorrow.AddHours(10)))
+            Dim data As New DataObject(UiFixture.Field(screen, "LayoutControlAppointment"))
+            Dim shown = AppointmentsFixture.Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(screen, "SchedulerControl1_DragDrop", scheduler,
+                                                                          New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move)))
+            Assert.Empty(shown)
+            Using ctx As New TorriTixDataContext
+                Dim row = ctx.tbl_RosterAppointments.Single(Function(a) a.col_CustomerID = customer.Item1)
+                Assert.Equal(Tomorrow.AddHours(10), row.col_StartDate)
+                Assert.Equal("Vaccination " & customer.Item1, row.col_Subject)
+                Assert.Contains(customer.Item2, Utility.AnimalXMLDeserializeToList(row.col_AnimalID))
+                Assert.Contains(emp, Utility.DeserializeResourceIds(row.col_EmployeeID))
+                CType(UiFixture.Field(screen, "BarButtonItemRefresh"), BarButtonItem).PerformClick()
+                UiFixture.Pump()
+                Assert.NotNull(AppointmentsFixture.Shown(screen, row.col_ID))
+            End Using
+        Finally
+            Settings.Enterprise.CreateAppointmentSilently = False
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MovingAnAppointmentSavesItAndIntoThePastIsRefused()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim customer = AppointmentsFixture.CustomerWithAnimal()
+        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
+                                                                                                          a.col_EmployeeID = AppointmentsFixture.Ids(emp)
+                                                                                                          a.col_Subject = "Check"
+                                                                                                          a.col_CustomerID = customer.Item1
+                                                                                                          a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
+                                                                                                      End Sub)
+        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Try
+            Dim apt = AppointmentsFixture.Shown(screen, aptId)
+            AppointmentsFixture.Answering(DialogResult.OK, Sub() apt.Start = Tomorrow.AddHours(13))
+            Assert.Equal(Tomorrow.AddHours(13), AppointmentsFixture.Row(aptId).col_StartDate)
+            Assert.Equal(Tomorrow.AddHours(14), AppointmentsFixture.Row(aptId).col_EndDate)
+
+            Dim shown = AppointmentsFixture.Answering(DialogResult.OK, Sub() apt.Start = Date.Today.AddDays(-1).AddHours(13))
+            Assert.Single(shown)
+            Assert.Equal(Tomorrow.AddHours(13), AppointmentsFixture.Row(aptId).col_StartDate)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAnAppointmentAsksAndMarksItDeleted()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim customer = AppointmentsFixture.CustomerWithAnimal()
+        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
+                                                                                                          a.col_EmployeeID = AppointmentsFixture.Ids(emp)
+                                                                                                          a.col_Subject = "Check"
+                                                                                                          a.col_CustomerID = customer.Item1
+                                                                                                          a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
+                                                                                                      End Sub)
+        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Try
+            Dim apt = AppointmentsFixture.Shown(screen, aptId)
+            Assert.Single(AppointmentsFixture.Answering(DialogResult.No, Sub() apt.Delete()))
+            Assert.False(AppointmentsFixture.Row(aptId).col_Deleted)
+            Assert.Single(AppointmentsFixture.Answering(DialogResult.Yes, Sub() apt.Delete()))
+            Assert.True(AppointmentsFixture.Row(aptId).col_Deleted)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+End Class
