@@ -380,7 +380,7 @@ Partial Public Class Appointments
         new_apt.StatusKey = Torritix.Common.DevTypes.AppointmentStatus.None
         new_apt.Subject = TextEditSubject.Text
         new_apt.Description = MemoEditDescription.Text
-        new_apt.CustomFields("AppointmentTypeID") = AppointmentTypes.Roster
+        new_apt.CustomFields("AppointmentTypeID") = AppointmentTypes.Client_Appointments
         If Me.LayoutControlAppointment.Tag IsNot Nothing Then new_apt.CustomFields("TaskID") = Me.LayoutControlAppointment.Tag
         ' Label, location and status are taken over from the dragged appointment only while its
         ' subject is still unchanged in the editor.

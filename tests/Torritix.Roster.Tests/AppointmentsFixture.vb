@@ -13,10 +13,10 @@ Module AppointmentsFixture
         End Using
     End Function
 
-    ''' <summary>An employee shown in appointments (linked to the signed-in user when pLinked), on the roster pDay 08-16.</summary>
-    Function RosteredEmployee(ByVal pDay As Date, Optional ByVal pLinked As Boolean = True) As Integer
+    ''' <summary>An employee shown in appointments (linked to the signed-in user when pLinked; at most pConcurrent appointments at a time), on the roster pDay 08-16.</summary>
+    Function RosteredEmployee(ByVal pDay As Date, Optional ByVal pLinked As Boolean = True, Optional ByVal pConcurrent As Integer = 1) As Integer
         Dim id = DbFixture.Insert(New tbl_RosterEmployee With {.col_FirstName = "Ann", .col_LastName = "Apt" & DbFixture.Unique(),
-                                  .col_UseInAppointments = True, .col_RefUserID = If(pLinked, AdminId(), CType(Nothing, Integer?))}).col_ID
+                                  .col_UseInAppointments = True, .col_ConcurrentAppointments = pConcurrent, .col_RefUserID = If(pLinked, AdminId(), CType(Nothing, Integer?))}).col_ID
         DbFixture.Appointment(AppointmentTypes.Roster, pDay.AddHours(8), Sub(a)
                                                                               a.col_EndDate = pDay.AddHours(16)
                                                                               a.col_EmployeeID = Ids(id)
@@ -41,27 +41,27 @@ Module AppointmentsFixture
         Return CType(UiFixture.Field(pScreen, "SchedulerControl1"), SchedulerControl)
     End Function
 
-    ''' <summary>The screen showing the day view of pDay with only employee pEmployeeId checked in the resource list.</summary>
-    Function OpenOn(ByVal pDay As Date, ByVal pEmployeeId As Integer) As Appointments
+    ''' <summary>The screen showing the day view of pDay with all resources on one page.</summary>
+    Function OpenOn(ByVal pDay As Date) As Appointments
         Dim screen = UiFixture.Open(Of Appointments)()
         screen.GotoDatetime(pDay.AddHours(8))
         UiFixture.Pump()
-        Dim list As Object = UiFixture.Field(screen, "ResourcesCheckedListBoxControl1")
-        list.UnCheckAll()
-        For i = 0 To list.Items.Count - 1
-            If list.Items.Item(i).Value.ToString = pEmployeeId.ToString Then list.SetItemCheckState(i, CheckState.Checked)
-        Next
+        Scheduler(screen).DayView.ResourcesPerPage = 0
         UiFixture.Pump()
         Return screen
     End Function
 
     ''' <summary>A point (client coordinates of the scheduler) in the cell of pResourceId that starts at pStart.</summary>
     Function CellPoint(ByVal pScheduler As SchedulerControl, ByVal pResourceId As Integer, ByVal pStart As Date) As Point
-        For y = 2 To pScheduler.Height - 2 Step 4
-            For x = 2 To pScheduler.Width - 2 Step 8
-                Dim hit = pScheduler.ActiveView.ViewInfo.CalcHitInfo(New Point(x, y), True)
-                If hit.HitTest = DevExpress.XtraScheduler.Drawing.SchedulerHitTest.Cell AndAlso hit.ViewInfo.Interval.Start = pStart AndAlso
-                    hit.ViewInfo.Resource.Id.ToString = pResourceId.ToString Then Return New Point(x, y)
+        Dim hitAt = Function(x As Integer, y As Integer) pScheduler.ActiveView.ViewInfo.CalcHitInfo(New Point(x, y), True)
+        For y = 2 To pScheduler.Height - 2 Step 2
+            For x = pScheduler.Width \ 2 To pScheduler.Width - 2 Step 40
+                Dim row = hitAt(x, y)
+                If row.HitTest <> DevExpress.XtraScheduler.Drawing.SchedulerHitTest.Cell OrElse row.ViewInfo.Interval.Start <> pStart Then Continue For
+                For x2 = 2 To pScheduler.Width - 2 Step 2
+                    Dim hit = hitAt(x2, y)
+                    If hit.HitTest = DevExpress.XtraScheduler.Drawing.SchedulerHitTest.Cell AndAlso hit.ViewInfo.Resource.Id.ToString = pResourceId.ToString Then Return New Point(x2, y)
+                Next
             Next
         Next
         Throw New InvalidOperationException("No cell of resource " & pResourceId & " at " & pStart.ToString)
@@ -90,7 +90,8 @@ Module AppointmentsFixture
                                        For Each f In Application.OpenForms.Cast(Of Form).ToList()
                                            If f.Modal AndAlso Not known.Contains(f) AndAlso f.Visible Then
                                                known.Add(f)
-                                               captions.Add(f.Text)
+                                               Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                               captions.Add(f.Text & If(text Is Nothing, "", ": " & CStr(text.GetValue(f))))
                                                If pOnDialog IsNot Nothing Then pOnDialog(f)
                                                f.DialogResult = pAnswer
                                            End If

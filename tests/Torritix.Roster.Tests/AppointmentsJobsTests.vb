@@ -96,7 +96,7 @@ Public Class AppointmentsJobsTests
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim phone = "07" & DbFixture.Unique()
         Dim customer = AppointmentsFixture.CustomerWithAnimal(phone)
-        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Dim screen = AppointmentsFixture.OpenOn(Tomorrow)
         Settings.Enterprise.CreateAppointmentSilently = True
         Try
             CType(UiFixture.Field(screen, "ButtonEditPhone"), Control).Text = phone
@@ -112,7 +112,7 @@ Public Class AppointmentsJobsTests
             Dim data As New DataObject(UiFixture.Field(screen, "LayoutControlAppointment"))
             Dim shown = AppointmentsFixture.Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(screen, "SchedulerControl1_DragDrop", scheduler,
                                                                           New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move)))
-            Assert.Empty(shown)
+            Assert.True(shown.Count = 0, String.Join("|", shown))
             Using ctx As New TorriTixDataContext
                 Dim row = ctx.tbl_RosterAppointments.Single(Function(a) a.col_CustomerID = customer.Item1)
                 Assert.Equal(Tomorrow.AddHours(10), row.col_StartDate)
@@ -131,7 +131,7 @@ Public Class AppointmentsJobsTests
 
     <Fact>
     Public Sub MovingAnAppointmentSavesItAndIntoThePastIsRefused()
-        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow, pConcurrent:=2)
         Dim customer = AppointmentsFixture.CustomerWithAnimal()
         Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
                                                                                                           a.col_EmployeeID = AppointmentsFixture.Ids(emp)
@@ -139,10 +139,11 @@ Public Class AppointmentsJobsTests
                                                                                                           a.col_CustomerID = customer.Item1
                                                                                                           a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
                                                                                                       End Sub)
-        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Dim screen = AppointmentsFixture.OpenOn(Tomorrow)
         Try
             Dim apt = AppointmentsFixture.Shown(screen, aptId)
-            AppointmentsFixture.Answering(DialogResult.OK, Sub() apt.Start = Tomorrow.AddHours(13))
+            Dim moved = AppointmentsFixture.Answering(DialogResult.OK, Sub() apt.Start = Tomorrow.AddHours(13))
+            Assert.True(moved.Count = 0, String.Join("|", moved))
             Assert.Equal(Tomorrow.AddHours(13), AppointmentsFixture.Row(aptId).col_StartDate)
             Assert.Equal(Tomorrow.AddHours(14), AppointmentsFixture.Row(aptId).col_EndDate)
 
@@ -164,7 +165,7 @@ Public Class AppointmentsJobsTests
                                                                                                           a.col_CustomerID = customer.Item1
                                                                                                           a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
                                                                                                       End Sub)
-        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Dim screen = AppointmentsFixture.OpenOn(Tomorrow)
         Try
             Dim apt = AppointmentsFixture.Shown(screen, aptId)
             Assert.Single(AppointmentsFixture.Answering(DialogResult.No, Sub() apt.Delete()))
