@@ -177,4 +177,69 @@ Public Class AppointmentsJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AChangeMadeOnAnotherConnectionIsNotifiedAndTheScreenReloads()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Date.Today)
+        Dim screen = UiFixture.Open(Of Appointments)()
+        Try
+            Dim raised = False
+            Dim service = CType(UiFixture.Field(screen, "SqlChangeNotificationService1"), Torritix.SQLChangeNotificationServiceLib.SQLChangeNotificationService)
+            AddHandler service.SubscriptionHasChanged, Sub() raised = True
+            Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddHours(12), Sub(a) a.col_EmployeeID = AppointmentsFixture.Ids(emp))
+            Assert.True(AppointmentsFixture.WaitFor(Function() raised, 15))
+            Assert.True(AppointmentsFixture.WaitFor(Function() AppointmentsFixture.Shown(screen, aptId) IsNot Nothing, 5))
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnAppointmentsSmsIsSentAndDeletedThroughTheGateway()
+        Dim customer = AppointmentsFixture.CustomerWithAnimal("0701" & DbFixture.Unique())
+        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddDays(3).AddHours(10), Sub(a)
+                                                                                                                        a.col_CustomerID = customer.Item1
+                                                                                                                        a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
+                                                                                                                        a.col_SmsIsSent = True
+                                                                                                                    End Sub)
+        UiFixture.MainWindow()
+        ' The gateway's answers come back on this thread (the windows' thread), as on the screen's.
+        Dim gui As New WindowsFormsSynchronizationContext()
+        Dim handler As New Torritix.Communication.Appointments.SmsHandler(gui)
+        Dim alerts As New List(Of String)
+        AddHandler handler.ShowAlertInfo, Sub(o, e) alerts.Add(e.AlertText)
+        handler.SendSms(AppointmentsFixture.Row(aptId), SmsMessageType.Reminder)
+        Dim sent = Function() handler.GetExistingSmsMessagesForAppointment(AppointmentsFixture.Row(aptId))
+        Assert.True(AppointmentsFixture.WaitFor(Function() sent().Count = 1), String.Join("|", alerts))
+        Dim guid = sent()(0).MessageGuid
+        Dim message = Torritix.Host.SmsGateway.Instance.Messages.Single(Function(m) m.Guid = guid)
+        Assert.Equal(Date.Today.AddDays(2).AddHours(10), message.DeliverAt)
+
+        Assert.Equal(String.Empty, AppointmentService.DeleteAppointment(aptId, gui))
+        Assert.True(AppointmentsFixture.Row(aptId).col_Deleted)
+        Assert.True(AppointmentsFixture.WaitFor(Function() Not Torritix.Host.SmsGateway.Instance.Messages.Any(Function(m) m.Guid = guid)))
+        Assert.Empty(sent())
+    End Sub
+
+    <Fact>
+    Public Sub SearchByPhoneFillsTheCustomerOrAsksWhichOne()
+        Dim phone = "08" & DbFixture.Unique()
+        Dim first = AppointmentsFixture.CustomerWithAnimal(phone)
+        Dim screen = UiFixture.Open(Of Appointments)()
+        Try
+            Dim customerEdit = CType(UiFixture.Field(screen, "SearchableGridLookUpEditCustomer"), DevExpress.XtraEditors.BaseEdit)
+            UiFixture.CallPrivate(screen, "SearchForCustomerByPhoneNumber", phone)
+            Assert.Equal(first.Item1, CInt(customerEdit.EditValue))
+            Assert.Equal(1, CType(UiFixture.Field(screen, "ListViewAnimals"), ListView).Items.Count)
+
+            AppointmentsFixture.CustomerWithAnimal(phone)
+            customerEdit.EditValue = Nothing
+            Dim dialogs As New List(Of Type)
+            AppointmentsFixture.Answering(DialogResult.Cancel, Sub() UiFixture.CallPrivate(screen, "SearchForCustomerByPhoneNumber", phone), Sub(f) dialogs.Add(f.GetType()))
+            Assert.Equal({GetType(DuplicateCustomersFoundInDbDialog)}, dialogs)
+            Assert.Null(customerEdit.EditValue)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
 End Class
