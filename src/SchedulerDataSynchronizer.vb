@@ -10,6 +10,7 @@ Imports Torritix.Data
 Imports System.Data.SqlClient
 Imports System.Data.Common
 Imports Torritix.Interop
+Imports Torritix.Security
 
 
 ''' <summary>
