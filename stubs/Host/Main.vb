@@ -1,7 +1,8 @@
 ' Stand-in for the practice program's main window (the MDI parent named "Main"): opens this
 ' module's screens for real and answers the calls into the program's other modules with plain
 ' windows (RequestWindow, RecordWindow) that say what was asked. It is the program's
-' Interop.Interfaces.Main and connects SendSms to the SMS gateway stand-in.
+' Interop.Interfaces.Main. It leaves the clinic without an SMS subscription: SendSms is connected to
+' the gateway stand-in only by a test's own call (SendSms.Service = SmsGateway.Instance).
 Imports Torritix.Common.Bll
 Imports Torritix.Common.DevTypes
 Imports Torritix.Communication
@@ -29,7 +30,6 @@ Namespace Torritix.Host
             statusStrip.Items.Add(m_Status)
             Controls.Add(statusStrip)
             Interfaces.Main = Me
-            SendSms.Service = SmsGateway.Instance
         End Sub
 
         Public ReadOnly Property MainHandler As IMainHandler Implements IFormControl.MainHandler
