@@ -70,7 +70,7 @@ Partial Public Class ImportWizard
             usersToImport = From u In Me.m_Context.tbl_Users
                             Where Not importedEmployeeIds.Contains(u.col_ID) AndAlso
                                   Not importedFunctionIds.Contains(u.col_ID) AndAlso
-                                  u.col_EndDate = Nothing
+                                  u.col_EndDate Is Nothing
                             Select u
                             Order By u.col_Name
 

@@ -285,7 +285,7 @@ Partial Public Class ImportWizard
         End If
         ' SingleOrDefault returns 0 when nothing matches, and throws if two employees share the
         ' same col_OldID.
-        Return m_EmployeeList.Where(Function(e) e.col_OldID = poldUserID).Select(Function(e) e.col_ID).SingleOrDefault
+        Return m_EmployeeList.Where(Function(e) e.col_OldID.Equals(poldUserID)).Select(Function(e) e.col_ID).SingleOrDefault
 
     End Function
 
@@ -293,7 +293,7 @@ Partial Public Class ImportWizard
         If m_FunctionList Is Nothing Then
             m_FunctionList = m_Context.tbl_RosterFunctions.ToList
         End If
-        Return m_FunctionList.Where(Function(e) e.col_OldID = poldUserID).Select(Function(e) e.col_ID).SingleOrDefault
+        Return m_FunctionList.Where(Function(e) e.col_OldID.Equals(poldUserID)).Select(Function(e) e.col_ID).SingleOrDefault
 
     End Function
 

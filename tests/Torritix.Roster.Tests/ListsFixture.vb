@@ -22,21 +22,28 @@ Module ListsFixture
     ''' <summary>Runs pAct and answers each message box it shows with pAnswer; gives the boxes' captions.</summary>
     Function Answering(ByVal pAnswer As DialogResult, ByVal pAct As Action) As List(Of String)
         Dim captions As New List(Of String)
+        WhileModal(pAct, Function(f)
+                             If Not f.GetType().Name.Contains("MessageBox") Then Return False
+                             captions.Add(f.Text)
+                             f.DialogResult = pAnswer
+                             Return True
+                         End Function)
+        Return captions
+    End Function
+
+    ''' <summary>Runs pAct; each form it opens is handed once to pOnForm, which tells whether it took it.</summary>
+    Sub WhileModal(ByVal pAct As Action, ByVal pOnForm As Func(Of Form, Boolean))
         Dim seen As New HashSet(Of Form)
-        Using timer As New Timer With {.Interval = 50}
+        Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()
                                        For Each f In Application.OpenForms.Cast(Of Form).ToList
-                                           If f.GetType().Name.Contains("MessageBox") AndAlso seen.Add(f) Then
-                                               captions.Add(f.Text)
-                                               f.DialogResult = pAnswer
-                                           End If
+                                           If f.Visible AndAlso Not seen.Contains(f) AndAlso pOnForm(f) Then seen.Add(f)
                                        Next
                                    End Sub
             timer.Start()
             pAct()
         End Using
-        Return captions
-    End Function
+    End Sub
 
     ''' <summary>A string of the module's resources (My.Resources), as its forms show it.</summary>
     Function Res(ByVal pName As String) As String

@@ -286,7 +286,7 @@ Namespace DevExpress.XtraGrid
             If view Is Nothing Then Return
             Dim cols = view.VisibleColumnsInOrder()
             Dim lines As New List(Of String) From {String.Join(sep, cols.Select(Function(c) c.GetCaption()))}
-            For r As Integer = 0 To view.RowCount - 1
+            For r As Integer = 0 To view.DataRowCount - 1
                 Dim handle As Integer = r
                 lines.Add(String.Join(sep, cols.Select(Function(c) view.GetRowCellDisplayText(handle, c))))
             Next

@@ -341,9 +341,11 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Property ActiveFilterString As String = ""
         Public Property ActiveFilterEnabled As Boolean = True
 
+        ' A grid view's new item row shown at the bottom counts as one more row.
         Public ReadOnly Property RowCount As Integer
             Get
-                Return m_Rows.Count
+                Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(Me, DevExpress.XtraGrid.Views.Grid.GridView)
+                Return m_Rows.Count + If(view IsNot Nothing AndAlso view.OptionsView.NewItemRowPosition = DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.Bottom, 1, 0)
             End Get
         End Property
 
@@ -1084,7 +1086,8 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Sub
 
         Private Sub OnCurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If m_Filling Then Return
+            ' Without a data source no row takes the focus (the grid's own binding moves its current cell).
+            If m_Filling OrElse SourceListOrNothing() Is Nothing Then Return
             Dim cell As DataGridViewCell = Grid.CurrentCell
             If cell Is Nothing Then Return
             Dim h As Integer = cell.RowIndex
