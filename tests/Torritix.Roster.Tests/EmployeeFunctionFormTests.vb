@@ -73,7 +73,10 @@ Public Class EmployeeFunctionFormTests
         Dim dept = Department()
         Dim busy = Employee()
         Appointment(AppointmentTypes.Roster, New Date(2032, 3, 1, 9, 0, 0), Sub(a) a.col_EmployeeID = Resources(busy))
-        Dim free = Employee()
+        Dim free As Integer
+        Do ' an employee that no other test's appointment names by a fixed id
+            free = Employee()
+        Loop While SchedulerService.Instance.CheckIfEmployeeHasAppointments(free)
         Insert(New tbl_RosterEmployeeDepartment With {.col_EmployeeID = free, .col_DepartmentID = dept.col_ID, .col_UserID = 1})
         Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = free, .col_FunctionID = RosterFunction(dept.col_ID)})
         Insert(New tbl_RosterEmployeeDelegate With {.col_Delegator = busy, .col_Delegee = free, .col_UserID = 1})
@@ -172,7 +175,10 @@ Public Class EmployeeFunctionFormTests
         Dim dept = Department()
         Dim busy = RosterFunction(dept.col_ID)
         Appointment(AppointmentTypes.Roster, New Date(2032, 3, 2, 9, 0, 0), Sub(a) a.col_FunctionID = Resources(busy))
-        Dim free = RosterFunction(dept.col_ID)
+        Dim free As Integer
+        Do ' a function that no other test's appointment names by a fixed id
+            free = RosterFunction(dept.col_ID)
+        Loop While SchedulerService.Instance.CheckIfFunctionHasAppointments(free)
         Dim emp = Employee()
         Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = emp, .col_FunctionID = free})
         Insert(New tbl_RosterFunctionDelegate With {.col_FunctionID = free, .col_Delegee = emp, .col_UserID = 1})

@@ -208,7 +208,8 @@ Namespace DevExpress.XtraScheduler.UI
 
         Protected Overrides Sub OnItemCheck(ice As System.Windows.Forms.ItemCheckEventArgs)
             MyBase.OnItemCheck(ice)
-            If m_Control IsNot Nothing Then m_Control.BeginInvoke(New MethodInvoker(AddressOf m_Control.Refresh))
+            ' A scheduler without its window yet has nothing to repaint.
+            If m_Control IsNot Nothing AndAlso m_Control.IsHandleCreated Then m_Control.BeginInvoke(New MethodInvoker(AddressOf m_Control.Refresh))
         End Sub
 
         Public Sub CheckAll()
