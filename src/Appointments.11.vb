@@ -89,8 +89,7 @@ Partial Public Class Appointments
 
                         Next
                     End If
-                    ' m_cellFunctionName must not be Nothing here, because .Equals on Nothing
-                    ' throws. A label is drawn only when a run of cells with the same text ends.
+                    ' A label is drawn only when a run of cells with the same text ends.
                     ' It is drawn over the whole run's bounds, while painting the first cell whose
                     ' text differs.
                     If Not m_cellFunctionName.Equals(cell.ToolTipText) Then

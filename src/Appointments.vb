@@ -131,7 +131,7 @@ Partial Public Class Appointments
     ''' </summary>
     Private m_EmployeeID As Integer
 
-    Private m_cellFunctionName As String
+    Private m_cellFunctionName As String = String.Empty
     Private m_ChangingAppointment As Appointment
 
     Private m_Clinics As List(Of tbl_Clinic)

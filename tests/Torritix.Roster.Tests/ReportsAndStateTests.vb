@@ -43,9 +43,7 @@ Public Class ReportsAndStateTests
         Assert.Equal({2.0, 3.0, 0.0, 1.5}, {row.WorkTimeHours, row.RosterHours, row.PrivateHours, row.CustomerHours})
     End Sub
 
-    ' Fails: the box is saved under "CheckEditShowPeopleNotAtWork|Checked" (FindForm is Nothing once its dock
-    ' panel is laid out) but read back at Load under "Appointments.CheckEditShowPeopleNotAtWork|Checked".
-    <Fact(Skip:="ControlState key changes with the control's place (lib/Torritix/Security/ControlState.GetKey / dock stand-in)")>
+    <Fact>
     Public Sub AScreensCheckBoxIsAsTheUserLeftItWhenTheScreenOpensAgain()
         Dim screen = UiFixture.Open(Of Appointments)()
         Dim check = CType(UiFixture.Field(screen, "CheckEditShowPeopleNotAtWork"), CheckEdit)
@@ -57,7 +55,7 @@ Public Class ReportsAndStateTests
 
         Dim again = UiFixture.Open(Of Appointments)()
         Try
-                Assert.Equal(wanted, CType(UiFixture.Field(again, "CheckEditShowPeopleNotAtWork"), CheckEdit).Checked)
+            Assert.Equal(wanted, CType(UiFixture.Field(again, "CheckEditShowPeopleNotAtWork"), CheckEdit).Checked)
         Finally
             again.Close()
         End Try
