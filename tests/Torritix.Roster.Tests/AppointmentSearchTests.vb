@@ -72,20 +72,22 @@ Public Class AppointmentSearchTests
     Public Sub AnimalAndResourceAreMatchedInTheirXmlLists()
         Dim subject = "search" & Unique()
         Dim start As New Date(2031, 3, 1, 10, 0, 0)
+        ' Ids no row of the database has, so that no other test's employee or function is touched.
+        Dim a1 = Unique(), a2 = Unique(), a3 = Unique(), r1 = Unique(), r2 = Unique(), r3 = Unique()
         Dim first = Visit(subject, start, Sub(a)
-                                              a.col_AnimalID = "<Animals><Animal AnimalID=""11""/><Animal AnimalID=""12""/></Animals>"
-                                              a.col_EmployeeID = "<ResourceIds><ResourceId Type=""System.Int32"" Value=""21""/></ResourceIds>"
-                                              a.col_FunctionID = "<ResourceIds><ResourceId Type=""System.Int32"" Value=""31""/></ResourceIds>"
+                                              a.col_AnimalID = "<Animals><Animal AnimalID=""" & a1 & """/><Animal AnimalID=""" & a2 & """/></Animals>"
+                                              a.col_EmployeeID = "<ResourceIds><ResourceId Type=""System.Int32"" Value=""" & r1 & """/></ResourceIds>"
+                                              a.col_FunctionID = "<ResourceIds><ResourceId Type=""System.Int32"" Value=""" & r2 & """/></ResourceIds>"
                                           End Sub)
         Dim second = Visit(subject, start, Sub(a)
-                                               a.col_AnimalID = "<Animals><Animal AnimalID=""13""/></Animals>"
-                                               a.col_EmployeeID = "<ResourceIds><ResourceId Type=""System.Int32"" Value=""22""/></ResourceIds>"
-                                               a.col_FunctionID = "<ResourceIds><ResourceId Type=""System.Int32"" Value=""21""/></ResourceIds>"
+                                               a.col_AnimalID = "<Animals><Animal AnimalID=""" & a3 & """/></Animals>"
+                                               a.col_EmployeeID = "<ResourceIds><ResourceId Type=""System.Int32"" Value=""" & r3 & """/></ResourceIds>"
+                                               a.col_FunctionID = "<ResourceIds><ResourceId Type=""System.Int32"" Value=""" & r1 & """/></ResourceIds>"
                                            End Sub)
 
-        Assert.Equal({first}, Search(subject, pAnimalID:=12))
-        Assert.Equal({first}, Search(subject, pResourceID:=21))
-        Assert.Equal({second}, Search(subject, pResourceID:=21, pSearchByFunction:=True))
+        Assert.Equal({first}, Search(subject, pAnimalID:=a2))
+        Assert.Equal({first}, Search(subject, pResourceID:=r1))
+        Assert.Equal({second}, Search(subject, pResourceID:=r1, pSearchByFunction:=True))
     End Sub
 
     <Fact>
