@@ -6,7 +6,7 @@ INSERT INTO tbl_Clinics (col_ID, col_Clinic, col_ConsernID, col_VisitAddress) VA
 INSERT INTO tbl_Departments (col_ID, col_Department, col_ClinicID, col_VisitAddress) VALUES (1, 'Department', 1, NULL);
 
 INSERT INTO tbl_Users (col_ID, col_Name, col_FirstName, col_LastName, col_EndDate, col_IsResponsiblePersonal)
-VALUES (1, 'admin', NULL, NULL, NULL, 0);
+VALUES (1, 'admin', 'Admin', 'Clinic', NULL, 0);
 INSERT INTO tbl_UserAccountClients (col_UserID, col_DepartmentID) VALUES (1, 1);
 
 -- col_ContactTypeEnumID: 1 phone (business / telephone number), 2 mobile (cellular), 3 e-mail, 4 fax, 5 private phone
