@@ -33,6 +33,15 @@ Namespace DevExpress.XtraScheduler
                 If Changed IsNot Nothing Then Changed(name)
             End Set
         End Property
+        ' By position: the fields in the order of the storage's custom field mappings.
+        Default Public Property Item(index As Integer) As Object
+            Get
+                Return m_Values.Values.ElementAt(index)
+            End Get
+            Set(value As Object)
+                Me(m_Values.Keys.ElementAt(index)) = value
+            End Set
+        End Property
         Public ReadOnly Property Count As Integer
             Get
                 Return m_Values.Count
