@@ -395,12 +395,13 @@ Public Class FormSearch
 
         If animalId > 0 Then
 
+            SetAnimal(animalId)
+
             If SearchableGridLookUpEditAnimalAndOwner.Properties.DataSource IsNot Nothing Then
                 If TypeOf SearchableGridLookUpEditAnimalAndOwner.Properties.DataSource Is BindingSource Then
                     ' A value arriving while the bound list is empty is loaded directly, so the
                     ' editor can show its text.
                     If CType(SearchableGridLookUpEditAnimalAndOwner.Properties.DataSource, BindingSource).Count = 0 Then
-                        SetAnimal(animalId)
                         LoadAnimalAndOwner(animalId)
                     End If
                 End If
