@@ -203,8 +203,10 @@ Public Class CustomerAppointmentEditFormTests
         Animal(plain)
         Dim apt = ui.NewAppointment(16)
         ui.Answer = DialogResult.No
+        Torritix.Journal.WebServiceClient.SendSms.Service = Torritix.Host.SmsGateway.Instance
 
-        ui.Edit(apt, Sub(f)
+        Try
+            ui.Edit(apt, Sub(f)
                          Dim info = UiFixture.Field(f, "SimpleLabelItemInfo")
                          PickCustomer(f, referred)
                          Assert.True(f.CheckEditSendSMS.Enabled AndAlso f.CheckEditSendSMS.Checked)
@@ -219,6 +221,9 @@ Public Class CustomerAppointmentEditFormTests
                          ui.Answer = DialogResult.Yes
                          f.SimpleButtonOk.PerformClick()
                      End Sub)
+        Finally
+            Torritix.Journal.WebServiceClient.SendSms.Service = Nothing
+        End Try
 
         Dim stored = Row(IdOf(apt))
         Assert.Equal(referred, stored.col_CustomerID)
