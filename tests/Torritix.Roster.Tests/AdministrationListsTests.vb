@@ -50,8 +50,8 @@ Public Class AdministrationListsTests
         Dim usedID = Unique()
         Dim used = "Used " & usedID
         Dim unused = "Unused " & Unique()
-        Insert(New tbl_RosterLabel With {.col_DisplayName = used, .col_LabelID = usedID, .col_Predefined = False, .col_Deleted = False, .col_AppointmentTypeID = 0})
-        Insert(New tbl_RosterLabel With {.col_DisplayName = unused, .col_LabelID = Unique(), .col_Predefined = False, .col_Deleted = False, .col_AppointmentTypeID = 0})
+        Insert(New tbl_RosterLabel With {.col_DisplayName = used, .col_LabelID = usedID, .col_Predefined = False, .col_Deleted = False, .col_AppointmentTypeID = 0, .col_Color = -1})
+        Insert(New tbl_RosterLabel With {.col_DisplayName = unused, .col_LabelID = Unique(), .col_Predefined = False, .col_Deleted = False, .col_AppointmentTypeID = 0, .col_Color = -1})
         Appointment(AppointmentTypes.Customer, New Date(2032, 4, 1, 9, 0, 0), Sub(a) a.col_Label = usedID)
         Dim labels = Hosted(New LabelsUserControl())
         Dim view = CType(UiFixture.Field(labels, "GridViewLabels"), GridView)
