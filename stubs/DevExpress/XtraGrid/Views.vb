@@ -926,7 +926,6 @@ Namespace DevExpress.XtraGrid.Views.Base
             AddHandler g.CellEndEdit, AddressOf OnCellEndEdit
             AddHandler g.EditingControlShowing, AddressOf OnEditingControlShowing
             AddHandler g.RowValidating, AddressOf OnRowValidating
-            AddHandler g.UserAddedRow, AddressOf OnUserAddedRow
             AddHandler g.DataError, AddressOf OnDataError
             AddHandler g.CellFormatting, AddressOf OnCellFormatting
             AddHandler g.CellClick, AddressOf OnCellClick
@@ -945,7 +944,6 @@ Namespace DevExpress.XtraGrid.Views.Base
                 RemoveHandler g.CellEndEdit, AddressOf OnCellEndEdit
                 RemoveHandler g.EditingControlShowing, AddressOf OnEditingControlShowing
                 RemoveHandler g.RowValidating, AddressOf OnRowValidating
-                RemoveHandler g.UserAddedRow, AddressOf OnUserAddedRow
                 RemoveHandler g.DataError, AddressOf OnDataError
                 RemoveHandler g.CellFormatting, AddressOf OnCellFormatting
                 RemoveHandler g.CellClick, AddressOf OnCellClick
@@ -1014,7 +1012,8 @@ Namespace DevExpress.XtraGrid.Views.Base
                 ElseIf TypeOf edit Is RepositoryItemPictureEdit OrElse TypeOf edit Is RepositoryItemImageEdit Then
                     dc = New DataGridViewImageColumn() With {.ImageLayout = DataGridViewImageCellLayout.Zoom}
                 Else
-                    dc = New DataGridViewTextBoxColumn()
+                    ' its cells hold display text, also a value typed into the new item row
+                    dc = New DataGridViewTextBoxColumn() With {.ValueType = GetType(String)}
                 End If
                 dc.Tag = c
                 dc.Name = If(c.Name <> "", c.Name, c.FieldName)
@@ -1094,6 +1093,16 @@ Namespace DevExpress.XtraGrid.Views.Base
             If Grid.Rows(h).IsNewRow Then h = GridControl.NewItemRowHandle
             Static lastColumn As GridColumn
             Dim col As GridColumn = TryCast(Grid.Columns(cell.ColumnIndex).Tag, GridColumn)
+            ' Leaving a modified row validates it first; a row that fails keeps the focus.
+            If h <> m_FocusedRowHandle AndAlso m_RowModified Then
+                Dim left As Integer = m_FocusedRowHandle
+                If Not ValidateCurrentRow(left) Then
+                    If Grid.IsHandleCreated AndAlso Not Grid.Disposing Then Grid.BeginInvoke(New MethodInvoker(Sub() FocusedRowHandle = left))
+                    Return
+                End If
+                m_RowModified = False
+                RaiseEvent RowUpdated(Me, EventArgs.Empty)
+            End If
             SetFocusedHandle(h)
             If col IsNot lastColumn Then
                 Dim prev As GridColumn = lastColumn
@@ -1124,10 +1133,16 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Sub
 
         Private Sub OnCellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
-            If m_Filling OrElse e.RowIndex < 0 OrElse Not IsValidRowHandle(e.RowIndex) Then Return
+            If m_Filling OrElse e.RowIndex < 0 Then Return
             Dim dc As DataGridViewColumn = Grid.Columns(e.ColumnIndex)
             Dim c As GridColumn = CType(dc.Tag, GridColumn)
             Dim v As Object = Grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+            If e.RowIndex = m_Rows.Count AndAlso Grid.AllowUserToAddRows Then
+                ' the grid's new row shows its default value until the edit ends: take what was entered
+                v = Grid.Rows(e.RowIndex).Cells(e.ColumnIndex).EditedFormattedValue
+                StartNewRow()
+            End If
+            If Not IsValidRowHandle(e.RowIndex) Then Return
             If TypeOf dc Is DataGridViewCheckBoxColumn Then
                 Dim chk As RepositoryItemCheckEdit = TryCast(c.ColumnEdit, RepositoryItemCheckEdit)
                 Dim isOn As Boolean = CBool(If(v, False))
@@ -1164,11 +1179,12 @@ Namespace DevExpress.XtraGrid.Views.Base
             Return m_Rows.Count - 1
         End Function
 
-        Private Sub OnUserAddedRow(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs)
-            If m_Filling Then Return
+        ''' <summary>A value entered in the new item row adds the row: InitNewRow, its editor still open, then
+        ''' the value goes in. The focus stays on the row, which now has a data handle.</summary>
+        Private Sub StartNewRow()
             Dim handle As Integer = AddSourceRow()
             If handle < 0 Then Return
-            SetFocusedHandle(handle)
+            m_FocusedRowHandle = handle
             RaiseEvent InitNewRow(Me, New InitNewRowEventArgs(handle))
             m_RowModified = True
             RefreshRowCells(handle)
