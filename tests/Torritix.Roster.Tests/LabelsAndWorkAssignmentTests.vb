@@ -35,7 +35,7 @@ Public Class LabelsAndWorkAssignmentTests
 
         Cell(grid, -1, "col_DisplayName", name)
         Cell(grid, grid.CurrentCell.RowIndex, "col_Color")
-        view.SetFocusedRowCellValue("col_Color", Color.Red.ToArgb)
+        view.SetFocusedRowCellValue("col_Color", Color.Red.ToArgb) ' the colour editor posts its pick
         Cell(grid, 0, "col_DisplayName")
         grid.FindForm().Dispose()
 
