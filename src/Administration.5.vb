@@ -450,7 +450,9 @@ Partial Public Class Administration
     Private Sub SchedulerControl1_VisibleIntervalChanged(sender As Object, e As EventArgs) Handles SchedulerControl1.VisibleIntervalChanged
         If Not m_SkipLoading Then
             ' A full reload is requested only when the cache range reports a change. This
-            ' happens before MapStorages, so the roster maps freshly loaded data.
+            ' happens before MapStorages, so the roster maps freshly loaded data. The range is
+            ' read from the navigator first, so it is the one now shown.
+            GetVisibleInterval()
             If AppointmentService.SetAppointmentCacheStart(m_VisibleTime.Start, m_VisibleTime.End) Then
                 MyReloader.ReloadAll()
             End If

@@ -560,9 +560,30 @@ Namespace DevExpress.XtraEditors.Repository
         End Sub
 
         Public ReadOnly Property Items As New CheckedListBoxItemCollection()
-        Public Property DisplayMember As String = ""
-        Public Property ValueMember As String = ""
+        Private _displayMember As String = ""
+        Private _valueMember As String = ""
         Public Property SeparatorChar As Char = ","c
+
+        ''' The members may be set after the data source: the items are made again from its rows.
+        Public Property DisplayMember As String
+            Get
+                Return _displayMember
+            End Get
+            Set(value As String)
+                _displayMember = value
+                If _dataSource IsNot Nothing Then DataSource = _dataSource
+            End Set
+        End Property
+
+        Public Property ValueMember As String
+            Get
+                Return _valueMember
+            End Get
+            Set(value As String)
+                _valueMember = value
+                If _dataSource IsNot Nothing Then DataSource = _dataSource
+            End Set
+        End Property
 
         ''' Setting a data source makes one item a row (ValueMember as value, DisplayMember as text).
         Public Property DataSource As Object

@@ -79,9 +79,9 @@ Namespace DevExpress.XtraScheduler
                 Return m_Scheduler
             End Get
             Set(value As SchedulerControl)
-                If m_Scheduler IsNot Nothing Then RemoveHandler m_Scheduler.VisibleIntervalChanged, AddressOf SchedulerChanged
+                If m_Scheduler IsNot Nothing Then RemoveHandler m_Scheduler.DatesShownChanged, AddressOf SchedulerChanged
                 m_Scheduler = value
-                If m_Scheduler IsNot Nothing Then AddHandler m_Scheduler.VisibleIntervalChanged, AddressOf SchedulerChanged
+                If m_Scheduler IsNot Nothing Then AddHandler m_Scheduler.DatesShownChanged, AddressOf SchedulerChanged
                 SchedulerChanged(Nothing, EventArgs.Empty)
             End Set
         End Property

@@ -275,8 +275,11 @@ Namespace DevExpress.XtraScheduler
             RaiseEvent ResourcesChanged(Me, EventArgs.Empty)
             LayoutChanged()
         End Sub
+        ' Linked date navigators follow the dates shown before the form's own handlers run.
+        Friend Event DatesShownChanged As EventHandler
         Friend Sub OnVisibleIntervalChanged()
             LayoutChanged()
+            RaiseEvent DatesShownChanged(Me, EventArgs.Empty)
             If m_Initializing Then Return
             RaiseEvent VisibleIntervalChanged(Me, EventArgs.Empty)
         End Sub
