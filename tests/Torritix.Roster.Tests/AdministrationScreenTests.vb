@@ -7,7 +7,10 @@ Imports Torritix.Data
 <Collection("Database")>
 Public Class AdministrationScreenTests
 
-    Private Shared ReadOnly Day As New Date(2033, 3, 7) ' a Monday
+    ' A Monday of its own for each test, so that only its staff work that day.
+    Private Shared Function NewDay() As Date
+        Return New Date(2033, 3, 7).AddDays(7 * (Unique() Mod 2000))
+    End Function
 
     Private Shared Sub SelectPage(ByVal pScreen As Administration, ByVal pPage As String)
         Dim ribbon = CType(UiFixture.Field(pScreen, "RibbonControl1"), DevExpress.XtraBars.Ribbon.RibbonControl)
@@ -40,6 +43,7 @@ Public Class AdministrationScreenTests
 
     <Fact>
     Public Sub AFunctionDroppedOnAnEmployeeCellBecomesARosterEntry()
+        Dim Day = NewDay()
         Dim s = Staff(Day)
         Dim screen = OpenOn(Day)
         Try
@@ -49,6 +53,57 @@ Public Class AdministrationScreenTests
             Dim row = Assert.Single(RowsOf("E", s.Emp.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
             Assert.Equal(Ids(s.Fn.col_ID), row.col_FunctionID)
             Assert.Equal(Day.AddHours(10), row.col_StartDate)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    Private Shared Sub NewAppointmentAt(ByVal pScreen As Administration, ByVal pStart As Date, ByVal pEnd As Date, ByVal pResourceID As Integer)
+        Dim scheduler = Sched(pScreen)
+        Dim resource = If(pResourceID = 0, ResourceEmpty.Resource, scheduler.Storage.Resources.GetResourceById(pResourceID))
+        UiFixture.CallPrivate(scheduler, "SetSelection", New TimeInterval(pStart, pEnd), resource)
+        UiFixture.CallPrivate(scheduler, "CreateNewAppointment", False, False)
+    End Sub
+
+    <Fact>
+    Public Sub ANewShiftSavedInTheRosterFormHoldsFunctionAndEmployee()
+        Dim Day = NewDay()
+        Dim s = Staff(Day)
+        Dim screen = OpenOn(Day)
+        Try
+            AdminFixture.WhenShown(Function(f) TypeOf f Is RosterAppointmentEditForm,
+                                   Sub(f)
+                                       CType(UiFixture.Field(f, "LookUpEditFunctions"), DevExpress.XtraEditors.LookUpEdit).EditValue = s.Fn.col_ID
+                                       UiFixture.CallPrivate(f, "SimpleButtonOk_Click", f, EventArgs.Empty)
+                                   End Sub)
+            NewAppointmentAt(screen, Day.AddHours(9), Day.AddHours(11), s.Emp.col_ID)
+            Dim row = Assert.Single(RowsOf("E", s.Emp.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
+            Assert.Equal(Ids(s.Fn.col_ID), row.col_FunctionID)
+            Assert.Equal(Day.AddHours(11), row.col_EndDate)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AHolidaySavedInTheHolidayFormIsAllDayWithoutResources()
+        Dim Day = NewDay()
+        Dim name = "Holiday " & Unique()
+        Dim screen = OpenOn(Day)
+        Try
+            SelectPage(screen, "RibbonPagePublicHolidays")
+            AdminFixture.WhenShown(Function(f) TypeOf f Is HolidayAppointmentEditForm,
+                                   Sub(f)
+                                       CType(UiFixture.Field(f, "TextEditSubject"), Control).Text = name
+                                       UiFixture.CallPrivate(f, "SimpleButtonOk_Click", f, EventArgs.Empty)
+                                   End Sub)
+            NewAppointmentAt(screen, Day.AddHours(9), Day.AddHours(10), 0)
+            Using ctx As New TorriTixDataContext
+                Dim row = Assert.Single(ctx.tbl_RosterAppointments.Where(Function(a) a.col_Subject = name))
+                Assert.Equal(CInt(AppointmentTypes.PublicHolidays), row.col_AppointmentTypeID)
+                Assert.True(row.col_AllDay)
+                Assert.True(String.IsNullOrEmpty(row.col_EmployeeID) AndAlso String.IsNullOrEmpty(row.col_FunctionID))
+            End Using
         Finally
             screen.Close()
         End Try
