@@ -58,9 +58,9 @@ Public Class AdministrationListsTests
         Dim focus = Sub(name As String) view.FocusedRowHandle = Enumerable.Range(0, view.DataRowCount).Single(Function(h) CStr(view.GetRowCellValue(h, "col_DisplayName")) = name)
 
         focus(used)
-        Assert.Equal({Res("WarningMessage")}, Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(labels, "DeleteLabel")))
+        Assert.Equal({Res("WarningMessage")}, ListsFixture.Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(labels, "DeleteLabel")))
         focus(unused)
-        Assert.Single(Answering(DialogResult.Yes, Sub() UiFixture.CallPrivate(labels, "DeleteLabel")))
+        Assert.Single(ListsFixture.Answering(DialogResult.Yes, Sub() UiFixture.CallPrivate(labels, "DeleteLabel")))
         labels.FindForm().Dispose()
         Using ctx As New TorriTixDataContext
             Assert.Equal(False, ctx.tbl_RosterLabels.Single(Function(l) l.col_DisplayName = used).col_Deleted)
@@ -73,7 +73,7 @@ Public Class AdministrationListsTests
         Dim dept = Department()
         Dim chosen = User("Ida", "Chosen" & Unique(), dept.col_ID)
         Dim notChosen = User("Ove", "Left" & Unique(), dept.col_ID)
-        Dim form = Shown(New EmployeeImportFromUsers())
+        Dim form = ListsFixture.Shown(New EmployeeImportFromUsers())
         Dim view = CType(UiFixture.Field(form, "GridView1"), GridView)
         Dim row = Enumerable.Range(0, view.DataRowCount).Select(Function(h) CType(view.GetRow(h), usp_RosterGetUsersWithDepartmentsResult)).Single(Function(u) u.col_ID = chosen)
         row.ImportThisUser = True
@@ -102,7 +102,7 @@ Public Class AdministrationListsTests
         Dim before = Insert(New tbl_TimeReservation With {.col_Start = from.AddHours(-1), .col_End = from, .col_Subject = subject, .col_TimeReservationUserID = oldUser})
         Dim noUser = Insert(New tbl_TimeReservation With {.col_Start = from.AddDays(4), .col_End = from.AddDays(4).AddHours(1), .col_Subject = subject})
 
-        Dim wizard = Shown(New ImportWizard())
+        Dim wizard = ListsFixture.Shown(New ImportWizard())
         Dim control = CType(UiFixture.Field(wizard, "WizardControl1"), DevExpress.XtraWizard.WizardControl)
         control.SelectedPageIndex = 1
         Dim view = CType(UiFixture.Field(wizard, "GridViewUserSelect"), GridView)

@@ -45,13 +45,13 @@ Public Class AdministrationScreenTests
     Public Sub AFunctionDroppedOnAnEmployeeCellBecomesARosterEntry()
         Dim Day = NewDay()
         Dim s = Staff(Day)
-        Dim screen = OpenOn(Day)
+        Dim screen = AdminFixture.OpenOn(Day)
         Try
-            Dim pt = CellPoint(Sched(screen), s.Emp.col_ID, Day.AddHours(10))
+            Dim pt = AdminFixture.CellPoint(Sched(screen), s.Emp.col_ID, Day.AddHours(10))
             Dim apt = CType(UiFixture.CallPrivate(screen, "DoDropFunction", pt, s.Fn), Appointment)
             Assert.NotNull(apt)
             Dim row = Assert.Single(RowsOf("E", s.Emp.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
-            Assert.Equal(Ids(s.Fn.col_ID), row.col_FunctionID)
+            Assert.Equal(AdminFixture.Ids(s.Fn.col_ID), row.col_FunctionID)
             Assert.Equal(Day.AddHours(10), row.col_StartDate)
         Finally
             screen.Close()
@@ -69,7 +69,7 @@ Public Class AdministrationScreenTests
     Public Sub ANewShiftSavedInTheRosterFormHoldsFunctionAndEmployee()
         Dim Day = NewDay()
         Dim s = Staff(Day)
-        Dim screen = OpenOn(Day)
+        Dim screen = AdminFixture.OpenOn(Day)
         Try
             AdminFixture.WhenShown(Function(f) TypeOf f Is RosterAppointmentEditForm,
                                    Sub(f)
@@ -78,7 +78,7 @@ Public Class AdministrationScreenTests
                                    End Sub)
             NewAppointmentAt(screen, Day.AddHours(9), Day.AddHours(11), s.Emp.col_ID)
             Dim row = Assert.Single(RowsOf("E", s.Emp.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
-            Assert.Equal(Ids(s.Fn.col_ID), row.col_FunctionID)
+            Assert.Equal(AdminFixture.Ids(s.Fn.col_ID), row.col_FunctionID)
             Assert.Equal(Day.AddHours(11), row.col_EndDate)
         Finally
             screen.Close()
@@ -89,7 +89,7 @@ Public Class AdministrationScreenTests
     Public Sub AHolidaySavedInTheHolidayFormIsAllDayWithoutResources()
         Dim Day = NewDay()
         Dim name = "Holiday " & Unique()
-        Dim screen = OpenOn(Day)
+        Dim screen = AdminFixture.OpenOn(Day)
         Try
             SelectPage(screen, "RibbonPagePublicHolidays")
             AdminFixture.WhenShown(Function(f) TypeOf f Is HolidayAppointmentEditForm,

@@ -22,7 +22,7 @@ Public Class EmployeeFunctionFormTests
         Dim fn = RosterFunction(dept.col_ID)
         Dim otherFn = RosterFunction(dept.col_ID)
         Dim lastName = "New" & Unique()
-        Dim form = Shown(New EmployeeForm())
+        Dim form = ListsFixture.Shown(New EmployeeForm())
         Text(form, "TextEditEmployeeFirstName").Text = "Eva"
         Text(form, "TextEditEmployeeLastName").Text = lastName
         Text(form, "TextEditMaxConcurrentFunctions").Text = "2"
@@ -51,7 +51,7 @@ Public Class EmployeeFunctionFormTests
         Insert(New tbl_RosterEmployeeDepartment With {.col_EmployeeID = id, .col_DepartmentID = dept.col_ID, .col_UserID = 1})
         Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = id, .col_FunctionID = oldFn})
 
-        Dim form = Shown(New EmployeeForm(id))
+        Dim form = ListsFixture.Shown(New EmployeeForm(id))
         Dim list = CType(UiFixture.Field(form, "ListViewEmployeesFunctions"), ListView)
         Assert.Equal({oldFn}, list.CheckedItems.Cast(Of ListViewItem).Select(Function(i) CType(i.Tag, tbl_RosterFunction).col_ID).ToArray)
         For Each item As ListViewItem In list.Items
@@ -81,13 +81,13 @@ Public Class EmployeeFunctionFormTests
         Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = free, .col_FunctionID = RosterFunction(dept.col_ID)})
         Insert(New tbl_RosterEmployeeDelegate With {.col_Delegator = busy, .col_Delegee = free, .col_UserID = 1})
 
-        Dim busyForm = Shown(New EmployeeForm(busy))
-        Assert.Equal({Res("DeleteNotPermitted")}, Answering(DialogResult.OK, Sub() Click(busyForm, "DeleteBarButtonItem_ItemClick")))
+        Dim busyForm = ListsFixture.Shown(New EmployeeForm(busy))
+        Assert.Equal({Res("DeleteNotPermitted")}, ListsFixture.Answering(DialogResult.OK, Sub() Click(busyForm, "DeleteBarButtonItem_ItemClick")))
         Assert.True(busyForm.Visible)
         busyForm.Dispose()
 
-        Dim freeForm = Shown(New EmployeeForm(free))
-        Assert.Equal({Res("_Delete")}, Answering(DialogResult.Yes, Sub() Click(freeForm, "DeleteBarButtonItem_ItemClick")))
+        Dim freeForm = ListsFixture.Shown(New EmployeeForm(free))
+        Assert.Equal({Res("_Delete")}, ListsFixture.Answering(DialogResult.Yes, Sub() Click(freeForm, "DeleteBarButtonItem_ItemClick")))
         Using ctx As New TorriTixDataContext
             Assert.True(ctx.tbl_RosterEmployees.Any(Function(e) e.col_ID = busy))
             Assert.False(ctx.tbl_RosterEmployees.Any(Function(e) e.col_ID = free))
@@ -102,7 +102,7 @@ Public Class EmployeeFunctionFormTests
         Dim id = Employee()
         Dim active = Employee()
         Dim inactive = Employee(Sub(e) e.col_Inactivated = True)
-        Dim form = Shown(New EmployeeForm(id))
+        Dim form = ListsFixture.Shown(New EmployeeForm(id))
 
         Click(form, "BarButtonItemAddAllDelegees_ItemClick")
         Click(form, "BarButtonItemAddAllDelegees_ItemClick")
@@ -129,7 +129,7 @@ Public Class EmployeeFunctionFormTests
         Dim handler As FunctionListHasChangedHandler = Sub() told += 1
         AddHandler InterScheduleCommunication.FunctionListHasChangedHandler, handler
         Try
-            Dim form = Shown(New FunctionForm())
+            Dim form = ListsFixture.Shown(New FunctionForm())
             Text(form, "TextEditFunctionName").Text = name
             Text(form, "TextEditAllowConcurrentEmployees").Text = "2"
             Text(form, "TextEditMaxStaffing").Text = "3"
@@ -152,7 +152,7 @@ Public Class EmployeeFunctionFormTests
     <Fact>
     Public Sub AFunctionIsNotSavedWithoutItsRequiredValuesOrWithMinimumAboveMaximumStaffing()
         Dim name = "Function " & Unique()
-        Dim form = Shown(New FunctionForm())
+        Dim form = ListsFixture.Shown(New FunctionForm())
         Text(form, "TextEditFunctionName").Text = name
         Text(form, "TextEditAllowConcurrentEmployees").Text = "3"
         Text(form, "TextEditMaxStaffing").Text = "2"
@@ -183,11 +183,11 @@ Public Class EmployeeFunctionFormTests
         Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = emp, .col_FunctionID = free})
         Insert(New tbl_RosterFunctionDelegate With {.col_FunctionID = free, .col_Delegee = emp, .col_UserID = 1})
 
-        Dim busyForm = Shown(New FunctionForm(busy))
-        Assert.Equal({Res("DeleteNotPermitted")}, Answering(DialogResult.OK, Sub() Click(busyForm, "BarButtonItemDelete_ItemClick")))
+        Dim busyForm = ListsFixture.Shown(New FunctionForm(busy))
+        Assert.Equal({Res("DeleteNotPermitted")}, ListsFixture.Answering(DialogResult.OK, Sub() Click(busyForm, "BarButtonItemDelete_ItemClick")))
         busyForm.Dispose()
-        Dim freeForm = Shown(New FunctionForm(free))
-        Assert.Equal({Res("_Delete")}, Answering(DialogResult.Yes, Sub() Click(freeForm, "BarButtonItemDelete_ItemClick")))
+        Dim freeForm = ListsFixture.Shown(New FunctionForm(free))
+        Assert.Equal({Res("_Delete")}, ListsFixture.Answering(DialogResult.Yes, Sub() Click(freeForm, "BarButtonItemDelete_ItemClick")))
 
         Using ctx As New TorriTixDataContext
             Assert.True(ctx.tbl_RosterFunctions.Any(Function(f) f.col_ID = busy))
@@ -202,7 +202,7 @@ Public Class EmployeeFunctionFormTests
         Dim fn = RosterFunction(Department().col_ID)
         Dim active = Employee()
         Dim inactive = Employee(Sub(e) e.col_Inactivated = True)
-        Dim form = Shown(New FunctionForm(fn))
+        Dim form = ListsFixture.Shown(New FunctionForm(fn))
         Click(form, "BarButtonItemAddDelegees_ItemClick")
         Click(form, "BarButtonItemAddDelegees_ItemClick")
         form.Dispose()
