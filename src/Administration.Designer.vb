@@ -3,6 +3,14 @@ Partial Class Administration
     Inherits Torritix.Journal.BaseForm
     Implements Torritix.Common.Bll.IPVForm
 
+    'Form overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
