@@ -22,7 +22,7 @@ dotnet build TorritixRoster.sln -nologo -v q || exit 1
 runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)
 # The tests run in their own app domain, so that they read Torritix.Roster.Tests.dll.config (the connection string).
-mono "$runner" tests/Torritix.Roster.Tests/bin/Debug/net48/Torritix.Roster.Tests.dll -nologo | tee "$out"
+timeout 2400 mono "$runner" tests/Torritix.Roster.Tests/bin/Debug/net48/Torritix.Roster.Tests.dll -nologo | tee "$out"
 rc=${PIPESTATUS[0]}
 total=$(grep -oE 'Total: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
 failed=$(grep -oE 'Failed: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')

@@ -58,9 +58,9 @@ Public Class AdministrationListsTests
         Dim focus = Sub(name As String) view.FocusedRowHandle = Enumerable.Range(0, view.DataRowCount).Single(Function(h) CStr(view.GetRowCellValue(h, "col_DisplayName")) = name)
 
         focus(used)
-        Assert.Equal({Res("WarningMessage")}, ListsFixture.Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(labels, "DeleteLabel")))
+        Assert.Equal({Res("WarningMessage")}, UiFixture.Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(labels, "DeleteLabel")))
         focus(unused)
-        Assert.Single(ListsFixture.Answering(DialogResult.Yes, Sub() UiFixture.CallPrivate(labels, "DeleteLabel")))
+        Assert.Single(UiFixture.Answering(DialogResult.Yes, Sub() UiFixture.CallPrivate(labels, "DeleteLabel")))
         labels.FindForm().Dispose()
         Using ctx As New TorriTixDataContext
             Assert.Equal(False, ctx.tbl_RosterLabels.Single(Function(l) l.col_DisplayName = used).col_Deleted)
@@ -127,7 +127,7 @@ Public Class AdministrationListsTests
 
             Dim appointments = ctx.tbl_RosterAppointments.Where(Function(a) a.col_Subject = subject).ToList
             Assert.Equal({from.AddDays(3).AddHours(9)}, appointments.Select(Function(a) a.col_StartDate).ToArray)
-            Assert.Equal(Resources(employeeID), appointments.Single.col_EmployeeID)
+            Assert.Equal(ResourceIds(employeeID), appointments.Single.col_EmployeeID)
             Dim flags = ctx.tbl_TimeReservations.Where(Function(t) t.col_Subject = subject).ToDictionary(Function(t) t.col_ID, Function(t) t.col_IsImportedToRoster.GetValueOrDefault)
             Assert.Equal({True, False, False}, {flags(copied.col_ID), flags(before.col_ID), flags(noUser.col_ID)})
         End Using

@@ -23,7 +23,7 @@ Public Class AdministrationScreenTests
     Public Sub RibbonPagesSwapTheCentrePanelAndTheStorage()
         Dim screen = UiFixture.Open(Of Administration)()
         Try
-            Dim scheduler = Sched(screen)
+            Dim scheduler = UiFixture.Scheduler(screen)
             Dim panel = CType(UiFixture.Field(screen, "PanelContainer"), Control)
             Assert.Same(Storage(screen, "StorageRoster"), scheduler.Storage)
             SelectPage(screen, "RibbonPageWorkTime")
@@ -46,13 +46,13 @@ Public Class AdministrationScreenTests
     Public Sub AFunctionDroppedOnAnEmployeeCellBecomesARosterEntry()
         Dim Day = NewDay()
         Dim s = Staff(Day)
-        Dim screen = AdminFixture.OpenOn(Day)
+        Dim screen = OpenAdministrationOn(Day)
         Try
-            Dim pt = AdminFixture.CellPoint(Sched(screen), s.Emp.col_ID, Day.AddHours(10))
+            Dim pt = UiFixture.CellPoint(Scheduler(screen), s.Emp.col_ID, Day.AddHours(10))
             Dim apt = CType(UiFixture.CallPrivate(screen, "DoDropFunction", pt, s.Fn), Appointment)
             Assert.NotNull(apt)
             Dim row = Assert.Single(RowsOf("E", s.Emp.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
-            Assert.Equal(AdminFixture.Ids(s.Fn.col_ID), row.col_FunctionID)
+            Assert.Equal(ResourceIds(s.Fn.col_ID), row.col_FunctionID)
             Assert.Equal(Day.AddHours(10), row.col_StartDate)
         Finally
             screen.Close()
@@ -60,7 +60,7 @@ Public Class AdministrationScreenTests
     End Sub
 
     Private Shared Sub NewAppointmentAt(ByVal pScreen As Administration, ByVal pStart As Date, ByVal pEnd As Date, ByVal pResourceID As Integer)
-        Dim scheduler = Sched(pScreen)
+        Dim scheduler = UiFixture.Scheduler(pScreen)
         Dim resource = If(pResourceID = 0, ResourceEmpty.Resource, scheduler.Storage.Resources.GetResourceById(pResourceID))
         UiFixture.CallPrivate(scheduler, "SetSelection", New TimeInterval(pStart, pEnd), resource)
         UiFixture.CallPrivate(scheduler, "CreateNewAppointment", False, False)
@@ -70,7 +70,7 @@ Public Class AdministrationScreenTests
     Public Sub ANewShiftSavedInTheRosterFormHoldsFunctionAndEmployee()
         Dim Day = NewDay()
         Dim s = Staff(Day)
-        Dim screen = AdminFixture.OpenOn(Day)
+        Dim screen = OpenAdministrationOn(Day)
         Try
             AdminFixture.WhenShown(Function(f) TypeOf f Is RosterAppointmentEditForm,
                                    Sub(f)
@@ -79,7 +79,7 @@ Public Class AdministrationScreenTests
                                    End Sub)
             NewAppointmentAt(screen, Day.AddHours(9), Day.AddHours(11), s.Emp.col_ID)
             Dim row = Assert.Single(RowsOf("E", s.Emp.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
-            Assert.Equal(AdminFixture.Ids(s.Fn.col_ID), row.col_FunctionID)
+            Assert.Equal(ResourceIds(s.Fn.col_ID), row.col_FunctionID)
             Assert.Equal(Day.AddHours(11), row.col_EndDate)
         Finally
             screen.Close()
@@ -90,7 +90,7 @@ Public Class AdministrationScreenTests
     Public Sub AHolidaySavedInTheHolidayFormIsAllDayWithoutResources()
         Dim Day = NewDay()
         Dim name = "Holiday " & Unique()
-        Dim screen = AdminFixture.OpenOn(Day)
+        Dim screen = OpenAdministrationOn(Day)
         Try
             SelectPage(screen, "RibbonPagePublicHolidays")
             AdminFixture.WhenShown(Function(f) TypeOf f Is HolidayAppointmentEditForm,
@@ -115,7 +115,7 @@ Public Class AdministrationScreenTests
         Dim Day = NewDay()
         Dim s = Staff(Day)
         Dim name = "Worktime " & Unique()
-        Dim screen = OpenOn(Day)
+        Dim screen = OpenAdministrationOn(Day)
         Try
             SelectPage(screen, "RibbonPageWorkTime")
             AdminFixture.WhenShown(Function(f) TypeOf f Is WorktimeAppointmentEditForm,
@@ -127,7 +127,7 @@ Public Class AdministrationScreenTests
             Using ctx As New TorriTixDataContext
                 Dim row = Assert.Single(ctx.tbl_RosterAppointments.Where(Function(a) a.col_Subject = name))
                 Assert.Equal(CInt(AppointmentTypes.EmployeeWorktime), row.col_AppointmentTypeID)
-                Assert.Equal(Ids(s.Emp.col_ID), row.col_EmployeeID)
+                Assert.Equal(ResourceIds(s.Emp.col_ID), row.col_EmployeeID)
                 Assert.Equal(Day.AddDays(1).AddHours(12), row.col_EndDate)
             End Using
         Finally
@@ -140,10 +140,10 @@ Public Class AdministrationScreenTests
         Dim Day = NewDay()
         Dim s = Staff(Day)
         Dim name = "Rate " & Unique()
-        Dim screen = OpenOn(Day)
+        Dim screen = OpenAdministrationOn(Day)
         Try
             SelectPage(screen, "RibbonPageEOCRates")
-            Dim resource = Sched(screen).Storage.Resources.Items(0)
+            Dim resource = Scheduler(screen).Storage.Resources.Items(0)
             AdminFixture.WhenShown(Function(f) TypeOf f Is EOCRateEditForm,
                                    Sub(f)
                                        CType(UiFixture.Field(f, "TextEditSubject"), Control).Text = name

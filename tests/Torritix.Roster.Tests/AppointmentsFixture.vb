@@ -19,14 +19,9 @@ Module AppointmentsFixture
                                   .col_UseInAppointments = True, .col_RefUserID = If(pLinked, AdminId(), CType(Nothing, Integer?))}).col_ID
         DbFixture.Appointment(AppointmentTypes.Roster, pDay.AddHours(8), Sub(a)
                                                                               a.col_EndDate = pDay.AddHours(16)
-                                                                              a.col_EmployeeID = Ids(id)
+                                                                              a.col_EmployeeID = ResourceIds(id)
                                                                           End Sub)
         Return id
-    End Function
-
-    ''' <summary>The resource ids column as the screen writes it.</summary>
-    Function Ids(ByVal pId As Integer) As String
-        Return "<ResourceIds><ResourceId Type=""System.Int32"" Value=""" & pId & """ /></ResourceIds>"
     End Function
 
     ''' <summary>A customer with a mobile number and one animal; gives (customer, animal).</summary>
@@ -37,12 +32,8 @@ Module AppointmentsFixture
         Return Tuple.Create(customerId, animalId)
     End Function
 
-    Function Scheduler(ByVal pScreen As Appointments) As SchedulerControl
-        Return CType(UiFixture.Field(pScreen, "SchedulerControl1"), SchedulerControl)
-    End Function
-
     ''' <summary>The screen showing the day view of pDay with only employee pEmployeeId checked in the resource list.</summary>
-    Function OpenOn(ByVal pDay As Date, ByVal pEmployeeId As Integer) As Appointments
+    Function OpenAppointmentsOn(ByVal pDay As Date, ByVal pEmployeeId As Integer) As Appointments
         Dim screen = UiFixture.Open(Of Appointments)()
         screen.GotoDatetime(pDay.AddHours(8))
         UiFixture.Pump()
@@ -55,20 +46,8 @@ Module AppointmentsFixture
         Return screen
     End Function
 
-    ''' <summary>A point (client coordinates of the scheduler) in the cell of pResourceId that starts at pStart.</summary>
-    Function CellPoint(ByVal pScheduler As SchedulerControl, ByVal pResourceId As Integer, ByVal pStart As Date) As Point
-        For y = 2 To pScheduler.Height - 2 Step 4
-            For x = 2 To pScheduler.Width - 2 Step 8
-                Dim hit = pScheduler.ActiveView.ViewInfo.CalcHitInfo(New Point(x, y), True)
-                If hit.HitTest = DevExpress.XtraScheduler.Drawing.SchedulerHitTest.Cell AndAlso hit.ViewInfo.Interval.Start = pStart AndAlso
-                    hit.ViewInfo.Resource.Id.ToString = pResourceId.ToString Then Return New Point(x, y)
-            Next
-        Next
-        Throw New InvalidOperationException("No cell of resource " & pResourceId & " at " & pStart.ToString)
-    End Function
-
     ''' <summary>The appointment of the screen's storage stored as row pId.</summary>
-    Function Shown(ByVal pScreen As Appointments, ByVal pId As Integer) As Appointment
+    Function ShownAppointment(ByVal pScreen As Appointments, ByVal pId As Integer) As Appointment
         Return Scheduler(pScreen).Storage.Appointments.Items.FirstOrDefault(Function(a) a.CustomFields("ID") IsNot Nothing AndAlso CInt(a.CustomFields("ID")) = pId)
     End Function
 
@@ -76,31 +55,6 @@ Module AppointmentsFixture
         Using ctx As New TorriTixDataContext
             Return ctx.tbl_RosterAppointments.Single(Function(a) a.col_ID = pId)
         End Using
-    End Function
-
-    ''' <summary>
-    ''' Runs pAct; each modal dialog that opens meanwhile is handed to pOnDialog (when given) and then closed with
-    ''' pAnswer. Gives the captions of the dialogs.
-    ''' </summary>
-    Function Answering(ByVal pAnswer As DialogResult, ByVal pAct As Action, Optional ByVal pOnDialog As Action(Of Form) = Nothing) As List(Of String)
-        Dim captions As New List(Of String)
-        Dim known = Application.OpenForms.Cast(Of Form).ToList()
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                           If f.Modal AndAlso Not known.Contains(f) AndAlso f.Visible Then
-                                               known.Add(f)
-                                               captions.Add(f.Text)
-                                               If pOnDialog IsNot Nothing Then pOnDialog(f)
-                                               f.DialogResult = pAnswer
-                                           End If
-                                       Next
-                                   End Sub
-            timer.Start()
-            pAct()
-            UiFixture.Pump()
-        End Using
-        Return captions
     End Function
 
     ''' <summary>Pumps until pDone holds (at most pSeconds).</summary>

@@ -13,12 +13,12 @@ Public Class AppointmentsJobsTests
     <Fact>
     Public Sub OpensWithTheEmployeesAsResourcesAndTheirAppointments()
         Dim emp = AppointmentsFixture.RosteredEmployee(Date.Today)
-        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddHours(10), Sub(a) a.col_EmployeeID = AppointmentsFixture.Ids(emp))
+        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddHours(10), Sub(a) a.col_EmployeeID = ResourceIds(emp))
         Dim screen = UiFixture.Open(Of Appointments)()
         Try
-            Dim scheduler = AppointmentsFixture.Scheduler(screen)
+            Dim scheduler = UiFixture.Scheduler(screen)
             Assert.Contains(scheduler.Storage.Resources.Items, Function(r) r.Id.ToString = emp.ToString)
-            Assert.Equal(emp.ToString, AppointmentsFixture.Shown(screen, aptId).ResourceId.ToString)
+            Assert.Equal(emp.ToString, ShownAppointment(screen, aptId).ResourceId.ToString)
             Assert.NotNull(UiFixture.Field(screen, "SqlChangeNotificationService1"))
             Assert.NotNull(UiFixture.Field(screen, "m_CustomerAndAnimalSearchHandler"))
         Finally
@@ -31,11 +31,11 @@ Public Class AppointmentsJobsTests
         Dim emp = AppointmentsFixture.RosteredEmployee(Date.Today)
         Dim screen = UiFixture.Open(Of Appointments)()
         Try
-            Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddHours(11), Sub(a) a.col_EmployeeID = AppointmentsFixture.Ids(emp))
-            Assert.Null(AppointmentsFixture.Shown(screen, aptId))
+            Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddHours(11), Sub(a) a.col_EmployeeID = ResourceIds(emp))
+            Assert.Null(ShownAppointment(screen, aptId))
             CType(UiFixture.Field(screen, "BarButtonItemRefresh"), BarButtonItem).PerformClick()
             UiFixture.Pump()
-            Assert.NotNull(AppointmentsFixture.Shown(screen, aptId))
+            Assert.NotNull(ShownAppointment(screen, aptId))
         Finally
             screen.Close()
         End Try
@@ -50,7 +50,7 @@ Public Class AppointmentsJobsTests
         Try
             Dim mine = Utility.GetCurrentUserResourceID(CType(UiFixture.Field(screen, "m_EmployeeList"), List(Of tbl_RosterEmployee)), AdminId())
             DbFixture.Insert(New tbl_RosterEmployeeDelegate With {.col_Delegator = mine, .col_Delegee = delegee, .col_CanViewPrivateAppointments = True})
-            Dim visible = Function() AppointmentsFixture.Scheduler(screen).ActiveView.GetResources().Cast(Of Resource).Select(Function(r) CInt(r.Id)).ToList()
+            Dim visible = Function() UiFixture.Scheduler(screen).ActiveView.GetResources().Cast(Of Resource).Select(Function(r) CInt(r.Id)).ToList()
             Dim item = CType(UiFixture.Field(screen, "BarButtonItemMySchedule"), BarButtonItem)
 
             item.PerformClick()
@@ -71,7 +71,7 @@ Public Class AppointmentsJobsTests
         Dim functionId = DbFixture.Insert(New tbl_RosterFunction With {.col_Name = "Surgery " & DbFixture.Unique(), .col_UseInAppointments = True}).col_ID
         Dim screen = UiFixture.Open(Of Appointments)()
         Try
-            Dim scheduler = AppointmentsFixture.Scheduler(screen)
+            Dim scheduler = UiFixture.Scheduler(screen)
             CType(UiFixture.Field(screen, "BarButtonItemGroupByDate"), BarButtonItem).PerformClick()
             Assert.Equal(SchedulerGroupType.Date, scheduler.GroupType)
             CType(UiFixture.Field(screen, "BarButtonItemGroupByResource"), BarButtonItem).PerformClick()
@@ -96,7 +96,7 @@ Public Class AppointmentsJobsTests
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim phone = "07" & DbFixture.Unique()
         Dim customer = AppointmentsFixture.CustomerWithAnimal(phone)
-        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Dim screen = OpenAppointmentsOn(Tomorrow, emp)
         Settings.Enterprise.CreateAppointmentSilently = True
         Try
             CType(UiFixture.Field(screen, "ButtonEditPhone"), Control).Text = phone
@@ -107,10 +107,10 @@ Public Class AppointmentsJobsTests
                 item.Checked = True
             Next
             CType(UiFixture.Field(screen, "TextEditSubject"), Control).Text = "Vaccination " & customer.Item1
-            Dim scheduler = AppointmentsFixture.Scheduler(screen)
-            Dim pt = scheduler.PointToScreen(AppointmentsFixture.CellPoint(scheduler, emp, Tomorrow.AddHours(10)))
+            Dim scheduler = UiFixture.Scheduler(screen)
+            Dim pt = scheduler.PointToScreen(UiFixture.CellPoint(scheduler, emp, Tomorrow.AddHours(10)))
             Dim data As New DataObject(UiFixture.Field(screen, "LayoutControlAppointment"))
-            Dim shown = AppointmentsFixture.Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(screen, "SchedulerControl1_DragDrop", scheduler,
+            Dim shown = UiFixture.Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(screen, "SchedulerControl1_DragDrop", scheduler,
                                                                           New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move)))
             Assert.Empty(shown)
             Using ctx As New TorriTixDataContext
@@ -121,7 +121,7 @@ Public Class AppointmentsJobsTests
                 Assert.Contains(emp, Utility.DeserializeResourceIds(row.col_EmployeeID))
                 CType(UiFixture.Field(screen, "BarButtonItemRefresh"), BarButtonItem).PerformClick()
                 UiFixture.Pump()
-                Assert.NotNull(AppointmentsFixture.Shown(screen, row.col_ID))
+                Assert.NotNull(ShownAppointment(screen, row.col_ID))
             End Using
         Finally
             Settings.Enterprise.CreateAppointmentSilently = False
@@ -134,19 +134,19 @@ Public Class AppointmentsJobsTests
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim customer = AppointmentsFixture.CustomerWithAnimal()
         Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
-                                                                                                          a.col_EmployeeID = AppointmentsFixture.Ids(emp)
+                                                                                                          a.col_EmployeeID = ResourceIds(emp)
                                                                                                           a.col_Subject = "Check"
                                                                                                           a.col_CustomerID = customer.Item1
                                                                                                           a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
                                                                                                       End Sub)
-        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Dim screen = OpenAppointmentsOn(Tomorrow, emp)
         Try
-            Dim apt = AppointmentsFixture.Shown(screen, aptId)
-            AppointmentsFixture.Answering(DialogResult.OK, Sub() apt.Start = Tomorrow.AddHours(13))
+            Dim apt = ShownAppointment(screen, aptId)
+            UiFixture.Answering(DialogResult.OK, Sub() apt.Start = Tomorrow.AddHours(13))
             Assert.Equal(Tomorrow.AddHours(13), AppointmentsFixture.Row(aptId).col_StartDate)
             Assert.Equal(Tomorrow.AddHours(14), AppointmentsFixture.Row(aptId).col_EndDate)
 
-            Dim shown = AppointmentsFixture.Answering(DialogResult.OK, Sub() apt.Start = Date.Today.AddDays(-1).AddHours(13))
+            Dim shown = UiFixture.Answering(DialogResult.OK, Sub() apt.Start = Date.Today.AddDays(-1).AddHours(13))
             Assert.Single(shown)
             Assert.Equal(Tomorrow.AddHours(13), AppointmentsFixture.Row(aptId).col_StartDate)
         Finally
@@ -159,17 +159,17 @@ Public Class AppointmentsJobsTests
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim customer = AppointmentsFixture.CustomerWithAnimal()
         Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
-                                                                                                          a.col_EmployeeID = AppointmentsFixture.Ids(emp)
+                                                                                                          a.col_EmployeeID = ResourceIds(emp)
                                                                                                           a.col_Subject = "Check"
                                                                                                           a.col_CustomerID = customer.Item1
                                                                                                           a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
                                                                                                       End Sub)
-        Dim screen = AppointmentsFixture.OpenOn(Tomorrow, emp)
+        Dim screen = OpenAppointmentsOn(Tomorrow, emp)
         Try
-            Dim apt = AppointmentsFixture.Shown(screen, aptId)
-            Assert.Single(AppointmentsFixture.Answering(DialogResult.No, Sub() apt.Delete()))
+            Dim apt = ShownAppointment(screen, aptId)
+            Assert.Single(UiFixture.Answering(DialogResult.No, Sub() apt.Delete()))
             Assert.False(AppointmentsFixture.Row(aptId).col_Deleted)
-            Assert.Single(AppointmentsFixture.Answering(DialogResult.Yes, Sub() apt.Delete()))
+            Assert.Single(UiFixture.Answering(DialogResult.Yes, Sub() apt.Delete()))
             Assert.True(AppointmentsFixture.Row(aptId).col_Deleted)
         Finally
             screen.Close()

@@ -32,7 +32,7 @@ Public Class CustomerAppointmentEditFormTests
                                                                             a.col_Subject = "Visit"
                                                                             a.col_CustomerID = pCustomer
                                                                             a.col_AnimalID = "<Animals><Animal AnimalID=""" & pAnimal & """/></Animals>"
-                                                                            a.col_EmployeeID = EditFormFixture.ResourceXml(ui.EmployeeID)
+                                                                            a.col_EmployeeID = ResourceIds(ui.EmployeeID)
                                                                             a.col_UserID = 1
                                                                             a.col_CreatedByID = 1
                                                                         End Sub)

@@ -53,4 +53,13 @@ Module DbFixture
         Return pRows.Select(Function(a) a.col_ID).Where(Function(id) pIds.Contains(id)).ToArray
     End Function
 
+    ''' <summary>The resource-id list of col_EmployeeID / col_FunctionID, as the program's own Utility writes it.</summary>
+    Function ResourceIds(ByVal ParamArray pIds() As Integer) As String
+        Dim ids As New DevExpress.XtraScheduler.AppointmentResourceIdCollection
+        For Each id In pIds
+            ids.Add(id)
+        Next
+        Return Global.Torritix.Roster.Utility.SerializeScheduleResourceIds(ids)
+    End Function
+
 End Module

@@ -25,18 +25,13 @@ Class EditFormFixture
         FunctionID = DbFixture.Insert(New tbl_RosterFunction With {.col_Name = "Function " & Unique(), .col_DepartmentID = 1, .col_UseInAppointments = True, .col_DefaultAppointmentDuration = 30}).col_ID
         DbFixture.Appointment(Torritix.Common.DevTypes.AppointmentTypes.Roster, Date.Today.AddDays(1), Sub(a)
                                                                                                          a.col_EndDate = Date.Today.AddDays(5)
-                                                                                                         a.col_EmployeeID = ResourceXml(EmployeeID)
-                                                                                                         a.col_FunctionID = ResourceXml(FunctionID)
+                                                                                                         a.col_EmployeeID = ResourceIds(EmployeeID)
+                                                                                                         a.col_FunctionID = ResourceIds(FunctionID)
                                                                                                      End Sub)
         Screen = UiFixture.Open(Of Appointments)()
         Scheduler = CType(UiFixture.Field(Screen, "SchedulerControl1"), SchedulerControl)
         AddHandler Scheduler.EditAppointmentFormShowing, Sub(s, e) m_Result = e.DialogResult
     End Sub
-
-    ''' <summary>The resource list of a stored row (col_EmployeeID) holding pId.</summary>
-    Shared Function ResourceXml(ByVal pId As Integer) As String
-        Return "<ResourceIds><ResourceId Type=""System.Int32"" Value=""" & pId & """/></ResourceIds>"
-    End Function
 
     ''' <summary>A new appointment of the employee tomorrow at pHour, as a double-click on the cell creates it.</summary>
     Function NewAppointment(Optional ByVal pHour As Integer = 10) As Appointment

@@ -72,7 +72,7 @@ Public Class EmployeeFunctionFormTests
     Public Sub AnEmployeeWithAppointmentsIsNotDeletedOneWithoutIsDeletedWithItsLinks()
         Dim dept = Department()
         Dim busy = Employee()
-        Appointment(AppointmentTypes.Roster, New Date(2032, 3, 1, 9, 0, 0), Sub(a) a.col_EmployeeID = Resources(busy))
+        Appointment(AppointmentTypes.Roster, New Date(2032, 3, 1, 9, 0, 0), Sub(a) a.col_EmployeeID = ResourceIds(busy))
         Dim free As Integer
         Do ' an employee that no other test's appointment names by a fixed id
             free = Employee()
@@ -82,12 +82,12 @@ Public Class EmployeeFunctionFormTests
         Insert(New tbl_RosterEmployeeDelegate With {.col_Delegator = busy, .col_Delegee = free, .col_UserID = 1})
 
         Dim busyForm = ListsFixture.Shown(New EmployeeForm(busy))
-        Assert.Equal({Res("DeleteNotPermitted")}, ListsFixture.Answering(DialogResult.OK, Sub() Click(busyForm, "DeleteBarButtonItem_ItemClick")))
+        Assert.Equal({Res("DeleteNotPermitted")}, UiFixture.Answering(DialogResult.OK, Sub() Click(busyForm, "DeleteBarButtonItem_ItemClick")))
         Assert.True(busyForm.Visible)
         busyForm.Dispose()
 
         Dim freeForm = ListsFixture.Shown(New EmployeeForm(free))
-        Assert.Equal({Res("_Delete")}, ListsFixture.Answering(DialogResult.Yes, Sub() Click(freeForm, "DeleteBarButtonItem_ItemClick")))
+        Assert.Equal({Res("_Delete")}, UiFixture.Answering(DialogResult.Yes, Sub() Click(freeForm, "DeleteBarButtonItem_ItemClick")))
         Using ctx As New TorriTixDataContext
             Assert.True(ctx.tbl_RosterEmployees.Any(Function(e) e.col_ID = busy))
             Assert.False(ctx.tbl_RosterEmployees.Any(Function(e) e.col_ID = free))
@@ -174,7 +174,7 @@ Public Class EmployeeFunctionFormTests
     Public Sub AFunctionWithAppointmentsIsNotDeletedOneWithoutIsDeletedWithItsLinks()
         Dim dept = Department()
         Dim busy = RosterFunction(dept.col_ID)
-        Appointment(AppointmentTypes.Roster, New Date(2032, 3, 2, 9, 0, 0), Sub(a) a.col_FunctionID = Resources(busy))
+        Appointment(AppointmentTypes.Roster, New Date(2032, 3, 2, 9, 0, 0), Sub(a) a.col_FunctionID = ResourceIds(busy))
         Dim free As Integer
         Do ' a function that no other test's appointment names by a fixed id
             free = RosterFunction(dept.col_ID)
@@ -184,10 +184,10 @@ Public Class EmployeeFunctionFormTests
         Insert(New tbl_RosterFunctionDelegate With {.col_FunctionID = free, .col_Delegee = emp, .col_UserID = 1})
 
         Dim busyForm = ListsFixture.Shown(New FunctionForm(busy))
-        Assert.Equal({Res("DeleteNotPermitted")}, ListsFixture.Answering(DialogResult.OK, Sub() Click(busyForm, "BarButtonItemDelete_ItemClick")))
+        Assert.Equal({Res("DeleteNotPermitted")}, UiFixture.Answering(DialogResult.OK, Sub() Click(busyForm, "BarButtonItemDelete_ItemClick")))
         busyForm.Dispose()
         Dim freeForm = ListsFixture.Shown(New FunctionForm(free))
-        Assert.Equal({Res("_Delete")}, ListsFixture.Answering(DialogResult.Yes, Sub() Click(freeForm, "BarButtonItemDelete_ItemClick")))
+        Assert.Equal({Res("_Delete")}, UiFixture.Answering(DialogResult.Yes, Sub() Click(freeForm, "BarButtonItemDelete_ItemClick")))
 
         Using ctx As New TorriTixDataContext
             Assert.True(ctx.tbl_RosterFunctions.Any(Function(f) f.col_ID = busy))

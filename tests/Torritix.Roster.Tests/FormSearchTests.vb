@@ -36,8 +36,8 @@ Public Class FormSearchTests
         Dim subject = "find" & Unique()
         Dim employee = Insert(New tbl_RosterEmployee With {.col_FirstName = "Sam", .col_LastName = "Search" & Unique()}).col_ID
         Dim start = Date.Today.AddDays(3).AddHours(10)
-        Dim his = Visit(subject, start, Sub(a) a.col_EmployeeID = EditFormFixture.ResourceXml(employee))
-        Dim other = Visit(subject, start, Sub(a) a.col_EmployeeID = EditFormFixture.ResourceXml(employee + 1))
+        Dim his = Visit(subject, start, Sub(a) a.col_EmployeeID = ResourceIds(employee))
+        Dim other = Visit(subject, start, Sub(a) a.col_EmployeeID = ResourceIds(employee + 1))
 
         Control("SubjectTextEdit").EditValue = subject
         Assert.Equal({his, other}.OrderBy(Function(i) i), Found(his, other).OrderBy(Function(i) i))
@@ -87,7 +87,7 @@ Public Class FormSearchTests
             Dim id = Visit(subject, start, Sub(a)
                                                a.col_CustomerID = customer
                                                a.col_AnimalID = "<Animals><Animal AnimalID=""" & animal & """/></Animals>"
-                                               a.col_EmployeeID = EditFormFixture.ResourceXml(ui.EmployeeID)
+                                               a.col_EmployeeID = ResourceIds(ui.EmployeeID)
                                            End Sub)
             Control("SubjectTextEdit").EditValue = subject
             Assert.Equal({id}, Found(id))

@@ -73,8 +73,8 @@ Public Class LabelsAndWorkAssignmentTests
     ''' <summary>A roster entry of an employee in the given functions, from pStart for pHours.</summary>
     Private Shared Function Entry(ByVal pEmployee As Integer, ByVal pFunctions As Integer(), ByVal pStart As Date, ByVal pHours As Double, Optional ByVal pSet As Action(Of tbl_RosterAppointment) = Nothing) As Integer
         Return Appointment(AppointmentTypes.Roster, pStart, Sub(a)
-                                                                a.col_EmployeeID = Resources(pEmployee)
-                                                                a.col_FunctionID = Resources(pFunctions)
+                                                                a.col_EmployeeID = ResourceIds(pEmployee)
+                                                                a.col_FunctionID = ResourceIds(pFunctions)
                                                                 a.col_EndDate = pStart.AddHours(pHours)
                                                                 If pSet IsNot Nothing Then pSet(a)
                                                             End Sub)

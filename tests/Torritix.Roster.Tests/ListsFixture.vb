@@ -19,32 +19,6 @@ Module ListsFixture
         Return pControl
     End Function
 
-    ''' <summary>Runs pAct and answers each message box it shows with pAnswer; gives the boxes' captions.</summary>
-    Function Answering(ByVal pAnswer As DialogResult, ByVal pAct As Action) As List(Of String)
-        Dim captions As New List(Of String)
-        WhileModal(pAct, Function(f)
-                             If Not f.GetType().Name.Contains("MessageBox") Then Return False
-                             captions.Add(f.Text)
-                             f.DialogResult = pAnswer
-                             Return True
-                         End Function)
-        Return captions
-    End Function
-
-    ''' <summary>Runs pAct; each form it opens is handed once to pOnForm, which tells whether it took it.</summary>
-    Sub WhileModal(ByVal pAct As Action, ByVal pOnForm As Func(Of Form, Boolean))
-        Dim seen As New HashSet(Of Form)
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each f In Application.OpenForms.Cast(Of Form).ToList
-                                           If f.Visible AndAlso Not seen.Contains(f) AndAlso pOnForm(f) Then seen.Add(f)
-                                       Next
-                                   End Sub
-            timer.Start()
-            pAct()
-        End Using
-    End Sub
-
     ''' <summary>A string of the module's resources (My.Resources), as its forms show it.</summary>
     Function Res(ByVal pName As String) As String
         Return CStr(GetType(EmployeeForm).Assembly.GetType("Torritix.Roster.My.Resources.Resources").
@@ -64,15 +38,6 @@ Module ListsFixture
         Dim e As New tbl_RosterEmployee With {.col_FirstName = "Employee", .col_LastName = "L" & Unique(), .col_ConcurrentAppointments = 1, .col_ConcurrentFunctions = 1}
         If pSet IsNot Nothing Then pSet(e)
         Return Insert(e).col_ID
-    End Function
-
-    ''' <summary>The XML of resource ids that col_EmployeeID / col_FunctionID hold.</summary>
-    Function Resources(ByVal ParamArray pIds() As Integer) As String
-        Dim ids As New DevExpress.XtraScheduler.AppointmentResourceIdCollection
-        For Each id In pIds
-            ids.Add(id)
-        Next
-        Return Global.Torritix.Roster.Utility.SerializeScheduleResourceIds(ids)
     End Function
 
 End Module

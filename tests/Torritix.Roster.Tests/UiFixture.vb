@@ -63,4 +63,50 @@ Module UiFixture
         Throw New MissingFieldException(pTarget.GetType().Name, pName)
     End Function
 
+    Function Scheduler(ByVal pScreen As Form) As DevExpress.XtraScheduler.SchedulerControl
+        Return CType(Field(pScreen, "SchedulerControl1"), DevExpress.XtraScheduler.SchedulerControl)
+    End Function
+
+    Function CellPoint(ByVal pScheduler As DevExpress.XtraScheduler.SchedulerControl, ByVal pResourceId As Integer, ByVal pStart As Date) As Drawing.Point
+        For y = 2 To pScheduler.Height - 2 Step 4
+            For x = 2 To pScheduler.Width - 2 Step 8
+                Dim hit = pScheduler.ActiveView.ViewInfo.CalcHitInfo(New Drawing.Point(x, y), True)
+                If hit.HitTest = Global.DevExpress.XtraScheduler.Drawing.SchedulerHitTest.Cell AndAlso hit.ViewInfo.Interval.Start = pStart AndAlso
+                    hit.ViewInfo.Resource.Id.ToString = pResourceId.ToString Then Return New Drawing.Point(x, y)
+            Next
+        Next
+        Throw New InvalidOperationException("No cell of resource " & pResourceId & " at " & pStart.ToString)
+    End Function
+
+    ''' <summary>Runs pAct; each form shown meanwhile is handed once to pOnForm, which tells whether it took it.</summary>
+    Sub WhileModal(ByVal pAct As Action, ByVal pOnForm As Func(Of Form, Boolean))
+        Dim seen As New HashSet(Of Form)
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each f In Application.OpenForms.Cast(Of Form).ToList
+                                           If f.Visible AndAlso Not seen.Contains(f) AndAlso pOnForm(f) Then seen.Add(f)
+                                       Next
+                                   End Sub
+            timer.Start()
+            pAct()
+            Pump()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Runs pAct; each modal dialog (message box or form) it opens is handed to pOnDialog (when given) and then
+    ''' closed with pAnswer. Gives the dialogs' captions.
+    ''' </summary>
+    Function Answering(ByVal pAnswer As DialogResult, ByVal pAct As Action, Optional ByVal pOnDialog As Action(Of Form) = Nothing) As List(Of String)
+        Dim captions As New List(Of String)
+        WhileModal(pAct, Function(f)
+                             If Not f.Modal Then Return False
+                             captions.Add(f.Text)
+                             If pOnDialog IsNot Nothing Then pOnDialog(f)
+                             f.DialogResult = pAnswer
+                             Return True
+                         End Function)
+        Return captions
+    End Function
+
 End Module
