@@ -202,6 +202,8 @@ Public Class AppointmentsJobsTests
                                                                                                                         a.col_SmsIsSent = True
                                                                                                                     End Sub)
         UiFixture.MainWindow()
+        ' The gateway the host sets up at start (another test may have taken it away).
+        Torritix.Journal.WebServiceClient.SendSms.Service = Torritix.Host.SmsGateway.Instance
         ' The gateway's answers come back on this thread (the windows' thread), as on the screen's.
         Dim gui As New WindowsFormsSynchronizationContext()
         Dim handler As New Torritix.Communication.Appointments.SmsHandler(gui)
