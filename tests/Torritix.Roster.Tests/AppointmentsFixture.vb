@@ -13,10 +13,10 @@ Module AppointmentsFixture
         End Using
     End Function
 
-    ''' <summary>An employee shown in appointments (linked to the signed-in user when pLinked; at most pConcurrent appointments at a time), on the roster pDay 08-16.</summary>
-    Function RosteredEmployee(ByVal pDay As Date, Optional ByVal pLinked As Boolean = True, Optional ByVal pConcurrent As Integer = 1) As Integer
+    ''' <summary>An employee shown in appointments (linked to the signed-in user when pLinked), on the roster pDay 08-16.</summary>
+    Function RosteredEmployee(ByVal pDay As Date, Optional ByVal pLinked As Boolean = True) As Integer
         Dim id = DbFixture.Insert(New tbl_RosterEmployee With {.col_FirstName = "Ann", .col_LastName = "Apt" & DbFixture.Unique(),
-                                  .col_UseInAppointments = True, .col_ConcurrentAppointments = pConcurrent, .col_RefUserID = If(pLinked, AdminId(), CType(Nothing, Integer?))}).col_ID
+                                  .col_UseInAppointments = True, .col_ConcurrentAppointments = 1, .col_RefUserID = If(pLinked, AdminId(), CType(Nothing, Integer?))}).col_ID
         DbFixture.Appointment(AppointmentTypes.Roster, pDay.AddHours(8), Sub(a)
                                                                               a.col_EndDate = pDay.AddHours(16)
                                                                               a.col_EmployeeID = ResourceIds(id)

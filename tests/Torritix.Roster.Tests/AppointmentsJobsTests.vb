@@ -131,7 +131,7 @@ Public Class AppointmentsJobsTests
 
     <Fact>
     Public Sub MovingAnAppointmentSavesItAndIntoThePastIsRefused()
-        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow, pConcurrent:=2)
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim customer = AppointmentsFixture.CustomerWithAnimal()
         Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
                                                                                                           a.col_EmployeeID = ResourceIds(emp)

@@ -499,7 +499,14 @@ Namespace DevExpress.XtraScheduler
 
         Friend Sub CommitChange(apt As Appointment, old As Appointment.State)
             Dim e As New PersistentObjectCancelEventArgs(apt)
-            m_Owner.RaiseAppointmentChanging(e)
+            ' Until the change is accepted, the storage answers for the appointment as it stood.
+            m_Owner.m_Changing = apt
+            m_Owner.m_ChangingFrom = old
+            Try
+                m_Owner.RaiseAppointmentChanging(e)
+            Finally
+                m_Owner.m_Changing = Nothing
+            End Try
             If e.Cancel Then
                 apt.ApplyState(old)
                 m_Owner.NotifyChanged()
@@ -842,6 +849,9 @@ Namespace DevExpress.XtraScheduler
         Friend Sub RaiseAppointmentsInserted(e As PersistentObjectsEventArgs)
             RaiseEvent AppointmentsInserted(Me, e)
         End Sub
+        Friend m_Changing As Appointment
+        Friend m_ChangingFrom As Appointment.State
+
         Friend Sub RaiseAppointmentChanging(e As PersistentObjectCancelEventArgs)
             RaiseEvent AppointmentChanging(Me, e)
         End Sub
@@ -942,7 +952,8 @@ Namespace DevExpress.XtraScheduler
                 For Each apt In Appointments.Items
                     Select Case apt.Type
                         Case AppointmentType.Normal
-                            If New TimeInterval(apt.Start, apt.End).IntersectsWith(interval) AndAlso seenApt.Add(apt) Then result.Add(apt)
+                            Dim stored = If(apt Is m_Changing, New TimeInterval(m_ChangingFrom.Start, m_ChangingFrom.End), New TimeInterval(apt.Start, apt.End))
+                            If stored.IntersectsWith(interval) AndAlso seenApt.Add(apt) Then result.Add(apt)
                         Case AppointmentType.Pattern
                             For Each o In RecurrenceCalculator.Expand(apt, interval)
                                 If o.IsException Then
