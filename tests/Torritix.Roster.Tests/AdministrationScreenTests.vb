@@ -42,7 +42,7 @@ Public Class AdministrationScreenTests
         End Try
     End Sub
 
-    <Fact(Skip:="passes alone; after other screens of the run the roster shows no resources (state left by a closed screen, not found yet)")>
+    <Fact>
     Public Sub AFunctionDroppedOnAnEmployeeCellBecomesARosterEntry()
         Dim Day = NewDay()
         Dim s = Staff(Day)
@@ -66,7 +66,7 @@ Public Class AdministrationScreenTests
         UiFixture.CallPrivate(scheduler, "CreateNewAppointment", False, False)
     End Sub
 
-    <Fact(Skip:="passes alone; after other screens of the run a storage's reminder timer reads a LINQ query of a disposed DataContext")>
+    <Fact>
     Public Sub ANewShiftSavedInTheRosterFormHoldsFunctionAndEmployee()
         Dim Day = NewDay()
         Dim s = Staff(Day)

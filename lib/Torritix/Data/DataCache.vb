@@ -127,11 +127,12 @@ Namespace Torritix.Data
         End Function
 
         ''' <summary>
-        ''' Reads the cached window again and notes the appointments that were added, changed or removed
+        ''' Reads the cached window (and, on next use, the employees' departments) again and notes the appointments that were added, changed or removed
         ''' since the last read (see GetChangedAppointments).
         ''' </summary>
         Public Shared Sub UpdateAppointmentsCache()
             SyncLock s_Lock
+                s_EmployeeDepartments = Nothing
                 Dim fresh = ReadAppointments()
                 s_ChangedAppointments = New List(Of String)
                 If s_Appointments IsNot Nothing Then
@@ -170,10 +171,11 @@ Namespace Torritix.Data
             End SyncLock
         End Function
 
-        ''' <summary>Empties the appointment cache; the next read loads it again.</summary>
+        ''' <summary>Empties the appointment cache and the employees' departments; the next read loads them again.</summary>
         Public Shared Sub ClearAppointmentsCache()
             SyncLock s_Lock
                 s_Appointments = Nothing
+                s_EmployeeDepartments = Nothing
                 s_ChangedAppointments = New List(Of String)
             End SyncLock
         End Sub

@@ -871,6 +871,10 @@ Namespace DevExpress.XtraScheduler
                 m_PendingChange = True
                 Return
             End If
+            ' The data sources are read when they or their mappings change (outside an update batch), as
+            ' long as a query's connection is still open, not when the items are first wanted.
+            Appointments.EnsureLoaded()
+            Resources.EnsureLoaded()
             RaiseEvent DataChanged(Me, EventArgs.Empty)
             If m_EnableReminders AndAlso m_ReminderTimer Is Nothing AndAlso Not DesignMode Then
                 m_ReminderTimer = New Timer With {.Interval = Math.Max(1000, RemindersCheckInterval)}
