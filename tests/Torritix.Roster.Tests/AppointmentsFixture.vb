@@ -13,10 +13,10 @@ Module AppointmentsFixture
         End Using
     End Function
 
-    ''' <summary>An employee shown in appointments (linked to the signed-in user when pLinked), on the roster pDay 08-16.</summary>
-    Function RosteredEmployee(ByVal pDay As Date, Optional ByVal pLinked As Boolean = True) As Integer
+    ''' <summary>An employee shown in appointments (linked to the signed-in user when pLinked; at most pConcurrent appointments at a time), on the roster pDay 08-16.</summary>
+    Function RosteredEmployee(ByVal pDay As Date, Optional ByVal pLinked As Boolean = True, Optional ByVal pConcurrent As Integer = 1) As Integer
         Dim id = DbFixture.Insert(New tbl_RosterEmployee With {.col_FirstName = "Ann", .col_LastName = "Apt" & DbFixture.Unique(),
-                                  .col_UseInAppointments = True, .col_RefUserID = If(pLinked, AdminId(), CType(Nothing, Integer?))}).col_ID
+                                  .col_UseInAppointments = True, .col_ConcurrentAppointments = pConcurrent, .col_RefUserID = If(pLinked, AdminId(), CType(Nothing, Integer?))}).col_ID
         DbFixture.Appointment(AppointmentTypes.Roster, pDay.AddHours(8), Sub(a)
                                                                               a.col_EndDate = pDay.AddHours(16)
                                                                               a.col_EmployeeID = ResourceIds(id)
@@ -32,16 +32,12 @@ Module AppointmentsFixture
         Return Tuple.Create(customerId, animalId)
     End Function
 
-    ''' <summary>The screen showing the day view of pDay with only employee pEmployeeId checked in the resource list.</summary>
-    Function OpenAppointmentsOn(ByVal pDay As Date, ByVal pEmployeeId As Integer) As Appointments
+    ''' <summary>The screen showing the day view of pDay with all resources on one page.</summary>
+    Function OpenAppointmentsOn(ByVal pDay As Date) As Appointments
         Dim screen = UiFixture.Open(Of Appointments)()
         screen.GotoDatetime(pDay.AddHours(8))
         UiFixture.Pump()
-        Dim list As Object = UiFixture.Field(screen, "ResourcesCheckedListBoxControl1")
-        list.UnCheckAll()
-        For i = 0 To list.Items.Count - 1
-            If list.Items.Item(i).Value.ToString = pEmployeeId.ToString Then list.SetItemCheckState(i, CheckState.Checked)
-        Next
+        UiFixture.Scheduler(screen).DayView.ResourcesPerPage = 0
         UiFixture.Pump()
         Return screen
     End Function

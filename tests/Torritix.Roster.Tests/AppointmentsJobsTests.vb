@@ -96,7 +96,7 @@ Public Class AppointmentsJobsTests
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim phone = "07" & DbFixture.Unique()
         Dim customer = AppointmentsFixture.CustomerWithAnimal(phone)
-        Dim screen = OpenAppointmentsOn(Tomorrow, emp)
+        Dim screen = OpenAppointmentsOn(Tomorrow)
         Settings.Enterprise.CreateAppointmentSilently = True
         Try
             CType(UiFixture.Field(screen, "ButtonEditPhone"), Control).Text = phone
@@ -112,7 +112,7 @@ Public Class AppointmentsJobsTests
             Dim data As New DataObject(UiFixture.Field(screen, "LayoutControlAppointment"))
             Dim shown = UiFixture.Answering(DialogResult.OK, Sub() UiFixture.CallPrivate(screen, "SchedulerControl1_DragDrop", scheduler,
                                                                           New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move)))
-            Assert.Empty(shown)
+            Assert.True(shown.Count = 0, String.Join("|", shown))
             Using ctx As New TorriTixDataContext
                 Dim row = ctx.tbl_RosterAppointments.Single(Function(a) a.col_CustomerID = customer.Item1)
                 Assert.Equal(Tomorrow.AddHours(10), row.col_StartDate)
@@ -131,7 +131,7 @@ Public Class AppointmentsJobsTests
 
     <Fact>
     Public Sub MovingAnAppointmentSavesItAndIntoThePastIsRefused()
-        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow, pConcurrent:=2)
         Dim customer = AppointmentsFixture.CustomerWithAnimal()
         Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
                                                                                                           a.col_EmployeeID = ResourceIds(emp)
@@ -139,10 +139,11 @@ Public Class AppointmentsJobsTests
                                                                                                           a.col_CustomerID = customer.Item1
                                                                                                           a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
                                                                                                       End Sub)
-        Dim screen = OpenAppointmentsOn(Tomorrow, emp)
+        Dim screen = OpenAppointmentsOn(Tomorrow)
         Try
             Dim apt = ShownAppointment(screen, aptId)
-            UiFixture.Answering(DialogResult.OK, Sub() apt.Start = Tomorrow.AddHours(13))
+            Dim moved = UiFixture.Answering(DialogResult.OK, Sub() apt.Start = Tomorrow.AddHours(13))
+            Assert.True(moved.Count = 0, String.Join("|", moved))
             Assert.Equal(Tomorrow.AddHours(13), AppointmentsFixture.Row(aptId).col_StartDate)
             Assert.Equal(Tomorrow.AddHours(14), AppointmentsFixture.Row(aptId).col_EndDate)
 
@@ -164,13 +165,80 @@ Public Class AppointmentsJobsTests
                                                                                                           a.col_CustomerID = customer.Item1
                                                                                                           a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
                                                                                                       End Sub)
-        Dim screen = OpenAppointmentsOn(Tomorrow, emp)
+        Dim screen = OpenAppointmentsOn(Tomorrow)
         Try
             Dim apt = ShownAppointment(screen, aptId)
             Assert.Single(UiFixture.Answering(DialogResult.No, Sub() apt.Delete()))
             Assert.False(AppointmentsFixture.Row(aptId).col_Deleted)
             Assert.Single(UiFixture.Answering(DialogResult.Yes, Sub() apt.Delete()))
             Assert.True(AppointmentsFixture.Row(aptId).col_Deleted)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AChangeMadeOnAnotherConnectionIsNotifiedAndTheScreenReloads()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Date.Today)
+        Dim screen = UiFixture.Open(Of Appointments)()
+        Try
+            Dim raised = False
+            Dim service = CType(UiFixture.Field(screen, "SqlChangeNotificationService1"), Torritix.SQLChangeNotificationServiceLib.SQLChangeNotificationService)
+            AddHandler service.SubscriptionHasChanged, Sub() raised = True
+            Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddHours(12), Sub(a) a.col_EmployeeID = ResourceIds(emp))
+            Assert.True(AppointmentsFixture.WaitFor(Function() raised, 15))
+            Assert.True(AppointmentsFixture.WaitFor(Function() ShownAppointment(screen, aptId) IsNot Nothing, 5))
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnAppointmentsSmsIsSentAndDeletedThroughTheGateway()
+        Dim customer = AppointmentsFixture.CustomerWithAnimal("0701" & DbFixture.Unique())
+        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Date.Today.AddDays(3).AddHours(10), Sub(a)
+                                                                                                                        a.col_CustomerID = customer.Item1
+                                                                                                                        a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
+                                                                                                                        a.col_SmsIsSent = True
+                                                                                                                    End Sub)
+        UiFixture.MainWindow()
+        ' The gateway the host sets up at start (another test may have taken it away).
+        Torritix.Journal.WebServiceClient.SendSms.Service = Torritix.Host.SmsGateway.Instance
+        ' The gateway's answers come back on this thread (the windows' thread), as on the screen's.
+        Dim gui As New WindowsFormsSynchronizationContext()
+        Dim handler As New Torritix.Communication.Appointments.SmsHandler(gui)
+        Dim alerts As New List(Of String)
+        AddHandler handler.ShowAlertInfo, Sub(o, e) alerts.Add(e.AlertText)
+        handler.SendSms(AppointmentsFixture.Row(aptId), SmsMessageType.Reminder)
+        Dim sent = Function() handler.GetExistingSmsMessagesForAppointment(AppointmentsFixture.Row(aptId))
+        Assert.True(AppointmentsFixture.WaitFor(Function() sent().Count = 1), String.Join("|", alerts))
+        Dim guid = sent()(0).MessageGuid
+        Dim message = Torritix.Host.SmsGateway.Instance.Messages.Single(Function(m) m.Guid = guid)
+        Assert.Equal(Date.Today.AddDays(2).AddHours(10), message.DeliverAt)
+
+        Assert.Equal(String.Empty, AppointmentService.DeleteAppointment(aptId, gui))
+        Assert.True(AppointmentsFixture.Row(aptId).col_Deleted)
+        Assert.True(AppointmentsFixture.WaitFor(Function() Not Torritix.Host.SmsGateway.Instance.Messages.Any(Function(m) m.Guid = guid)))
+        Assert.Empty(sent())
+    End Sub
+
+    <Fact>
+    Public Sub SearchByPhoneFillsTheCustomerOrAsksWhichOne()
+        Dim phone = "08" & DbFixture.Unique()
+        Dim first = AppointmentsFixture.CustomerWithAnimal(phone)
+        Dim screen = UiFixture.Open(Of Appointments)()
+        Try
+            Dim customerEdit = CType(UiFixture.Field(screen, "SearchableGridLookUpEditCustomer"), DevExpress.XtraEditors.BaseEdit)
+            UiFixture.CallPrivate(screen, "SearchForCustomerByPhoneNumber", phone)
+            Assert.Equal(first.Item1, CInt(customerEdit.EditValue))
+            Assert.Equal(1, CType(UiFixture.Field(screen, "ListViewAnimals"), ListView).Items.Count)
+
+            AppointmentsFixture.CustomerWithAnimal(phone)
+            customerEdit.EditValue = Nothing
+            Dim dialogs As New List(Of Type)
+            UiFixture.Answering(DialogResult.Cancel, Sub() UiFixture.CallPrivate(screen, "SearchForCustomerByPhoneNumber", phone), Sub(f) dialogs.Add(f.GetType()))
+            Assert.Equal({GetType(DuplicateCustomersFoundInDbDialog)}, dialogs)
+            Assert.Null(customerEdit.EditValue)
         Finally
             screen.Close()
         End Try
