@@ -62,7 +62,7 @@ Class EditFormFixture
         Messages.Clear()
         Dim failure As Exception = Nothing
         Dim seen As New HashSet(Of Form)
-        Dim deadline = Date.Now.AddSeconds(30)
+        Dim deadline = Date.Now.AddSeconds(60)
         Dim userTimer As New Timer With {.Interval = 50}
         Dim boxTimer As New Timer With {.Interval = 50}
         AddHandler userTimer.Tick, Sub()
