@@ -287,7 +287,7 @@ Partial Public Class ConflictsManager
                 Dim apptsAssignmentOfFunctionsToWorkTimesOfEmployees As AppointmentBaseCollection = targetStorage_AssignmentOfFunctionsToWorkTimesOfEmployees.GetAppointments(ap.Start, ap.End, False)
                 Dim apptsWorkTimesOfFunctions As AppointmentBaseCollection = targetStorage_WorkTimesOfFunctions.GetAppointments(ap.Start, ap.End, False)
 
-                For Each empresid As Integer In Utility.DeserializeResourceIds(ap.CustomFields("EmployeeID").ToString)
+                For Each empresid As Integer In Utility.DeserializeResourceIds(Convert.ToString(ap.CustomFields("EmployeeID")))
                     If CheckIsResourceIDInWorkTime(empresid, apptsWorkTimesOfEmployees) = False Then
                         ' The event receives Nothing when the id is not in the employee list.
                         ' SingleOrDefault throws if two rows share the id.
@@ -297,13 +297,13 @@ Partial Public Class ConflictsManager
 
                 ' Function ids are tested against the function-to-employee work time
                 ' assignments, not against the work times of functions.
-                For Each funresid As Integer In Utility.DeserializeResourceIds(ap.CustomFields("FunctionID").ToString)
+                For Each funresid As Integer In Utility.DeserializeResourceIds(Convert.ToString(ap.CustomFields("FunctionID")))
                     If CheckIsResourceIDInWorkTime(funresid, apptsAssignmentOfFunctionsToWorkTimesOfEmployees) = False Then
                         RaiseEvent Conflict_Function_NonWorktimeAssignments(functions.Where(Function(ap_fun) ap_fun.col_ID = funresid).SingleOrDefault, ap)
                     End If
                 Next
 
-                For Each funresid As Integer In Utility.DeserializeResourceIds(ap.CustomFields("FunctionID").ToString)
+                For Each funresid As Integer In Utility.DeserializeResourceIds(Convert.ToString(ap.CustomFields("FunctionID")))
                     If (apptsWorkTimesOfFunctions.Count > 0) Then
                         RaiseEvent Conflict_Function_NonWorktimeAssignments(functions.Where(Function(ap_fun) ap_fun.col_ID = funresid).SingleOrDefault, ap)
                     End If

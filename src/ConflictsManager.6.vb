@@ -100,11 +100,13 @@ Partial Class ConflictsManager
             ' The window of each shift also returns the shift itself, so a count of 1 means no
             ' overlap. Example: a limit of 2 with two overlapping shifts gives 3 and is reported.
             For Each lApp As Appointment In lWorkTimeAppointments
+                ' A shift without an employee has no limit to exceed.
+                If Object.Equals(lApp.ResourceId, ResourceEmpty.Id) Then Continue For
                 lCount = 0
                 Dim lResourceTempApp As AppointmentBaseCollection = lStorage.GetAppointments(lApp.Start, lApp.End, False)
 
                 For Each lAppTemp As Appointment In lResourceTempApp
-                    If CInt(lAppTemp.ResourceId) = CInt(lApp.ResourceId) Then
+                    If Object.Equals(lAppTemp.ResourceId, lApp.ResourceId) Then
                         lCount += 1
                     End If
                 Next

@@ -930,14 +930,15 @@ Namespace DevExpress.XtraScheduler
             Return New Resource(id, caption)
         End Function
 
-        Public Function GetAppointments(interval As TimeInterval, Optional useFilter As Boolean = True) As AppointmentBaseCollection
-            Return GetAppointments(New TimeIntervalCollection(interval), useFilter)
+        Public Function GetAppointments(interval As TimeInterval, Optional useCache As Boolean = False) As AppointmentBaseCollection
+            Return GetAppointments(New TimeIntervalCollection(interval), useCache)
         End Function
-        Public Function GetAppointments(start As Date, [end] As Date, Optional useFilter As Boolean = True) As AppointmentBaseCollection
-            Return GetAppointments(New TimeInterval(start, [end]), useFilter)
+        Public Function GetAppointments(start As Date, [end] As Date, Optional useCache As Boolean = False) As AppointmentBaseCollection
+            Return GetAppointments(New TimeInterval(start, [end]), useCache)
         End Function
-        ' Normal appointments meeting the intervals, and the occurrences of recurring series in them.
-        Public Function GetAppointments(intervals As TimeIntervalCollection, Optional useFilter As Boolean = True) As AppointmentBaseCollection
+        ' Normal appointments meeting the intervals, and the occurrences of recurring series in them, that
+        ' FilterAppointment lets through (useCache only chooses whether a cache is used).
+        Public Function GetAppointments(intervals As TimeIntervalCollection, Optional useCache As Boolean = False) As AppointmentBaseCollection
             Dim result As New AppointmentBaseCollection
             If intervals Is Nothing Then Return result
             Dim seen As New HashSet(Of String)
@@ -960,11 +961,9 @@ Namespace DevExpress.XtraScheduler
                     End Select
                 Next
             Next
-            If useFilter Then
-                For i = result.Count - 1 To 0 Step -1
-                    If Not IsAppointmentVisible(result(i)) Then result.RemoveAt(i)
-                Next
-            End If
+            For i = result.Count - 1 To 0 Step -1
+                If Not IsAppointmentVisible(result(i)) Then result.RemoveAt(i)
+            Next
             Return result
         End Function
 
