@@ -1,8 +1,9 @@
 ' Stand-in for the practice program's main window (the MDI parent named "Main"): opens this
 ' module's screens for real and answers the calls into the program's other modules with plain
-' windows (RequestWindow, RecordWindow) that say what was asked. It is the program's
-' Interop.Interfaces.Main. It leaves the clinic without an SMS subscription: SendSms is connected to
-' the gateway stand-in only by a test's own call (SendSms.Service = SmsGateway.Instance).
+' windows (RequestWindow, RecordWindow) that say what was asked; the SMS template editor is a
+' plain text box over tbl_SmsTemplates. It is the program's Interop.Interfaces.Main. It leaves the
+' clinic without an SMS subscription: SendSms is connected to the gateway stand-in only by a test's
+' own call (SendSms.Service = SmsGateway.Instance).
 Imports Torritix.Common.Bll
 Imports Torritix.Common.DevTypes
 Imports Torritix.Communication
@@ -175,11 +176,29 @@ Namespace Torritix.Host
             Asked("Search", Line("Text", pText), Line("Field", pEditor.Name))
         End Sub
 
-        ''' <summary>Returns 0: no template was saved.</summary>
+        ''' <summary>
+        ''' A plain editor of the template's text (tbl_SmsTemplates, pTemplateId; empty when none):
+        ''' OK stores it (in a new row when none is given) and returns its id, Cancel returns 0.
+        ''' </summary>
         Public Function OpenSMSLabelContentEditorDialog(ByVal pOwner As Form, ByVal pMessageType As ReminderMessageType, ByVal pTemplateId As Object) As Integer Implements IMain.OpenSMSLabelContentEditorDialog
-            Dim window As New RequestWindow("SMS template", Line("Message type", pMessageType), Line("Template", pTemplateId))
-            window.ShowDialog(If(pOwner, Me))
-            Return 0
+            Using ctx As New Torritix.Data.TorriTixDataContext(), window As New Form With {.Text = "SMS template", .Size = New Size(420, 240), .StartPosition = FormStartPosition.CenterParent}
+                Dim id As Integer = If(pTemplateId Is Nothing OrElse TypeOf pTemplateId Is DBNull, 0, CInt(pTemplateId))
+                Dim template = ctx.tbl_SmsTemplates.FirstOrDefault(Function(t) t.col_ID = id)
+                Dim editor As New TextBox With {.Multiline = True, .Dock = DockStyle.Fill, .ScrollBars = ScrollBars.Vertical, .Text = If(template Is Nothing, "", template.col_MessageText)}
+                Dim buttons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .FlowDirection = FlowDirection.RightToLeft, .AutoSize = True}
+                Dim cancel As New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
+                buttons.Controls.AddRange({cancel, New Button With {.Text = "OK", .DialogResult = DialogResult.OK}})
+                window.Controls.AddRange({editor, buttons})
+                window.CancelButton = cancel
+                If window.ShowDialog(If(pOwner, Me)) <> DialogResult.OK Then Return 0
+                If template Is Nothing Then
+                    template = New Torritix.Data.tbl_SmsTemplate
+                    ctx.tbl_SmsTemplates.InsertOnSubmit(template)
+                End If
+                template.col_MessageText = editor.Text
+                ctx.SubmitChanges()
+                Return template.col_ID
+            End Using
         End Function
 
 #End Region
