@@ -26,9 +26,18 @@ Module Start
         Dim screen As Type = GetType(Appointments)
         If pArgs.Length > 0 AndAlso String.Equals(pArgs(0), "Administration", StringComparison.OrdinalIgnoreCase) Then screen = GetType(Administration)
 
+        AddHandler Application.ThreadException, AddressOf ShowThreadException
+
         Dim mainWindow As New Torritix.Host.Main()
         AddHandler mainWindow.Shown, Sub() mainWindow.MainHandler.OpenSingleInstance(screen, "", False, False, False)
         Application.Run(mainWindow)
+    End Sub
+
+    ''' <summary>A fault in a handler: the ThreadExceptionDialog (Details / Continue / Quit), as .NET Framework shows it; Quit ends the program.</summary>
+    Private Sub ShowThreadException(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        Using dialog As New ThreadExceptionDialog(e.Exception)
+            If dialog.ShowDialog() = DialogResult.Abort Then Application.Exit()
+        End Using
     End Sub
 
 End Module
