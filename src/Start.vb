@@ -33,10 +33,17 @@ Module Start
         Application.Run(mainWindow)
     End Sub
 
-    ''' <summary>A fault in a handler: the ThreadExceptionDialog (Details / Continue / Quit), as .NET Framework shows it; Quit ends the program.</summary>
+    ''' <summary>
+    ''' A fault in a handler: the ThreadExceptionDialog (Details / Continue / Quit), as .NET Framework shows it; Quit ends
+    ''' the program. Under Mono Application.Exit closes the windows, but from within a dialog's loop (e.g. the EOC rate
+    ''' form) Application.Run goes on: the process then ends with Environment.Exit.
+    ''' </summary>
     Private Sub ShowThreadException(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
         Using dialog As New ThreadExceptionDialog(e.Exception)
-            If dialog.ShowDialog() = DialogResult.Abort Then Application.Exit()
+            If dialog.ShowDialog() = DialogResult.Abort Then
+                Application.Exit()
+                Environment.Exit(0)
+            End If
         End Using
     End Sub
 
