@@ -438,7 +438,15 @@ Namespace DevExpress.XtraEditors
     Public Class PopupBaseEdit
         Inherits ButtonEdit
 
-        Private _dropDown As ToolStripDropDown
+        Private _dropDown As PopupDropDown
+
+        ''' Closes as Escape does: Mono's Close leaves a closed drop-down holding the keyboard (and a disposed one fails the next click).
+        Private Class PopupDropDown
+            Inherits ToolStripDropDown
+            Friend Sub Dismiss()
+                If Not ProcessDialogKey(Keys.Escape) Then Close(ToolStripDropDownCloseReason.CloseCalled)
+            End Sub
+        End Class
 
         Public Event QueryPopUp As CancelEventHandler
         Public Event Popup As EventHandler
@@ -498,7 +506,7 @@ Namespace DevExpress.XtraEditors
             Dim home = content.Parent
             content.Visible = True
             Dim host As New ToolStripControlHost(content) With {.Margin = Padding.Empty, .Padding = Padding.Empty, .AutoSize = False, .Size = content.Size}
-            Dim dd As New ToolStripDropDown() With {.Padding = Padding.Empty, .AutoSize = True}
+            Dim dd As New PopupDropDown() With {.Padding = Padding.Empty, .AutoSize = True}
             dd.Items.Add(host)
             AddHandler dd.Closed, Sub()
                                       OnPopupClosed(content)
@@ -519,7 +527,7 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Public Overridable Sub ClosePopup()
-            If IsPopupOpen Then _dropDown.Close(ToolStripDropDownCloseReason.CloseCalled)
+            If IsPopupOpen Then _dropDown.Dismiss()
         End Sub
 
         ''' Closes the popup as the user's cancel would.

@@ -117,7 +117,11 @@ Namespace DevExpress.XtraGrid
             AddHandler Grid.KeyDown, Sub(s, e) OnKeyDown(e)
             AddHandler Grid.KeyUp, Sub(s, e) OnKeyUp(e)
             AddHandler Grid.KeyPress, Sub(s, e) OnKeyPress(e)
-            AddHandler Grid.MouseDown, Sub(s, e) OnMouseDown(e)
+            ' A click puts the keyboard focus on the grid, also where Mono left it on a closed dialog.
+            AddHandler Grid.MouseDown, Sub(s, e)
+                                           If Not Grid.Focused Then Grid.Focus()
+                                           OnMouseDown(e)
+                                       End Sub
             AddHandler Grid.MouseUp, Sub(s, e) OnMouseUp(e)
             AddHandler Grid.MouseMove, Sub(s, e) OnMouseMove(e)
             AddHandler Grid.MouseClick, Sub(s, e) OnMouseClick(e)

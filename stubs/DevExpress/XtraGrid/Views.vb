@@ -691,14 +691,21 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Sub
 
         Public Sub ShowEditor()
-            If IsAttached AndAlso Grid.CurrentCell IsNot Nothing Then Grid.BeginEdit(True)
+            If Not IsAttached OrElse Grid.CurrentCell Is Nothing Then Return
+            If EditsThroughRepository(Grid.CurrentCell.ColumnIndex) Then
+                ShowRepositoryEditor(Grid.CurrentCell.RowIndex, Grid.CurrentCell.ColumnIndex)
+            Else
+                Grid.BeginEdit(True)
+            End If
         End Sub
 
         Public Sub HideEditor()
+            CloseRepositoryEditor()
             If IsAttached AndAlso Grid.IsCurrentCellInEditMode Then Grid.CancelEdit()
         End Sub
 
         Public Sub CloseEditor()
+            CloseRepositoryEditor()
             PostEditor()
             If IsAttached AndAlso Grid.IsCurrentCellInEditMode Then Grid.EndEdit()
         End Sub
@@ -929,6 +936,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             AddHandler g.DataError, AddressOf OnDataError
             AddHandler g.CellFormatting, AddressOf OnCellFormatting
             AddHandler g.CellClick, AddressOf OnCellClick
+            AddHandler g.CellClick, AddressOf OnRepositoryCellClick
+            AddHandler g.Scroll, AddressOf OnGridScroll
             AddHandler g.ColumnHeaderMouseClick, AddressOf OnColumnHeaderMouseClick
             AddHandler g.CurrentCellDirtyStateChanged, AddressOf OnCurrentCellDirtyStateChanged
             m_ColumnsDirty = True
@@ -947,15 +956,22 @@ Namespace DevExpress.XtraGrid.Views.Base
                 RemoveHandler g.DataError, AddressOf OnDataError
                 RemoveHandler g.CellFormatting, AddressOf OnCellFormatting
                 RemoveHandler g.CellClick, AddressOf OnCellClick
+                RemoveHandler g.CellClick, AddressOf OnRepositoryCellClick
+                RemoveHandler g.Scroll, AddressOf OnGridScroll
                 RemoveHandler g.ColumnHeaderMouseClick, AddressOf OnColumnHeaderMouseClick
                 RemoveHandler g.CurrentCellDirtyStateChanged, AddressOf OnCurrentCellDirtyStateChanged
             End If
             MyBase.Detach()
         End Sub
 
+        Private Sub OnGridScroll(ByVal sender As Object, ByVal e As ScrollEventArgs)
+            CloseRepositoryEditor()
+        End Sub
+
         ''' <summary>Reads the rows of the data source again, sorts them and fills the grid.</summary>
         Public Overrides Sub RefreshData()
             If Not IsAttached OrElse Initializing OrElse m_SortCount > 0 OrElse m_Filling Then Return
+            CloseRepositoryEditor()
             Dim list As IList = SourceListOrNothing()
             If m_Columns.Count = 0 AndAlso list IsNot Nothing Then
                 PopulateColumns(list)
@@ -1020,6 +1036,7 @@ Namespace DevExpress.XtraGrid.Views.Base
                 dc.HeaderText = c.GetCaption()
                 dc.Width = Math.Max(20, c.Width)
                 dc.SortMode = DataGridViewColumnSortMode.Programmatic
+                ' a lookup cell is not typed into: its repository item's editor opens over it (ShowRepositoryEditor)
                 dc.ReadOnly = Not AllowEdit OrElse Not c.OptionsColumn.AllowEdit OrElse c.OptionsColumn.ReadOnly OrElse
                     (edit IsNot Nothing AndAlso edit.ReadOnly) OrElse TypeOf dc Is DataGridViewImageColumn OrElse
                     TypeOf edit Is RepositoryItemLookUpEditBase
@@ -1084,7 +1101,72 @@ Namespace DevExpress.XtraGrid.Views.Base
             End Try
         End Sub
 
+        ' ---- lookup cells: edited by the editor that their repository item creates ----
+
+        Private m_RepositoryEditor As DevExpress.XtraEditors.BaseEdit
+        Private m_RepositoryOwner As DevExpress.XtraEditors.BaseEdit
+        Private m_EditorShownAt As Date
+
+        ''' <summary>Whether a grid column's cells are edited through their repository item's own editor.</summary>
+        Private Function EditsThroughRepository(ByVal columnIndex As Integer) As Boolean
+            Dim c As GridColumn = TryCast(Grid.Columns(columnIndex).Tag, GridColumn)
+            Return c IsNot Nothing AndAlso TypeOf c.ColumnEdit Is RepositoryItemLookUpEditBase AndAlso AllowEdit AndAlso
+                c.OptionsColumn.AllowEdit AndAlso Not c.OptionsColumn.ReadOnly AndAlso Not c.ColumnEdit.ReadOnly
+        End Function
+
+        Private Sub OnRepositoryCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+            If e.ColumnIndex >= 0 AndAlso IsValidRowHandle(e.RowIndex) AndAlso EditsThroughRepository(e.ColumnIndex) Then ShowRepositoryEditor(e.RowIndex, e.ColumnIndex)
+        End Sub
+
+        ''' <summary>Opens the column's editor over the cell: its value goes into the row as it changes, and its
+        ''' events are the repository item's. A click on it just after the opening click is a double-click.</summary>
+        Private Sub ShowRepositoryEditor(ByVal rowHandle As Integer, ByVal columnIndex As Integer)
+            CloseRepositoryEditor()
+            If Not IsValidRowHandle(rowHandle) Then Return
+            Dim ce As New CancelEventArgs()
+            RaiseEvent ShowingEditor(Me, ce)
+            If ce.Cancel Then Return
+            Dim c As GridColumn = CType(Grid.Columns(columnIndex).Tag, GridColumn)
+            Dim item As RepositoryItem = c.ColumnEdit
+            m_RepositoryOwner = item.OwnerEdit
+            Dim edit As DevExpress.XtraEditors.BaseEdit = item.CreateEditor()
+            edit.EditValue = GetRowCellValue(rowHandle, c)
+            edit.Bounds = Grid.GetCellDisplayRectangle(columnIndex, rowHandle, False)
+            AddHandler edit.EditValueChanged, Sub() SetRowCellValue(rowHandle, c, edit.EditValue)
+            AddHandler edit.MouseDown, Sub(s, e)
+                                           If (Date.Now - m_EditorShownAt).TotalMilliseconds > SystemInformation.DoubleClickTime Then Return
+                                           m_EditorShownAt = Date.MinValue
+                                           item.RaiseDoubleClick(edit, EventArgs.Empty)
+                                       End Sub
+            AddHandler edit.KeyDown, Sub(s, e)
+                                         If e.KeyCode = Keys.Escape OrElse e.KeyCode = Keys.Enter Then CloseEditor()
+                                     End Sub
+            m_RepositoryEditor = edit
+            m_ActiveEditor = edit
+            m_EditorShownAt = Date.Now
+            Grid.Controls.Add(edit)
+            edit.Focus()
+            RaiseEvent ShownEditor(Me, EventArgs.Empty)
+        End Sub
+
+        Private Sub CloseRepositoryEditor()
+            Dim edit As DevExpress.XtraEditors.BaseEdit = m_RepositoryEditor
+            If edit Is Nothing Then Return
+            m_RepositoryEditor = Nothing
+            m_ActiveEditor = Nothing
+            edit.Properties._owner = m_RepositoryOwner
+            Dim hadFocus As Boolean = edit.ContainsFocus
+            edit.Visible = False
+            Grid.Controls.Remove(edit)
+            ' the editor may be closed from its own event: it is disposed once that has run
+            Grid.BeginInvoke(New MethodInvoker(AddressOf edit.Dispose))
+            If hadFocus Then Grid.Focus()
+            RefreshRowCells(m_FocusedRowHandle)
+            RaiseEvent HiddenEditor(Me, EventArgs.Empty)
+        End Sub
+
         Private Sub OnCurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
+            CloseRepositoryEditor()
             ' Without a data source no row takes the focus (the grid's own binding moves its current cell).
             If m_Filling OrElse SourceListOrNothing() Is Nothing Then Return
             Dim cell As DataGridViewCell = Grid.CurrentCell
