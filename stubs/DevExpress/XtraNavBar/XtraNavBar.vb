@@ -180,6 +180,7 @@ Namespace DevExpress.XtraNavBar
         Private _updating As Integer
         Private _hintLink As NavBarItemLink
         Private _selectedLink As NavBarItemLink
+        Private _inMouseMove As Boolean
 
         Public Sub New()
             viewInfo = New NavBarViewInfo(Me)
@@ -277,7 +278,15 @@ Namespace DevExpress.XtraNavBar
         End Sub
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
-            MyBase.OnMouseMove(e)
+            ' A drag started from a MouseMove handler runs until the drop; as on Windows, the bar gets no mouse
+            ' moves meanwhile (Mono's drag loop would hand them on and start a drag within the drag).
+            If _inMouseMove Then Return
+            _inMouseMove = True
+            Try
+                MyBase.OnMouseMove(e)
+            Finally
+                _inMouseMove = False
+            End Try
             Dim l = LinkAt(e.Location)
             If l Is _hintLink Then Return
             _hintLink = l
