@@ -501,6 +501,8 @@ Namespace DevExpress.XtraEditors
             Dim dd As New ToolStripDropDown() With {.Padding = Padding.Empty, .AutoSize = True}
             dd.Items.Add(host)
             AddHandler dd.Closed, Sub()
+                                      ' A pick from the popup is the user's edit: the editor has the focus when it sets the value.
+                                      If CanFocus Then Focus()
                                       OnPopupClosed(content)
                                       If home IsNot Nothing Then
                                           content.Visible = False

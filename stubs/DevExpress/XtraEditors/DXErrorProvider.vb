@@ -135,7 +135,12 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
         Public Property Value2 As Object
         Public Property CaseSensitive As Boolean
 
+        ''' A comparison with a blank value (Nothing) fails the rule.
         Public Overrides Function Validate(control As Control, value As Object) As Boolean
+            Return Check(value).GetValueOrDefault()
+        End Function
+
+        Private Function Check(value As Object) As Boolean?
             Dim s = Convert.ToString(value)
             Dim v1 = Convert.ToString(Value1)
             Dim cmp = StringComparison.CurrentCultureIgnoreCase
@@ -168,6 +173,10 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
         Public Property CompareControlOperator As CompareControlOperator
 
         Public Overrides Function Validate(c As Control, value As Object) As Boolean
+            Return Check(value).GetValueOrDefault()
+        End Function
+
+        Private Function Check(value As Object) As Boolean?
             If Control Is Nothing Then Return True
             Dim other = DXValidationProvider.ValueOf(Control)
             Select Case CompareControlOperator

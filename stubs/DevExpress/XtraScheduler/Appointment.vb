@@ -69,26 +69,39 @@ Namespace DevExpress.XtraScheduler
         End Function
     End Class
 
+    ' Without a resource the collection holds the one ResourceEmpty.Id; a real id takes its place.
     Public Class ResourceIdCollection
         Inherits Collection(Of Object)
         Friend Changed As Action
+        Public Sub New()
+            MyBase.InsertItem(0, ResourceEmpty.Id)
+        End Sub
+        Private ReadOnly Property IsEmpty As Boolean
+            Get
+                Return Count = 1 AndAlso TypeOf Items(0) Is EmptyResourceId
+            End Get
+        End Property
         Protected Overrides Sub InsertItem(index As Integer, item As Object)
-            If item Is Nothing OrElse TypeOf item Is EmptyResourceId Then Return
-            If Contains(item) Then Return
+            If item Is Nothing OrElse TypeOf item Is EmptyResourceId OrElse Contains(item) Then Return
+            If IsEmpty Then MyBase.ClearItems() : index = 0
             MyBase.InsertItem(index, item)
             If Changed IsNot Nothing Then Changed()
         End Sub
         Protected Overrides Sub RemoveItem(index As Integer)
+            If IsEmpty Then Return
             MyBase.RemoveItem(index)
+            If Count = 0 Then MyBase.InsertItem(0, ResourceEmpty.Id)
             If Changed IsNot Nothing Then Changed()
         End Sub
         Protected Overrides Sub SetItem(index As Integer, item As Object)
-            MyBase.SetItem(index, item)
+            MyBase.SetItem(index, If(item, ResourceEmpty.Id))
             If Changed IsNot Nothing Then Changed()
         End Sub
         Protected Overrides Sub ClearItems()
+            Dim was = IsEmpty
             MyBase.ClearItems()
-            If Changed IsNot Nothing Then Changed()
+            MyBase.InsertItem(0, ResourceEmpty.Id)
+            If Not was AndAlso Changed IsNot Nothing Then Changed()
         End Sub
         Public Overloads Function Contains(id As Object) As Boolean
             For Each o In Items
@@ -129,8 +142,10 @@ Namespace DevExpress.XtraScheduler
             End Get
         End Property
         Public Property Dismissed As Boolean
+        ' The appointment loses its reminder: a change that its storage raises and writes back.
         Public Sub Dismiss()
             Dismissed = True
+            Appointment.HasReminder = False
         End Sub
         Public Sub Snooze(span As TimeSpan)
             TimeBeforeStart = Appointment.Start - (Date.Now + span)
@@ -326,7 +341,6 @@ Namespace DevExpress.XtraScheduler
 
         Public Property ResourceId As Object
             Get
-                If m_ResourceIds.Count = 0 Then Return ResourceEmpty.Id
                 Return m_ResourceIds(0)
             End Get
             Set(value As Object)
@@ -334,7 +348,7 @@ Namespace DevExpress.XtraScheduler
                            Dim c = m_ResourceIds.Changed
                            m_ResourceIds.Changed = Nothing
                            m_ResourceIds.Clear()
-                           If value IsNot Nothing AndAlso Not TypeOf value Is EmptyResourceId Then m_ResourceIds.Add(value)
+                           m_ResourceIds.Add(value)
                            m_ResourceIds.Changed = c
                        End Sub)
             End Set

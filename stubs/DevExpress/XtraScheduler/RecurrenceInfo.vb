@@ -108,9 +108,14 @@ Namespace DevExpress.XtraScheduler
                 Change(Sub() m_Start = value)
             End Set
         End Property
+        ' A series that ends after N occurrences ends with the end of its last one.
         Public Property [End] As Date
             Get
-                Return m_End
+                If m_Range <> RecurrenceRange.OccurrenceCount Then Return m_End
+                Dim first = If(Owner IsNot Nothing, Owner.Start, m_Start)
+                Dim starts = OccurrenceStarts(first, Date.MaxValue.AddYears(-1)).ToList()
+                If starts.Count = 0 Then Return m_End
+                Return starts.Last().Value + If(Owner IsNot Nothing, Owner.Duration, m_Duration)
             End Get
             Set(value As Date)
                 Change(Sub() m_End = value)

@@ -53,24 +53,22 @@ Namespace DevExpress.XtraScheduler
         End Function
     End Class
 
-    Public NotInheritable Class EmptyResourceId
-        Friend Shared ReadOnly Instance As New EmptyResourceId
-        Private Sub New()
-        End Sub
-        Public Overrides Function ToString() As String
-            Return "ResourceEmpty"
-        End Function
+    ' The empty resource is one object, that is also its own id: ResourceEmpty.Id, ResourceEmpty.Resource,
+    ' Resource.Empty and the id of an appointment without a resource are all it, as the callers compare them
+    ' (TypeOf .. Is ResourceEmpty, TypeOf .. Is EmptyResourceId, ResourceId Is ResourceEmpty.Resource).
+    Public MustInherit Class EmptyResourceId
+        Inherits Resource
     End Class
 
-    Public Class ResourceEmpty
-        Inherits Resource
+    Public NotInheritable Class ResourceEmpty
+        Inherits EmptyResourceId
         Private Shared ReadOnly m_Resource As New ResourceEmpty
         Private Sub New()
-            MyBase.New(EmptyResourceId.Instance, "")
+            MyBase.Id = Me
         End Sub
         Public Shared Shadows ReadOnly Property Id As Object
             Get
-                Return EmptyResourceId.Instance
+                Return m_Resource
             End Get
         End Property
         Public Shared ReadOnly Property Resource As Resource

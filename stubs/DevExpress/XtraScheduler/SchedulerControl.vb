@@ -462,7 +462,7 @@ Namespace DevExpress.XtraScheduler
 
         Private Function AppointmentsFor(all As IList(Of Appointment), interval As TimeInterval, resource As Resource) As List(Of Appointment)
             Return all.Where(Function(a) New TimeInterval(a.Start, a.End).IntersectsWithExcludingBounds(interval) OrElse (a.Duration = TimeSpan.Zero AndAlso interval.Contains(a.Start))) _
-                      .Where(Function(a) TypeOf resource Is ResourceEmpty OrElse a.ResourceIds.Count = 0 OrElse a.ResourceIds.Contains(resource.Id)) _
+                      .Where(Function(a) TypeOf resource Is ResourceEmpty OrElse TypeOf a.ResourceId Is ResourceEmpty OrElse a.ResourceIds.Contains(resource.Id)) _
                       .OrderBy(Function(a) a.Start).ThenByDescending(Function(a) a.Duration).ToList()
         End Function
 

@@ -634,7 +634,7 @@ Namespace DevExpress.XtraScheduler
                 If MemberType(obj, m.ResourceId) Is GetType(String) AndAlso (ResourceSharing OrElse Not TypeOf apt.ResourceId Is String) Then
                     Dim ids As New ResourceIdCollection
                     ids.AddRange(apt.ResourceIds)
-                    SetValue(obj, m.ResourceId, If(ids.Count = 0, Nothing, New Xml.AppointmentResourceIdCollectionXmlPersistenceHelper(ids).ToXml()))
+                    SetValue(obj, m.ResourceId, If(TypeOf apt.ResourceId Is EmptyResourceId, Nothing, New Xml.AppointmentResourceIdCollectionXmlPersistenceHelper(ids).ToXml()))
                 Else
                     SetValue(obj, m.ResourceId, apt.ResourceId)
                 End If

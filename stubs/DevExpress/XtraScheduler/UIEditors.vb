@@ -164,6 +164,10 @@ Namespace DevExpress.XtraScheduler.UI
         Inherits CheckedListBoxControl
         Private m_Control As SchedulerControl
 
+        Public Sub New()
+            DisplayMember = "Description"
+        End Sub
+
         Public Property SchedulerControl As SchedulerControl
             Get
                 Return m_Control
@@ -232,7 +236,8 @@ Namespace DevExpress.XtraScheduler.UI
         End Sub
     End Class
 
-    ' An item of the resources list: its Value is the item itself, which names its resource.
+    ' An item of the resources list: its Value is the item itself, which names its resource and reads as the
+    ' resource's id (Value.ToString); the list shows its Description, the caption.
     Public Class ResourceCheckedListBoxItem
         Inherits CheckedListBoxItem
         Public Sub New(resource As Resource, checkState As CheckState)
@@ -242,7 +247,7 @@ Namespace DevExpress.XtraScheduler.UI
         End Sub
         Public ReadOnly Property Resource As Resource
         Public Overrides Function ToString() As String
-            Return Resource.Caption
+            Return Convert.ToString(Resource.Id)
         End Function
     End Class
 
