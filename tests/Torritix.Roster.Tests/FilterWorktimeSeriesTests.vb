@@ -9,7 +9,8 @@ Imports Torritix.Data
 Public Class FilterWorktimeSeriesTests
 
     ''' <summary>Ticks the department pDepartmentID in the editor's popup, as the user picks it, and closes the popup.</summary>
-    Private Shared Sub PickDepartment(ByVal pEdit As CheckedComboBoxEdit, ByVal pDepartmentID As Integer)
+    Private Shared Sub PickDepartment(ByVal pScreen As Form, ByVal pEdit As CheckedComboBoxEdit, ByVal pDepartmentID As Integer)
+        UiFixture.Scheduler(pScreen).Focus()
         pEdit.ShowPopup()
         UiFixture.Pump()
         Dim list = CType(CType(CType(UiFixture.Field(pEdit, "_dropDown"), ToolStripDropDown).Items(0), ToolStripControlHost).Control, CheckedListBox)
@@ -36,10 +37,11 @@ Public Class FilterWorktimeSeriesTests
         Dim shown = Function() UiFixture.Scheduler(screen).ActiveView.GetResources().Cast(Of Resource).Any(Function(r) r.Id.ToString = emp.ToString)
         Try
             Assert.True(shown())
-            PickDepartment(departments, 1)
+            PickDepartment(screen, departments, 1)
             Assert.False(shown())
+            Assert.Equal("1", Torritix.Security.ControlState.GetControlProperty(departments, "EditValue"))
         Finally
-            PickDepartment(departments, 1)
+            PickDepartment(screen, departments, 1)
             screen.Close()
         End Try
     End Sub
@@ -87,7 +89,15 @@ Public Class FilterWorktimeSeriesTests
     Public Sub AWeeklySeriesEndingAfterSixIsShownFourWeeksOn()
         Dim ui As New EditFormFixture
         Try
-            Dim apt = ui.Scheduler.Storage.CreateAppointment(AppointmentType.Pattern, Date.Today.AddDays(1).AddHours(15), Date.Today.AddDays(1).AddHours(15.5))
+            Dim start = New Date(2031, 1, 10, 15, 0, 0)
+            DbFixture.Appointment(AppointmentTypes.Roster, start.Date.AddHours(8), Sub(a)
+                                                                                      a.col_EndDate = start.Date.AddHours(16)
+                                                                                      a.col_EmployeeID = ResourceIds(ui.EmployeeID)
+                                                                                      a.col_FunctionID = ResourceIds(ui.FunctionID)
+                                                                                  End Sub)
+            ui.Scheduler.GoToDate(start.Date)
+            UiFixture.CallPrivate(ui.Screen, "RefreshControls")
+            Dim apt = ui.Scheduler.Storage.CreateAppointment(AppointmentType.Pattern, start, start.AddMinutes(30))
             apt.ResourceId = ui.EmployeeID
             apt.RecurrenceInfo.Type = RecurrenceType.Weekly
             apt.RecurrenceInfo.WeekDays = RecurrenceInfo.DayToWeekDays(apt.Start.DayOfWeek)
@@ -98,13 +108,18 @@ Public Class FilterWorktimeSeriesTests
                              f.TextEditSubject.Text = "Course"
                              f.SimpleButtonOk.PerformClick()
                          End Sub)
+            ui.Close()
             Dim id = CInt(apt.CustomFields("ID"))
             Dim later = apt.Start.AddDays(28)
-            ui.Stored(id, later)
-            Assert.Contains(ui.Scheduler.Storage.GetAppointments(later.Date, later.Date.AddDays(1)).Cast(Of Appointment),
-                            Function(a) a.Start = later AndAlso CInt(a.CustomFields("ID")) = id)
+            Dim screen = AppointmentsFixture.OpenAppointmentsOn(later.Date)
+            Try
+                Assert.Contains(UiFixture.Scheduler(screen).Storage.GetAppointments(later.Date, later.Date.AddDays(1)).Cast(Of Appointment),
+                                Function(a) a.Start = later AndAlso CInt(a.CustomFields("ID")) = id)
+            Finally
+                screen.Close()
+            End Try
         Finally
-            ui.Close()
+            If Not ui.Screen.IsDisposed Then ui.Close()
         End Try
     End Sub
 
