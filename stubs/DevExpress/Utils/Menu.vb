@@ -141,10 +141,18 @@ Namespace DevExpress.Utils.Menu
             OnBeforePopup()
             Dim strip As New ContextMenuStrip()
             FillToolStrip(strip.Items)
-            If strip.Items.Count = 0 Then Return
-            AddHandler strip.Closed, Sub() strip.BeginInvoke(New MethodInvoker(AddressOf strip.Dispose))
+            If strip.Items.Count = 0 Then
+                strip.Dispose()
+                Return
+            End If
             strip.Show(control, pos)
+            If s_Shown IsNot Nothing Then s_Shown.Dispose()
+            s_Shown = strip
         End Sub
+
+        ' The menu shown last. Mono's message loop still holds a menu after it closes (one freed as it closed ended the
+        ' program), so each is freed when the next one has taken its place.
+        Private Shared s_Shown As ContextMenuStrip
     End Class
 
 End Namespace

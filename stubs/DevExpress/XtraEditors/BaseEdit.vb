@@ -438,7 +438,10 @@ Namespace DevExpress.XtraEditors
     Public Class PopupBaseEdit
         Inherits ButtonEdit
 
+        ' One drop-down per editor, freed with the editor: one freed as it closes ended Mono's message loop, which still held it.
         Private _dropDown As ToolStripDropDown
+        Private _content As Control
+        Private _contentHome As Control
 
         Public Event QueryPopUp As CancelEventHandler
         Public Event Popup As EventHandler
@@ -495,28 +498,66 @@ Namespace DevExpress.XtraEditors
             If e.Cancel Then Return
             Dim content = CreatePopupContent()
             If content Is Nothing Then Return
-            Dim home = content.Parent
+            If _dropDown Is Nothing Then
+                _dropDown = New PopupDropDown() With {.Padding = Padding.Empty, .AutoSize = True}
+                AddHandler _dropDown.Closed, AddressOf DropDownClosed
+            End If
+            ReleaseContent()
+            _content = content
+            _contentHome = content.Parent
             content.Visible = True
-            Dim host As New ToolStripControlHost(content) With {.Margin = Padding.Empty, .Padding = Padding.Empty, .AutoSize = False, .Size = content.Size}
-            Dim dd As New ToolStripDropDown() With {.Padding = Padding.Empty, .AutoSize = True}
-            dd.Items.Add(host)
-            AddHandler dd.Closed, Sub()
-                                      OnPopupClosed(content)
-                                      If home IsNot Nothing Then
-                                          content.Visible = False
-                                          home.Controls.Add(content)
-                                      Else
-                                          dd.BeginInvoke(New MethodInvoker(AddressOf dd.Dispose))
-                                      End If
-                                      RaiseEvent Closed(Me, EventArgs.Empty)
-                                      Properties.RaiseClosed(Me, EventArgs.Empty)
-                                  End Sub
-            _dropDown = dd
-            dd.Show(Me, New Point(0, Height))
+            _dropDown.Items.Add(New ToolStripControlHost(content) With {.Margin = Padding.Empty, .Padding = Padding.Empty, .AutoSize = False,
+                .Size = content.Size, .Font = content.Font})
+            _dropDown.Show(Me, New Point(0, Height))
             content.Focus()
             RaiseEvent Popup(Me, EventArgs.Empty)
             Properties.RaisePopup(Me, EventArgs.Empty)
         End Sub
+
+        Private Sub DropDownClosed(sender As Object, e As ToolStripDropDownClosedEventArgs)
+            OnPopupClosed(_content)
+            If _contentHome IsNot Nothing Then
+                _content.Visible = False
+                _contentHome.Controls.Add(_content)
+            End If
+            RaiseEvent Closed(Me, EventArgs.Empty)
+            Properties.RaiseClosed(Me, EventArgs.Empty)
+        End Sub
+
+        ''' Takes the last popup's content out of the drop-down; a control made for that popup alone is freed.
+        Private Sub ReleaseContent()
+            _dropDown.Items.Clear()
+            If _content IsNot Nothing AndAlso _contentHome Is Nothing Then _content.Dispose()
+            _content = Nothing
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso _dropDown IsNot Nothing Then
+                ReleaseContent()
+                _dropDown.Dispose()
+                _dropDown = Nothing
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
+        ''' Leaves the arrow keys and Enter to the list it shows (Mono's drop-down would take them to move between its items),
+        ''' and the keyboard when it closes (Mono keeps a closed drop-down as the target of every key until the next click).
+        Private Class PopupDropDown
+            Inherits ToolStripDropDown
+
+            Protected Overrides Sub OnClosed(e As ToolStripDropDownClosedEventArgs)
+                OnItemClicked(New ToolStripItemClickedEventArgs(Nothing))
+                MyBase.OnClosed(e)
+            End Sub
+
+            Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
+                Select Case keyData And Keys.KeyCode
+                    Case Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.PageUp, Keys.PageDown, Keys.Home, Keys.End, Keys.Enter
+                        Return False
+                End Select
+                Return MyBase.ProcessDialogKey(keyData)
+            End Function
+        End Class
 
         Public Overridable Sub ClosePopup()
             If IsPopupOpen Then _dropDown.Close(ToolStripDropDownCloseReason.CloseCalled)

@@ -466,6 +466,10 @@ Namespace DevExpress.XtraLayout
         Public Sub New()
             TextVisible = False
         End Sub
+
+        Friend Overrides Sub Paint(g As Graphics, font As Font)
+            If TextVisible AndAlso Text <> "" Then DrawCaption(g, font, Inner(Bounds), TextFormatFlags.VerticalCenter)
+        End Sub
     End Class
 
     Public Class SplitterItem
@@ -765,9 +769,12 @@ Namespace DevExpress.XtraLayout
             If _root Is Nothing Then Return
             _arranging = True
             Try
+                ' Until it is shown the layout keeps its designed size: the form scales itself meanwhile, and Mono then takes
+                ' the right anchors of what a panel holds (OK and Cancel) from the panel's size at that moment.
                 Dim design = _root.Size
-                Dim w = If(design.Width > 0, Math.Max(ClientSize.Width, design.Width \ 2), ClientSize.Width)
-                Dim h = If(design.Height > 0, Math.Max(ClientSize.Height, design.Height \ 2), ClientSize.Height)
+                Dim least = If(IsHandleCreated, 2, 1)
+                Dim w = If(design.Width > 0, Math.Max(ClientSize.Width, design.Width \ least), ClientSize.Width)
+                Dim h = If(design.Height > 0, Math.Max(ClientSize.Height, design.Height \ least), ClientSize.Height)
                 AutoScrollMinSize = New Size(If(w > ClientSize.Width, w, 0), If(h > ClientSize.Height, h, 0))
                 Dim origin = AutoScrollPosition
                 _root.SetShown(True)
@@ -780,6 +787,11 @@ Namespace DevExpress.XtraLayout
 
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
+            RequestLayout()
+        End Sub
+
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            MyBase.OnHandleCreated(e)
             RequestLayout()
         End Sub
 

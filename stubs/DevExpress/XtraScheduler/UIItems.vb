@@ -9,11 +9,62 @@ Namespace DevExpress.XtraScheduler.UI
         Property SchedulerControl As SchedulerControl
     End Interface
 
+    Friend Module SchedulerItemCaptions
+        ''' The caption an item's command is known by (the form's resources may set another).
+        Friend Function CommandCaption(item As Object) As String
+            Select Case item.GetType().Name
+                Case "OpenScheduleItem", "EditAppointmentQueryItem" : Return "Open"
+                Case "SaveScheduleItem" : Return "Save"
+                Case "PrintPreviewItem" : Return "Print preview"
+                Case "PrintItem" : Return "Print"
+                Case "PrintPageSetupItem" : Return "Page setup"
+                Case "NewAppointmentItem" : Return "New appointment"
+                Case "NewRecurringAppointmentItem" : Return "New recurring appointment"
+                Case "NavigateViewBackwardItem" : Return "Back"
+                Case "NavigateViewForwardItem" : Return "Forward"
+                Case "GotoTodayItem" : Return "Today"
+                Case "ViewZoomInItem" : Return "Zoom in"
+                Case "ViewZoomOutItem" : Return "Zoom out"
+                Case "SwitchTimeScalesItem" : Return "Time scales"
+                Case "EditOccurrenceUICommandItem" : Return "Open occurrence"
+                Case "EditSeriesUICommandItem" : Return "Open series"
+                Case "DeleteAppointmentsItem" : Return "Delete"
+                Case "DeleteOccurrenceItem" : Return "Delete occurrence"
+                Case "DeleteSeriesItem" : Return "Delete series"
+                Case "SplitAppointmentItem" : Return "Split"
+                Case "ToggleRecurrenceItem" : Return "Recurrence"
+                Case "ChangeAppointmentLabelItem" : Return "Label"
+                Case "ChangeAppointmentStatusItem" : Return "Show time as"
+                Case "ChangeAppointmentReminderItem" : Return "Reminder"
+                Case "ChangeScaleWidthItem" : Return "Scale width"
+                Case "SwitchToDayViewItem" : Return "Day"
+                Case "SwitchToWorkWeekViewItem" : Return "Work week"
+                Case "SwitchToWeekViewItem" : Return "Week"
+                Case "SwitchToFullWeekViewItem" : Return "Full week"
+                Case "SwitchToMonthViewItem" : Return "Month"
+                Case "SwitchToTimelineViewItem" : Return "Timeline"
+                Case "SwitchToGanttViewItem" : Return "Gantt"
+                Case "GroupByNoneItem" : Return "Group by none"
+                Case "GroupByDateItem" : Return "Group by date"
+                Case "GroupByResourceItem" : Return "Group by resource"
+                Case "SwitchShowWorkTimeOnlyItem" : Return "Working hours"
+                Case "SwitchCompressWeekendItem" : Return "Compress weekend"
+                Case "SwitchTimeScalesCaptionItem" : Return "Time scale captions"
+                Case "SwitchCellsAutoHeightItem" : Return "Cell auto height"
+                Case "ChangeSnapToCellsUIItem" : Return "Snap to cells"
+                Case Else : Return ""
+            End Select
+        End Function
+    End Module
+
     Public MustInherit Class SchedulerCommandBarButtonItem
         Inherits BarButtonItem
         Implements ISchedulerItem
         Public Property SchedulerControl As SchedulerControl Implements ISchedulerItem.SchedulerControl
         Public Property UseCommandCaption As Boolean
+        Public Sub New()
+            Caption = CommandCaption(Me)
+        End Sub
         Protected MustOverride Sub Execute(c As SchedulerControl)
         Protected Friend Overrides Sub OnClick(link As BarItemLink)
             If Enabled AndAlso SchedulerControl IsNot Nothing Then Execute(SchedulerControl)
@@ -25,6 +76,9 @@ Namespace DevExpress.XtraScheduler.UI
         Inherits BarCheckItem
         Implements ISchedulerItem
         Private m_Control As SchedulerControl
+        Public Sub New()
+            Caption = CommandCaption(Me)
+        End Sub
         Public Property SchedulerControl As SchedulerControl Implements ISchedulerItem.SchedulerControl
             Get
                 Return m_Control
@@ -141,6 +195,9 @@ Namespace DevExpress.XtraScheduler.UI
         Inherits BarSubItem
         Implements ISchedulerItem
         Public Property SchedulerControl As SchedulerControl Implements ISchedulerItem.SchedulerControl
+        Public Sub New()
+            Caption = CommandCaption(Me)
+        End Sub
     End Class
     Public Class EditAppointmentQueryItem
         Inherits SchedulerCommandBarSubItem
@@ -207,9 +264,12 @@ Namespace DevExpress.XtraScheduler.UI
                                                              c.Refresh()
                                                          End Sub)
             Next
-            AddHandler menu.Closed, Sub() menu.BeginInvoke(New MethodInvoker(AddressOf menu.Dispose))
             menu.Show(Control.MousePosition)
+            If s_Shown IsNot Nothing Then s_Shown.Dispose()
+            s_Shown = menu
         End Sub
+        ' The menu shown last: Mono still holds a closed menu, so each is freed when the next one has taken its place.
+        Private Shared s_Shown As ContextMenuStrip
     End Class
     Public Class ChangeAppointmentLabelItem
         Inherits ChangeAppointmentPropertyItem
@@ -252,6 +312,7 @@ Namespace DevExpress.XtraScheduler.UI
             End Set
         End Property
         Public Sub New()
+            Caption = CommandCaption(Me)
             AddHandler EditValueChanged, Sub()
                                              If Not m_Syncing AndAlso m_Control IsNot Nothing Then Apply(m_Control, EditValue)
                                          End Sub
