@@ -206,7 +206,7 @@ SkipSearchDate:
         SearchInInterval = Nothing
         ' The list is cleared here and filled again only for reminder types that use autobooking
         ' and have responsible functions set.
-        ResponsibleFunctionIds = Nothing
+        ResponsibleFunctionIds = New List(Of Integer)
 
         ' Staff, functions and all storages are rebuilt only when the session id changes. Within
         ' one session, ReservedIntervals and the preferred-time blocks keep accumulating, so

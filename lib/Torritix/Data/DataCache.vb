@@ -89,7 +89,7 @@ Namespace Torritix.Data
 #Region "Roster appointments"
         ''' <summary>
         ''' The roster appointments of every type that start in the cached window, with the recurring
-        ''' series that reach into it (all appointments while no window is set).
+        ''' series that reach into it (all appointments while no window is set); deleted ones are left out.
         ''' </summary>
         Public Shared Function GetRosterAppointments() As List(Of tbl_RosterAppointment)
             SyncLock s_Lock
@@ -100,13 +100,14 @@ Namespace Torritix.Data
 
         Private Shared Function ReadAppointments() As List(Of tbl_RosterAppointment)
             Using ctx As New TorriTixDataContext With {.ObjectTrackingEnabled = False}
-                If Not s_WindowStart.HasValue Then Return ctx.tbl_RosterAppointments.OrderBy(Function(a) a.col_ID).ToList
+                If Not s_WindowStart.HasValue Then Return ctx.tbl_RosterAppointments.Where(Function(a) Not a.col_Deleted).OrderBy(Function(a) a.col_ID).ToList
                 Dim first = s_WindowStart.Value
                 Dim last = s_WindowEnd.Value
                 Return (From a In ctx.tbl_RosterAppointments
-                        Where (a.col_StartDate >= first AndAlso a.col_StartDate <= last) OrElse
-                              (a.col_RecurrenceStart.HasValue AndAlso a.col_RecurrenceStart.Value <= last AndAlso
-                               (Not a.col_RecurrenceEnd.HasValue OrElse a.col_RecurrenceEnd.Value >= first))
+                        Where Not a.col_Deleted AndAlso
+                              ((a.col_StartDate >= first AndAlso a.col_StartDate <= last) OrElse
+                               (a.col_RecurrenceStart.HasValue AndAlso a.col_RecurrenceStart.Value <= last AndAlso
+                                (Not a.col_RecurrenceEnd.HasValue OrElse a.col_RecurrenceEnd.Value >= first)))
                         Order By a.col_ID
                         Select a).ToList
             End Using

@@ -141,8 +141,9 @@ Namespace Torritix.Data
         ''' <summary>The owner of the animal, or Nothing for an unknown animal.</summary>
         Public Function GetCustomerByAnimalID(ByVal pAnimalID As Integer) As CustomerCompact
             Return (From a In Context.tbl_Animals
+                    Join c In Context.tbl_Customers On a.col_CustomerID Equals c.col_ID
                     Where a.col_ID = pAnimalID
-                    Select New CustomerCompact With {.col_ID = a.col_CustomerID}).SingleOrDefault
+                    Select New CustomerCompact With {.col_ID = c.col_ID, .col_Customer = c.col_Customer, .col_Address = c.col_Address, .col_BirthDate = c.col_BirthDate}).SingleOrDefault
         End Function
     End Class
 

@@ -19,9 +19,12 @@ Namespace Torritix.Data
         End Function
     End Class
 
-    ''' <summary>A customer reduced to its id.</summary>
+    ''' <summary>A customer reduced to its id and what the customer lookup shows.</summary>
     Public Class CustomerCompact
         Public Property col_ID As Integer
+        Public Property col_Customer As String
+        Public Property col_Address As String
+        Public Property col_BirthDate As Date?
     End Class
 
     ''' <summary>A bill of a medical record, as the appointment's menu offers it.</summary>
