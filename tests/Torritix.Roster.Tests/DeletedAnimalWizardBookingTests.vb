@@ -85,8 +85,8 @@ Public Class DeletedAnimalWizardBookingTests
             control.SelectedPageIndex = 2
             CType(UiFixture.Field(wizard, "DateEditImportDataFrom"), DateEdit).DateTime = from
             control.SelectedPageIndex = 3
-            Assert.Equal("1 functions and 2 employees will be imported, with their appointments from " & from.ToShortDateString & "." & vbLf &
-                         "1 of the functions and 2 of the employees have departments." & vbLf & "3 appointments will be imported.",
+            Assert.Equal("Functions to import: 1. Employees to import: 2. Their appointments are imported from " & from.ToShortDateString & "." & vbLf &
+                         "Functions with a department: 1. Employees with a department: 2." & vbLf & "Appointments to import: 3.",
                          CType(UiFixture.Field(wizard, "LabelControlReview"), LabelControl).Text)
         Finally
             wizard.Dispose()
