@@ -17,7 +17,8 @@ if [ -z "${DISPLAY:-}" ]; then
 fi
 . scripts/mariadb.sh
 mariadb_ready tests/Torritix.Roster.Tests/App.config fresh || exit 1
-export MONO_IOMAP=all
+# The screens' saved choices (ControlState, under the user's application data) start afresh with the database.
+export MONO_IOMAP=all XDG_CONFIG_HOME=$(mktemp -d)
 dotnet build TorritixRoster.sln -nologo -v q || exit 1
 runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)

@@ -212,8 +212,8 @@ Namespace DevExpress.XtraScheduler.UI
 
         Protected Overrides Sub OnItemCheck(ice As System.Windows.Forms.ItemCheckEventArgs)
             MyBase.OnItemCheck(ice)
-            ' A scheduler without its window yet has nothing to repaint.
-            If m_Control IsNot Nothing AndAlso m_Control.IsHandleCreated Then m_Control.BeginInvoke(New MethodInvoker(AddressOf m_Control.Refresh))
+            ' The scheduler is laid out and painted again once the check has changed (one paint for many checks).
+            If m_Control IsNot Nothing Then m_Control.LayoutChanged()
         End Sub
 
         Public Sub CheckAll()
