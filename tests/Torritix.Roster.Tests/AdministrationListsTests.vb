@@ -1,3 +1,4 @@
+Imports DevExpress.XtraEditors
 Imports System.Drawing
 Imports DevExpress.XtraGrid.Views.Grid
 Imports Torritix.Common.DevTypes
@@ -131,6 +132,41 @@ Public Class AdministrationListsTests
             Dim flags = ctx.tbl_TimeReservations.Where(Function(t) t.col_Subject = subject).ToDictionary(Function(t) t.col_ID, Function(t) t.col_IsImportedToRoster.GetValueOrDefault)
             Assert.Equal({True, False, False}, {flags(copied.col_ID), flags(before.col_ID), flags(noUser.col_ID)})
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheImportWizardsReviewHoldsTheCounts()
+        Dim dept = ListsFixture.Department()
+        Dim users = {"Ada", "Bo", "Cy"}.Select(Function(n)
+                                                  Dim u = Insert(New tbl_User With {.col_Name = n & " Import" & Unique()})
+                                                  Insert(New tbl_UserAccountClient With {.col_UserID = u.col_ID, .col_DepartmentID = dept.col_ID})
+                                                  Return u.col_ID
+                                              End Function).ToArray
+        Dim oldUser = Unique()
+        ListsFixture.Employee(Sub(e) e.col_OldID = oldUser)
+        Dim from = New Date(2040, 1, 1)
+        For d = 1 To 3
+            Insert(New tbl_TimeReservation With {.col_Start = from.AddDays(d).AddHours(9), .col_End = from.AddDays(d).AddHours(10), .col_TimeReservationUserID = oldUser})
+        Next
+
+        Dim wizard = ListsFixture.Shown(New ImportWizard())
+        Try
+            Dim control = CType(UiFixture.Field(wizard, "WizardControl1"), DevExpress.XtraWizard.WizardControl)
+            control.SelectedPageIndex = 1
+            Dim view = CType(UiFixture.Field(wizard, "GridViewUserSelect"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim handleOf = Function(id As Integer) Enumerable.Range(0, view.DataRowCount).Single(Function(h) CInt(view.GetRowCellValue(h, "UserID")) = id)
+            view.SetRowCellValue(handleOf(users(0)), "IsEmployee", True)
+            view.SetRowCellValue(handleOf(users(1)), "IsEmployee", True)
+            view.SetRowCellValue(handleOf(users(2)), "IsFunction", True)
+            control.SelectedPageIndex = 2
+            CType(UiFixture.Field(wizard, "DateEditImportDataFrom"), DateEdit).DateTime = from
+            control.SelectedPageIndex = 3
+            Assert.Equal("Functions to import: 1. Employees to import: 2. Their appointments are imported from " & from.ToShortDateString & "." & vbLf &
+                         "Functions with a department: 1. Employees with a department: 2." & vbLf & "Appointments to import: 3.",
+                         CType(UiFixture.Field(wizard, "LabelControlReview"), LabelControl).Text)
+        Finally
+            wizard.Dispose()
+        End Try
     End Sub
 
 End Class

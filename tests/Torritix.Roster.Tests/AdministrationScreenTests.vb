@@ -1,3 +1,4 @@
+Imports DevExpress.XtraNavBar
 Imports DevExpress.XtraScheduler
 Imports Torritix.Common.DevTypes
 Imports Torritix.Data
@@ -54,6 +55,31 @@ Public Class AdministrationScreenTests
             Dim row = Assert.Single(RowsOf("E", s.Emp.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
             Assert.Equal(ResourceIds(s.Fn.col_ID), row.col_FunctionID)
             Assert.Equal(Day.AddHours(10), row.col_StartDate)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    ' An employee dragged from the nav bar (grouped by function) and dropped on a function's cell.
+    <Fact>
+    Public Sub AnEmployeeDroppedFromTheNavBarOnAFunctionCellBecomesARosterEntry()
+        Dim day = NewDay()
+        Dim s = Staff(day)
+        Dim screen = OpenAdministrationOn(day)
+        Try
+            ' grouped by function, the nav bar lists each function's employees
+            UiFixture.CallPrivate(screen, "RosterResourceFilter1_SelectedResourceHasChanged", Enumerators.GroupByEnum.[Function])
+            UiFixture.Pump()
+            Dim navBar = CType(UiFixture.Field(screen, "NavBarControlEmployees"), NavBarControl)
+            Dim employee = navBar.Groups.SelectMany(Function(g) g.ItemLinks).Select(Function(l) TryCast(l.Item.Tag, tbl_RosterEmployee)).
+                First(Function(emp) emp IsNot Nothing AndAlso emp.col_ID = s.Emp.col_ID)
+            Dim scheduler = UiFixture.Scheduler(screen)
+            Dim pt = scheduler.PointToScreen(UiFixture.CellPoint(scheduler, s.Fn.col_ID, day.AddHours(10)))
+            UiFixture.CallPrivate(screen, "SchedulerControl1_DragDrop", scheduler,
+                                  New DragEventArgs(New DataObject(employee), 0, pt.X, pt.Y, DragDropEffects.All, DragDropEffects.Move))
+            Dim row = Assert.Single(RowsOf("F", s.Fn.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
+            Assert.Equal(ResourceIds(s.Emp.col_ID), row.col_EmployeeID)
+            Assert.Equal(day.AddHours(10), row.col_StartDate)
         Finally
             screen.Close()
         End Try
@@ -157,6 +183,45 @@ Public Class AdministrationScreenTests
                 Assert.Equal(12.5D, row.col_PricePercentage.Value)
             End Using
         Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ADefaultWorktimeIsSavedWithoutAResource()
+        Dim day = New Date(2034, 5, 1).AddDays(Unique() Mod 2000)
+        Dim name = "Default " & Unique()
+        Dim refused As String = Nothing
+        Dim screen = AdminFixture.OpenAdministrationOn(day)
+        Dim boxes As New Timer With {.Interval = 50}
+        AddHandler boxes.Tick, Sub()
+                                   For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal AndAlso f.GetType().Name = "MessageBoxForm").ToList
+                                       refused = box.Text
+                                       box.DialogResult = DialogResult.OK
+                                   Next
+                               End Sub
+        Try
+            Dim ribbon = CType(UiFixture.Field(screen, "RibbonControl1"), DevExpress.XtraBars.Ribbon.RibbonControl)
+            ribbon.SelectedPage = CType(UiFixture.Field(screen, "RibbonPageWorkTime"), DevExpress.XtraBars.Ribbon.RibbonPage)
+            UiFixture.Pump(100)
+            UiFixture.CallPrivate(UiFixture.Scheduler(screen), "SetSelection", New TimeInterval(day.AddHours(8), day.AddHours(16)), ResourceEmpty.Resource)
+            AdminFixture.WhenShown(Function(f) TypeOf f Is WorktimeAppointmentEditForm,
+                                   Sub(f)
+                                       CType(UiFixture.Field(f, "TextEditSubject"), Control).Text = name
+                                       UiFixture.CallPrivate(f, "SimpleButtonOk_Click", f, EventArgs.Empty)
+                                       If f.Visible Then f.Close()
+                                   End Sub)
+            boxes.Start()
+            UiFixture.CallPrivate(screen, "DefaultWorktimeEditAppointmentFormShowing", screen, EventArgs.Empty)
+            Assert.Null(refused)
+            Using ctx As New TorriTixDataContext
+                Dim row = Assert.Single(ctx.tbl_RosterAppointments.Where(Function(a) a.col_Subject = name))
+                Assert.Equal(CInt(AppointmentTypes.EmployeeWorktime), row.col_AppointmentTypeID)
+                Assert.True(String.IsNullOrEmpty(row.col_EmployeeID))
+                Assert.Equal(day.AddHours(16), row.col_EndDate)
+            End Using
+        Finally
+            boxes.Dispose()
             screen.Close()
         End Try
     End Sub

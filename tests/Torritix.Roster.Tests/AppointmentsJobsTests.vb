@@ -1,7 +1,9 @@
 Imports DevExpress.XtraBars
+Imports DevExpress.XtraEditors
 Imports DevExpress.XtraScheduler
 Imports Torritix.AppConfig
 Imports Torritix.Common.DevTypes
+Imports Torritix.Common.Resources
 Imports Torritix.Data
 
 ' The jobs of the Appointments screen, each through the screen's own handlers.
@@ -242,6 +244,75 @@ Public Class AppointmentsJobsTests
         Finally
             screen.Close()
         End Try
+    End Sub
+
+    ''' <summary>Ticks the department pDepartmentID in the editor's popup, as the user picks it, and closes the popup.</summary>
+    Private Shared Sub PickDepartment(ByVal pScreen As Form, ByVal pEdit As CheckedComboBoxEdit, ByVal pDepartmentID As Integer)
+        UiFixture.Scheduler(pScreen).Focus()
+        pEdit.ShowPopup()
+        UiFixture.Pump()
+        Dim list = CType(CType(CType(UiFixture.Field(pEdit, "_dropDown"), ToolStripDropDown).Items(0), ToolStripControlHost).Control, CheckedListBox)
+        For i = 0 To list.Items.Count - 1
+            If CInt(CType(list.Items(i), DevExpress.XtraEditors.Controls.CheckedListBoxItem).Value) = pDepartmentID Then list.SetItemChecked(i, Not list.GetItemChecked(i))
+        Next
+        pEdit.ClosePopup()
+        UiFixture.Pump()
+    End Sub
+
+    <Fact>
+    Public Sub ADepartmentTickedInTheFilterHidesTheEmployeesWorkingElsewhere()
+        Dim day = Date.Today.AddDays(3)
+        Dim elsewhere = DbFixture.Insert(New tbl_Department With {.col_Department = "Annex " & Unique(), .col_ClinicID = 1}).col_ID
+        Dim fn = DbFixture.Insert(New tbl_RosterFunction With {.col_Name = "Function " & Unique(), .col_DepartmentID = elsewhere, .col_UseInAppointments = True}).col_ID
+        Dim emp = AppointmentsFixture.RosteredEmployee(day)
+        DbFixture.Appointment(AppointmentTypes.Roster, day.AddHours(8), Sub(a)
+                                                                            a.col_EndDate = day.AddHours(16)
+                                                                            a.col_EmployeeID = ResourceIds(emp)
+                                                                            a.col_FunctionID = ResourceIds(fn)
+                                                                        End Sub)
+        Dim screen = AppointmentsFixture.OpenAppointmentsOn(day)
+        Dim departments = CType(UiFixture.Field(screen, "CheckedComboBoxEditDepartments"), CheckedComboBoxEdit)
+        Dim shown = Function() UiFixture.Scheduler(screen).ActiveView.GetResources().Cast(Of Resource).Any(Function(r) r.Id.ToString = emp.ToString)
+        Try
+            Assert.True(shown())
+            PickDepartment(screen, departments, 1)
+            Assert.False(shown())
+            Assert.Equal("1", Torritix.Security.ControlState.GetControlProperty(departments, "EditValue"))
+        Finally
+            PickDepartment(screen, departments, 1)
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ADeletedAppointmentIsNotShownAfterTheScreenReloads()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a) a.col_EmployeeID = ResourceIds(emp))
+        Dim screen = OpenAppointmentsOn(Tomorrow)
+        Try
+            Dim apt = ShownAppointment(screen, aptId)
+            UiFixture.Answering(DialogResult.Yes, Sub() apt.Delete())
+            Assert.True(AppointmentsFixture.Row(aptId).col_Deleted)
+            CType(UiFixture.Field(screen, "BarButtonItemRefresh"), BarButtonItem).PerformClick()
+            UiFixture.Pump()
+            Assert.Null(ShownAppointment(screen, aptId))
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AReminderTypeWithoutAutobookingGetsNoSlot()
+        UiFixture.MainWindow()
+        Dim animal = AppointmentsFixture.CustomerWithAnimal().Item2
+        Dim journal = Insert(New tbl_Journal With {.col_AnimalID = animal, .col_DepartmentID = 1}).col_ID
+        Dim type = Insert(New tbl_ReminderType With {.col_MeetingDays = 5, .col_BookingIntervalDaysAhead = 7, .col_UseAutobooking = False}).col_ID
+        Dim reminder = Insert(New tbl_Reminder With {.col_DepartmentID = 1, .col_ReminderTypeID = type, .col_JournalID = journal}).col_ID
+
+        Dim result = New BookingService().PreviewReminderBooking(reminder, Date.Today.AddDays(3), Guid.NewGuid)
+
+        Assert.Equal(StringsRes.NoAvailableVeterinarian, result.Message)
+        Assert.Null(result.Start)
     End Sub
 
 End Class

@@ -1,3 +1,4 @@
+Imports DevExpress.XtraEditors
 Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraScheduler
 Imports Torritix.Common.DevTypes
@@ -273,6 +274,74 @@ Public Class CustomerAppointmentEditFormTests
                           Assert.StartsWith(StringsRes.AppointmentValidationNoPassedAppointments, ui.Messages.Single)
                       End Sub)
         Assert.Equal(0, IdOf(past))
+    End Sub
+
+    <Fact>
+    Public Sub AnAnimalPickedKeepsTheCustomerAndBuildsTheSubject()
+        Dim name = "Hansen " & Unique()
+        Dim customer = Insert(New tbl_Customer With {.col_Customer = name}).col_ID
+        Insert(New tbl_Animal With {.col_Name = "Xena", .col_CustomerID = customer, .col_AnimalStatusID = 1})
+        Insert(New tbl_Animal With {.col_Name = "Rex", .col_CustomerID = customer, .col_AnimalStatusID = 1})
+        Dim ui As New EditFormFixture
+        Dim shown As String = Nothing, subject As String = Nothing
+        Try
+            ui.Edit(ui.NewAppointment(), Sub(f)
+                                             Dim lookup = UiFixture.Field(f, "SearchableLookUpEditCustomer")
+                                             Dim box = CType(UiFixture.Field(lookup, "Box"), TextBox)
+                                             For i = 1 To name.Length
+                                                 box.Text = name.Substring(0, i)
+                                             Next
+                                             lookup.EditValue = customer
+                                             CType(UiFixture.Field(f, "ListViewAnimals"), ListView).Items.Cast(Of ListViewItem).
+                                                 Single(Function(item) CType(item.Tag, ShortAnimal).col_Name = "Xena").Checked = True
+                                             CType(UiFixture.Field(f, "SimpleButtonPopupOK"), SimpleButton).PerformClick()
+                                             shown = lookup.Text
+                                             subject = f.TextEditSubject.Text
+                                             f.SimpleButtonCancel.PerformClick()
+                                         End Sub)
+        Finally
+            ui.Close()
+        End Try
+        Assert.Equal(name, shown)
+        Assert.Equal(name & " - Xena", subject)
+    End Sub
+
+    <Fact>
+    Public Sub AWeeklySeriesEndingAfterSixIsShownFourWeeksOn()
+        Dim ui As New EditFormFixture
+        Try
+            Dim start = New Date(2031, 1, 10, 15, 0, 0)
+            DbFixture.Appointment(AppointmentTypes.Roster, start.Date.AddHours(8), Sub(a)
+                                                                                      a.col_EndDate = start.Date.AddHours(16)
+                                                                                      a.col_EmployeeID = ResourceIds(ui.EmployeeID)
+                                                                                      a.col_FunctionID = ResourceIds(ui.FunctionID)
+                                                                                  End Sub)
+            ui.Scheduler.GoToDate(start.Date)
+            UiFixture.CallPrivate(ui.Screen, "RefreshControls")
+            Dim apt = ui.Scheduler.Storage.CreateAppointment(AppointmentType.Pattern, start, start.AddMinutes(30))
+            apt.ResourceId = ui.EmployeeID
+            apt.RecurrenceInfo.Type = RecurrenceType.Weekly
+            apt.RecurrenceInfo.WeekDays = RecurrenceInfo.DayToWeekDays(apt.Start.DayOfWeek)
+            apt.RecurrenceInfo.Range = RecurrenceRange.OccurrenceCount
+            apt.RecurrenceInfo.OccurrenceCount = 6
+            ui.Edit(apt, Sub(f)
+                             f.CheckEditFreeTextAppointment.Checked = True
+                             f.TextEditSubject.Text = "Course"
+                             f.SimpleButtonOk.PerformClick()
+                         End Sub)
+            ui.Close()
+            Dim id = CInt(apt.CustomFields("ID"))
+            Dim later = apt.Start.AddDays(28)
+            Dim screen = AppointmentsFixture.OpenAppointmentsOn(later.Date)
+            Try
+                Assert.Contains(UiFixture.Scheduler(screen).Storage.GetAppointments(later.Date, later.Date.AddDays(1)).Cast(Of Appointment),
+                                Function(a) a.Start = later AndAlso CInt(a.CustomFields("ID")) = id)
+            Finally
+                screen.Close()
+            End Try
+        Finally
+            If Not ui.Screen.IsDisposed Then ui.Close()
+        End Try
     End Sub
 
 End Class
