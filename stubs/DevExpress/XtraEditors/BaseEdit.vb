@@ -509,6 +509,8 @@ Namespace DevExpress.XtraEditors
             _dropDown.Items.Add(New ToolStripControlHost(content) With {.Margin = Padding.Empty, .Padding = Padding.Empty, .AutoSize = False,
                 .Size = content.Size, .Font = content.Font})
             _dropDown.Show(Me, New Point(0, Height))
+            ' The open popup's editor holds the focus: the one that had it leaves now, not when the popup closes.
+            If CanFocus AndAlso Not ContainsFocus Then Focus()
             content.Focus()
             RaiseEvent Popup(Me, EventArgs.Empty)
             Properties.RaisePopup(Me, EventArgs.Empty)

@@ -256,8 +256,10 @@ Namespace DevExpress.XtraEditors
             list.Size = New Size(w, Math.Min(Math.Max(rows.Count, 1), Math.Max(Properties.DropDownRows, 7)) * 18 + 28)
             Dim pick = Sub()
                            If list.SelectedItems.Count = 0 Then Return
-                           EditValue = Properties.RowValue(list.SelectedItems(0).Tag)
+                           ' The popup closes before the value is set, so the editor has the focus when its value changes.
+                           Dim value = Properties.RowValue(list.SelectedItems(0).Tag)
                            ClosePopup()
+                           EditValue = value
                        End Sub
             AddHandler list.ItemActivate, Sub() pick()
             AddHandler list.MouseClick, Sub() pick()
