@@ -185,7 +185,8 @@ Namespace DevExpress.XtraEditors
         End Property
 
         Protected Overrides Sub SpinDefault(up As Boolean)
-            Time = Time.AddHours(If(up, 1, -1))
+            ' The hour turns within the day, as on a clock: 00:00 down is 23:00 (a time on the first day had no hour before it).
+            Time = Time.Date.AddHours((Time.Hour + If(up, 1, 23)) Mod 24).Add(Time.TimeOfDay - TimeSpan.FromHours(Time.Hour))
         End Sub
     End Class
 
