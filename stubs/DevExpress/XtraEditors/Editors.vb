@@ -185,7 +185,8 @@ Namespace DevExpress.XtraEditors
         End Property
 
         Protected Overrides Sub SpinDefault(up As Boolean)
-            Time = Time.AddHours(If(up, 1, -1))
+            ' The hour turns within the day, as on a clock: 00:00 down is 23:00 (a time on the first day had no hour before it).
+            Time = Time.Date.AddHours((Time.Hour + If(up, 1, 23)) Mod 24).Add(Time.TimeOfDay - TimeSpan.FromHours(Time.Hour))
         End Sub
     End Class
 
@@ -256,8 +257,10 @@ Namespace DevExpress.XtraEditors
             list.Size = New Size(w, Math.Min(Math.Max(rows.Count, 1), Math.Max(Properties.DropDownRows, 7)) * 18 + 28)
             Dim pick = Sub()
                            If list.SelectedItems.Count = 0 Then Return
-                           EditValue = Properties.RowValue(list.SelectedItems(0).Tag)
+                           ' The popup closes before the value is set, so the editor has the focus when its value changes.
+                           Dim value = Properties.RowValue(list.SelectedItems(0).Tag)
                            ClosePopup()
+                           EditValue = value
                        End Sub
             AddHandler list.ItemActivate, Sub() pick()
             AddHandler list.MouseClick, Sub() pick()
