@@ -287,6 +287,8 @@ Namespace DevExpress.XtraNavBar
             Finally
                 _inMouseMove = False
             End Try
+            ' A drag's drop takes the button's release, so the press ends here once the button is up.
+            If (Control.MouseButtons And System.Windows.Forms.MouseButtons.Left) = 0 Then _PressedLink = Nothing
             Dim l = LinkAt(e.Location)
             If l Is _hintLink Then Return
             _hintLink = l
