@@ -1105,6 +1105,7 @@ Namespace DevExpress.XtraGrid.Views.Base
 
         Private m_RepositoryEditor As DevExpress.XtraEditors.BaseEdit
         Private m_RepositoryOwner As DevExpress.XtraEditors.BaseEdit
+        Private m_RepositoryDataSource As Object
         Private m_EditorShownAt As Date
 
         ''' <summary>Whether a grid column's cells are edited through their repository item's own editor.</summary>
@@ -1129,6 +1130,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim c As GridColumn = CType(Grid.Columns(columnIndex).Tag, GridColumn)
             Dim item As RepositoryItem = c.ColumnEdit
             m_RepositoryOwner = item.OwnerEdit
+            ' the open editor's list is its own: a list set on it while open is dropped when it closes
+            m_RepositoryDataSource = CType(item, RepositoryItemLookUpEditBase).DataSource
             Dim edit As DevExpress.XtraEditors.BaseEdit = item.CreateEditor()
             edit.EditValue = GetRowCellValue(rowHandle, c)
             edit.Bounds = Grid.GetCellDisplayRectangle(columnIndex, rowHandle, False)
@@ -1155,6 +1158,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             m_RepositoryEditor = Nothing
             m_ActiveEditor = Nothing
             edit.Properties._owner = m_RepositoryOwner
+            Dim lookup = CType(edit.Properties, RepositoryItemLookUpEditBase)
+            If lookup.DataSource IsNot m_RepositoryDataSource Then lookup.DataSource = m_RepositoryDataSource
             Dim hadFocus As Boolean = edit.ContainsFocus
             edit.Visible = False
             Grid.Controls.Remove(edit)
