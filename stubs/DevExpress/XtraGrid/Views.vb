@@ -1130,8 +1130,6 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim c As GridColumn = CType(Grid.Columns(columnIndex).Tag, GridColumn)
             Dim item As RepositoryItem = c.ColumnEdit
             m_RepositoryOwner = item.OwnerEdit
-            ' the open editor's list is its own: a list set on it while open is dropped when it closes
-            m_RepositoryDataSource = CType(item, RepositoryItemLookUpEditBase).DataSource
             Dim edit As DevExpress.XtraEditors.BaseEdit = item.CreateEditor()
             edit.EditValue = GetRowCellValue(rowHandle, c)
             edit.Bounds = Grid.GetCellDisplayRectangle(columnIndex, rowHandle, False)
@@ -1149,7 +1147,13 @@ Namespace DevExpress.XtraGrid.Views.Base
             m_EditorShownAt = Date.Now
             Grid.Controls.Add(edit)
             edit.Focus()
+            ' A list that ShownEditor gives the open editor (ActiveEditor.Properties) is that editor's own, as
+            ' DevExpress's in-place editor works on a copy of the column's repository item: the column's list
+            ' comes back when it closes. A list set on the repository item later on stays.
+            Dim lookup = CType(item, RepositoryItemLookUpEditBase)
+            Dim list As Object = lookup.DataSource
             RaiseEvent ShownEditor(Me, EventArgs.Empty)
+            m_RepositoryDataSource = If(lookup.DataSource Is list, Nothing, list)
         End Sub
 
         Private Sub CloseRepositoryEditor()
@@ -1158,8 +1162,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             m_RepositoryEditor = Nothing
             m_ActiveEditor = Nothing
             edit.Properties._owner = m_RepositoryOwner
-            Dim lookup = CType(edit.Properties, RepositoryItemLookUpEditBase)
-            If lookup.DataSource IsNot m_RepositoryDataSource Then lookup.DataSource = m_RepositoryDataSource
+            If m_RepositoryDataSource IsNot Nothing Then CType(edit.Properties, RepositoryItemLookUpEditBase).DataSource = m_RepositoryDataSource
+            m_RepositoryDataSource = Nothing
             Dim hadFocus As Boolean = edit.ContainsFocus
             edit.Visible = False
             Grid.Controls.Remove(edit)
