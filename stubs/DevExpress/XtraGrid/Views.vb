@@ -1105,6 +1105,7 @@ Namespace DevExpress.XtraGrid.Views.Base
 
         Private m_RepositoryEditor As DevExpress.XtraEditors.BaseEdit
         Private m_RepositoryOwner As DevExpress.XtraEditors.BaseEdit
+        Private m_RepositoryDataSource As Object
         Private m_EditorShownAt As Date
 
         ''' <summary>Whether a grid column's cells are edited through their repository item's own editor.</summary>
@@ -1146,7 +1147,13 @@ Namespace DevExpress.XtraGrid.Views.Base
             m_EditorShownAt = Date.Now
             Grid.Controls.Add(edit)
             edit.Focus()
+            ' A list that ShownEditor gives the open editor (ActiveEditor.Properties) is that editor's own, as
+            ' DevExpress's in-place editor works on a copy of the column's repository item: the column's list
+            ' comes back when it closes. A list set on the repository item later on stays.
+            Dim lookup = CType(item, RepositoryItemLookUpEditBase)
+            Dim list As Object = lookup.DataSource
             RaiseEvent ShownEditor(Me, EventArgs.Empty)
+            m_RepositoryDataSource = If(lookup.DataSource Is list, Nothing, list)
         End Sub
 
         Private Sub CloseRepositoryEditor()
@@ -1155,6 +1162,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             m_RepositoryEditor = Nothing
             m_ActiveEditor = Nothing
             edit.Properties._owner = m_RepositoryOwner
+            If m_RepositoryDataSource IsNot Nothing Then CType(edit.Properties, RepositoryItemLookUpEditBase).DataSource = m_RepositoryDataSource
+            m_RepositoryDataSource = Nothing
             Dim hadFocus As Boolean = edit.ContainsFocus
             edit.Visible = False
             Grid.Controls.Remove(edit)
