@@ -201,9 +201,7 @@ Public Class AdministrationScreenTests
                                    Next
                                End Sub
         Try
-            Dim ribbon = CType(UiFixture.Field(screen, "RibbonControl1"), DevExpress.XtraBars.Ribbon.RibbonControl)
-            ribbon.SelectedPage = CType(UiFixture.Field(screen, "RibbonPageWorkTime"), DevExpress.XtraBars.Ribbon.RibbonPage)
-            UiFixture.Pump(100)
+            SelectPage(screen, "RibbonPageWorkTime")
             UiFixture.CallPrivate(UiFixture.Scheduler(screen), "SetSelection", New TimeInterval(day.AddHours(8), day.AddHours(16)), ResourceEmpty.Resource)
             AdminFixture.WhenShown(Function(f) TypeOf f Is WorktimeAppointmentEditForm,
                                    Sub(f)
