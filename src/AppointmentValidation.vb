@@ -415,11 +415,11 @@ Public Class AppointmentValidation
                 vCollTime.Add(vClientApt)
             End If
         Next
-        ' When editing, the appointment's current start and end are counted if they overlap the
+        ' When editing, the appointment's current start and end are counted once if they overlap the
         ' requested interval.
         If pIsCreatingNewAppointment = False Then
             Dim vOwnAppointmentInterval As New TimeInterval(pAppointment.Start, pAppointment.End)
-            If vOwnAppointmentInterval.IntersectsWith(pInterval) Then
+            If vOwnAppointmentInterval.IntersectsWith(pInterval) AndAlso Not vCollTime.Contains(pAppointment) Then
                 vCollTime.Add(pAppointment)
             End If
         End If

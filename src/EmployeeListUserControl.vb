@@ -42,6 +42,8 @@ Public Class EmployeeListUserControl
         ' Focus is restored by row position, not by employee, so if a reload reorders rows the
         ' focus stays on the same position.
         Dim focusedRowHandle As Integer = EmployeeGridView.FocusedRowHandle
+        ' A new context reads the rows again, so what the edit form saved is shown.
+        mContext = New TorriTixDataContext()
         LoadEmployees()
         EmployeeGridView.FocusedRowHandle = focusedRowHandle
     End Sub

@@ -20,6 +20,8 @@ Public Class FunctionsListUserControl
         ' Focus is kept by row position, not by function ID, so after a reload it lands on
         ' whatever row now holds that handle.
         Dim row As Integer = FunctionsView.FocusedRowHandle
+        ' A new context reads the rows again, so what the edit form saved is shown.
+        mContext = New TorriTixDataContext()
         LoadFunctions()
         FunctionsView.FocusedRowHandle = row
     End Sub

@@ -19,7 +19,7 @@ Public Class AdministrationListsTests
     End Function
 
     <Fact>
-    Public Sub DoubleClickOnAnEmployeeRowOpensThatEmployee()
+    Public Sub DoubleClickOnAnEmployeeRowOpensThatEmployeeAndTheListShowsWhatItSaved()
         Dim id = Employee(Sub(e) e.col_FirstName = "A" & Unique())
         Dim list = Hosted(New EmployeeListUserControl())
         list.RefreshData()
@@ -36,9 +36,11 @@ Public Class AdministrationListsTests
                    Function(f)
                        If Not TypeOf f Is EmployeeForm Then Return False
                        opened = CType(UiFixture.Field(f, "TextEditEmployeeFirstName"), Control).Text
-                       f.Close()
+                       CType(UiFixture.Field(f, "TextEditEmployeeLastName"), Control).Text = "Saved" & id
+                       UiFixture.CallPrivate(f, "SaveEmployeeBarButtonItem_ItemClick", Nothing, Nothing)
                        Return True
                    End Function)
+        Assert.Equal("Saved" & id, view.GetRowCellValue(handle, "col_LastName"))
         list.FindForm().Dispose()
 
         Using ctx As New TorriTixDataContext

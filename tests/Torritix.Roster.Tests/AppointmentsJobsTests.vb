@@ -158,6 +158,36 @@ Public Class AppointmentsJobsTests
     End Sub
 
     <Fact>
+    Public Sub AnEmployeesOnlyAppointmentIsResizedWhileASecondOverlappingOneIsRefused()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim customer = AppointmentsFixture.CustomerWithAnimal()
+        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(10), Sub(a)
+                                                                                                           a.col_EndDate = Tomorrow.AddHours(10.5)
+                                                                                                           a.col_EmployeeID = ResourceIds(emp)
+                                                                                                           a.col_Subject = "Check"
+                                                                                                           a.col_CustomerID = customer.Item1
+                                                                                                           a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
+                                                                                                       End Sub)
+        Dim screen = OpenAppointmentsOn(Tomorrow)
+        Try
+            Dim apt = ShownAppointment(screen, aptId)
+            Dim resized = UiFixture.Answering(DialogResult.OK, Sub() apt.End = Tomorrow.AddHours(11))
+            Assert.True(resized.Count = 0, String.Join("|", resized))
+            Assert.Equal(Tomorrow.AddHours(11), AppointmentsFixture.Row(aptId).col_EndDate)
+
+            Dim second = apt.Copy()
+            second.CustomFields("ID") = Nothing
+            second.Start = Tomorrow.AddHours(10.25)
+            Assert.Single(UiFixture.Answering(DialogResult.OK, Sub() UiFixture.Scheduler(screen).Storage.Appointments.Add(second)))
+            Using ctx As New TorriTixDataContext
+                Assert.Equal(1, ctx.tbl_RosterAppointments.Count(Function(a) a.col_CustomerID = customer.Item1))
+            End Using
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DeletingAnAppointmentAsksAndMarksItDeleted()
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim customer = AppointmentsFixture.CustomerWithAnimal()
