@@ -147,8 +147,11 @@ Namespace DevExpress.XtraScheduler
             Dismissed = True
             Appointment.HasReminder = False
         End Sub
+        ' The new alert time is a change of the appointment, raised and written back by its storage.
         Public Sub Snooze(span As TimeSpan)
+            Appointment.BeginUpdate()
             TimeBeforeStart = Appointment.Start - (Date.Now + span)
+            Appointment.EndUpdate()
         End Sub
     End Class
 

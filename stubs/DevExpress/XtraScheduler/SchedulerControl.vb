@@ -152,6 +152,8 @@ Namespace DevExpress.XtraScheduler
                     If value >= LimitInterval.End Then value = LimitInterval.End.Date.AddDays(-1)
                 End If
                 If value = m_Start Then Return
+                ' The selection moves with the view, by the same offset, before the change is announced.
+                If m_SelectedInterval IsNot Nothing Then m_SelectedInterval = New TimeInterval(m_SelectedInterval.Start + (value - m_Start), m_SelectedInterval.Duration)
                 m_Start = value
                 OnVisibleIntervalChanged()
             End Set
@@ -386,10 +388,10 @@ Namespace DevExpress.XtraScheduler
 
         Friend Sub SetSelection(interval As TimeInterval, resource As Resource)
             If interval Is Nothing Then Return
-            m_SelectedInterval = interval.Clone()
             m_SelectedResource = If(resource, ResourceEmpty.Resource)
             Dim days = VisibleDays(ActiveView)
             If days.Count > 0 AndAlso (interval.Start < days(0) OrElse interval.Start >= days(days.Count - 1).AddDays(1)) Then Start = interval.Start.Date
+            m_SelectedInterval = interval.Clone()
             Dim dv = TryCast(ActiveView, DayView)
             If dv IsNot Nothing AndAlso Not interval.AllDay Then
                 Dim visibleRows = Math.Max(1, (ClientSize.Height - HeaderHeight * 2 - AllDayHeight) \ SlotHeight)
@@ -856,9 +858,10 @@ Namespace DevExpress.XtraScheduler
         End Class
         Private m_Drag As DragState
 
+        ' The click selects before the MouseDown event is raised, so its handlers read the new selection.
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
-            MyBase.OnMouseDown(e)
             MouseService.OnMouseDown(e)
+            MyBase.OnMouseDown(e)
         End Sub
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
@@ -892,9 +895,6 @@ Namespace DevExpress.XtraScheduler
         Friend Sub DefaultMouseDown(e As MouseEventArgs)
             Focus()
             Dim hit = CalcHitInfo(e.Location, False)
-            If e.Button = MouseButtons.Right AndAlso Not OptionsBehavior.SelectOnRightClick Then
-                Return
-            End If
             If hit.Appointment IsNot Nothing Then
                 Dim apt = hit.Appointment.Appointment
                 If (ModifierKeys And Keys.Control) <> 0 AndAlso e.Button = MouseButtons.Left Then
@@ -915,6 +915,9 @@ Namespace DevExpress.XtraScheduler
                         .Side = If(hit.HitTest = SchedulerHitTest.AppointmentResizingTopEdge, ResizedSide.AtStartTime, ResizedSide.AtEndTime),
                         .Offset = If(cell IsNot Nothing AndAlso cell.Interval.Start > apt.Start, cell.Interval.Start - apt.Start, TimeSpan.Zero)}
                 End If
+            ElseIf e.Button = MouseButtons.Right AndAlso Not OptionsBehavior.SelectOnRightClick Then
+                ' SelectOnRightClick governs time cells only.
+                Return
             ElseIf hit.HitTest = SchedulerHitTest.Cell OrElse hit.HitTest = SchedulerHitTest.AllDayArea Then
                 Dim cell = CType(hit.ViewInfo, TimeCell)
                 Dim inSelection = cell.Resource Is m_SelectedResource AndAlso m_SelectedInterval.Contains(cell.Interval)

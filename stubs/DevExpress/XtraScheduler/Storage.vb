@@ -986,7 +986,8 @@ Namespace DevExpress.XtraScheduler
             Dim alerts As New ReminderAlertNotificationCollection
             For Each apt In GetAppointments(New TimeInterval(now.AddDays(-1), now.AddDays(14)), True)
                 For Each r In apt.Reminders
-                    Dim key = apt.GetHashCode().ToString() & apt.Start.Ticks.ToString()
+                    ' A snoozed reminder alerts again at its new alert time.
+                    Dim key = apt.GetHashCode().ToString() & r.AlertTime.Ticks.ToString()
                     If Not r.Dismissed AndAlso r.AlertTime <= now AndAlso apt.End > now AndAlso m_Alerted.Add(key) Then alerts.Add(New ReminderAlertNotification(r))
                 Next
             Next
