@@ -100,6 +100,8 @@ Namespace DevExpress.XtraEditors.Repository
         Public Event Click As EventHandler
         Public Event DoubleClick As EventHandler
         Public Event CustomDisplayText As CustomDisplayTextEventHandler
+        ''' A setting changed (a grid shows its cells' text again).
+        Public Event PropertiesChanged As EventHandler
 
         Friend Sub RaiseEditValueChanged(sender As Object, e As EventArgs)
             RaiseEvent EditValueChanged(sender, e)
@@ -147,6 +149,7 @@ Namespace DevExpress.XtraEditors.Repository
 
         Protected Sub OnPropertiesChanged()
             If _owner IsNot Nothing Then _owner.OnPropertiesChanged()
+            RaiseEvent PropertiesChanged(Me, EventArgs.Empty)
         End Sub
 
         Private Sub OnPropertiesChanged(sender As Object, e As EventArgs)

@@ -940,6 +940,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             AddHandler g.Scroll, AddressOf OnGridScroll
             AddHandler g.ColumnHeaderMouseClick, AddressOf OnColumnHeaderMouseClick
             AddHandler g.CurrentCellDirtyStateChanged, AddressOf OnCurrentCellDirtyStateChanged
+            AddHandler g.CellContentClick, AddressOf OnCellContentClick
             m_ColumnsDirty = True
             MyBase.Attach()
         End Sub
@@ -960,6 +961,7 @@ Namespace DevExpress.XtraGrid.Views.Base
                 RemoveHandler g.Scroll, AddressOf OnGridScroll
                 RemoveHandler g.ColumnHeaderMouseClick, AddressOf OnColumnHeaderMouseClick
                 RemoveHandler g.CurrentCellDirtyStateChanged, AddressOf OnCurrentCellDirtyStateChanged
+                RemoveHandler g.CellContentClick, AddressOf OnCellContentClick
             End If
             MyBase.Detach()
         End Sub
@@ -1032,6 +1034,10 @@ Namespace DevExpress.XtraGrid.Views.Base
                     dc = New DataGridViewTextBoxColumn() With {.ValueType = GetType(String)}
                 End If
                 dc.Tag = c
+                If edit IsNot Nothing Then
+                    RemoveHandler edit.PropertiesChanged, AddressOf OnColumnEditChanged
+                    AddHandler edit.PropertiesChanged, AddressOf OnColumnEditChanged
+                End If
                 dc.Name = If(c.Name <> "", c.Name, c.FieldName)
                 dc.HeaderText = c.GetCaption()
                 dc.Width = Math.Max(20, c.Width)
@@ -1044,6 +1050,15 @@ Namespace DevExpress.XtraGrid.Views.Base
             Next
             g.ReadOnly = Not AllowEdit
             g.AllowUserToAddRows = AllowAddRows AndAlso AllowEdit
+        End Sub
+
+        ''' <summary>A column's repository item changed (a lookup's list set after the grid filled): the cells show
+        ''' their text again, as DevExpress draws them from the item.</summary>
+        Private Sub OnColumnEditChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If m_Filling OrElse Not IsAttached Then Return
+            For h As Integer = 0 To m_Rows.Count - 1
+                RefreshRowCells(h)
+            Next
         End Sub
 
         Private Function CellValue(ByVal rowHandle As Integer, ByVal dc As DataGridViewColumn) As Object
@@ -1116,14 +1131,40 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Function
 
         Private Sub OnRepositoryCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
-            If e.ColumnIndex >= 0 AndAlso IsValidRowHandle(e.RowIndex) AndAlso EditsThroughRepository(e.ColumnIndex) Then ShowRepositoryEditor(e.RowIndex, e.ColumnIndex)
+            If e.ColumnIndex >= 0 AndAlso (IsValidRowHandle(e.RowIndex) OrElse IsNewItemRow(e.RowIndex)) AndAlso EditsThroughRepository(e.ColumnIndex) Then ShowRepositoryEditor(e.RowIndex, e.ColumnIndex)
         End Sub
+
+        ''' <summary>Whether a grid row is the new item row (shown below the data rows).</summary>
+        Private Function IsNewItemRow(ByVal index As Integer) As Boolean
+            Return index = m_Rows.Count AndAlso index < Grid.Rows.Count AndAlso Grid.Rows(index).IsNewRow
+        End Function
+
+        ''' <summary>A value chosen in the new item row's editor adds the row, as a value typed there does
+        ''' (StartNewRow): the grid gets a data row in place of the new item row.</summary>
+        Private Function AddNewItemRow(ByVal columnIndex As Integer) As Integer
+            Dim handle As Integer = m_Rows.Count
+            m_Filling = True
+            Try
+                Grid.Rows.Insert(handle, 1)
+            Finally
+                m_Filling = False
+            End Try
+            StartNewRow()
+            ' the focus moves onto the added row; its editor stays open
+            m_Filling = True
+            Try
+                If IsValidRowHandle(handle) Then Grid.CurrentCell = Grid.Rows(handle).Cells(columnIndex) Else Grid.Rows.RemoveAt(handle)
+            Finally
+                m_Filling = False
+            End Try
+            Return If(IsValidRowHandle(handle), handle, GridControl.InvalidRowHandle)
+        End Function
 
         ''' <summary>Opens the column's editor over the cell: its value goes into the row as it changes, and its
         ''' events are the repository item's. A click on it just after the opening click is a double-click.</summary>
         Private Sub ShowRepositoryEditor(ByVal rowHandle As Integer, ByVal columnIndex As Integer)
             CloseRepositoryEditor()
-            If Not IsValidRowHandle(rowHandle) Then Return
+            If Not IsValidRowHandle(rowHandle) AndAlso Not IsNewItemRow(rowHandle) Then Return
             Dim ce As New CancelEventArgs()
             RaiseEvent ShowingEditor(Me, ce)
             If ce.Cancel Then Return
@@ -1133,7 +1174,10 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim edit As DevExpress.XtraEditors.BaseEdit = item.CreateEditor()
             edit.EditValue = GetRowCellValue(rowHandle, c)
             edit.Bounds = Grid.GetCellDisplayRectangle(columnIndex, rowHandle, False)
-            AddHandler edit.EditValueChanged, Sub() SetRowCellValue(rowHandle, c, edit.EditValue)
+            AddHandler edit.EditValueChanged, Sub()
+                                                  If Not IsValidRowHandle(rowHandle) Then rowHandle = AddNewItemRow(columnIndex)
+                                                  SetRowCellValue(rowHandle, c, edit.EditValue)
+                                              End Sub
             AddHandler edit.MouseDown, Sub(s, e)
                                            If (Date.Now - m_EditorShownAt).TotalMilliseconds > SystemInformation.DoubleClickTime Then Return
                                            m_EditorShownAt = Date.MinValue
@@ -1175,7 +1219,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Sub
 
         Private Sub OnCurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
-            CloseRepositoryEditor()
+            If Not m_Filling Then CloseRepositoryEditor()
             ' Without a data source no row takes the focus (the grid's own binding moves its current cell).
             If m_Filling OrElse SourceListOrNothing() Is Nothing Then Return
             Dim cell As DataGridViewCell = Grid.CurrentCell
@@ -1223,6 +1267,27 @@ Namespace DevExpress.XtraGrid.Views.Base
             If Grid.IsCurrentCellDirty AndAlso TypeOf Grid.CurrentCell Is DataGridViewCheckBoxCell Then Grid.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End Sub
 
+        Private Sub OnCellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+            ' Mono's check box cell only changes its edited value (the cell is not marked dirty): the click ends the edit
+            If e.RowIndex >= 0 AndAlso TypeOf Grid.CurrentCell Is DataGridViewCheckBoxCell AndAlso Grid.IsCurrentCellInEditMode Then Grid.EndEdit()
+        End Sub
+
+        ''' <summary>A check cell's new value goes through the column's check editor, as in DevExpress: the
+        ''' repository item's CheckedChanged (and EditValueChanged) come with that editor as sender.</summary>
+        Private Sub RaiseCheckEditorChanged(ByVal item As RepositoryItemCheckEdit, ByVal oldValue As Object, ByVal newValue As Object)
+            Dim owner As DevExpress.XtraEditors.BaseEdit = item.OwnerEdit
+            Dim edit As New DevExpress.XtraEditors.CheckEdit() With {.EditValue = oldValue}
+            edit.UseProperties(item)
+            m_ActiveEditor = edit
+            Try
+                edit.EditValue = newValue
+            Finally
+                m_ActiveEditor = Nothing
+                item._owner = owner
+                edit.Dispose()
+            End Try
+        End Sub
+
         Private Sub OnCellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
             If m_Filling OrElse e.RowIndex < 0 Then Return
             Dim dc As DataGridViewColumn = Grid.Columns(e.ColumnIndex)
@@ -1234,16 +1299,20 @@ Namespace DevExpress.XtraGrid.Views.Base
                 StartNewRow()
             End If
             If Not IsValidRowHandle(e.RowIndex) Then Return
+            Dim chk As RepositoryItemCheckEdit = Nothing
             If TypeOf dc Is DataGridViewCheckBoxColumn Then
-                Dim chk As RepositoryItemCheckEdit = TryCast(c.ColumnEdit, RepositoryItemCheckEdit)
+                chk = TryCast(c.ColumnEdit, RepositoryItemCheckEdit)
                 Dim isOn As Boolean = CBool(If(v, False))
                 If chk IsNot Nothing Then v = If(isOn, chk.ValueChecked, chk.ValueUnchecked) Else v = isOn
             End If
+            Dim old As Object = GetRowCellValue(e.RowIndex, c)
             Try
                 SetRowCellValue(e.RowIndex, c, v)
             Catch ex As Exception
                 Grid.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ex.Message
+                Return
             End Try
+            If chk IsNot Nothing Then RaiseCheckEditorChanged(chk, old, v)
         End Sub
 
         Private Function AddSourceRow() As Integer
