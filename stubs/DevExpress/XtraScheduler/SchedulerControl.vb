@@ -1331,7 +1331,7 @@ Namespace DevExpress.XtraScheduler
             End Using
         End Sub
         Public Sub ShowPrintPreview()
-            Using doc = Printing.SchedulerPrinter.CreateDocument(Me), dlg As New PrintPreviewDialog With {.Document = doc, .Width = 900, .Height = 700}
+            Using doc = Printing.SchedulerPrinter.CreateDocument(Me), dlg As New XtraPrinting.Preview.PrintPreviewFormEx(doc) With {.Width = 900, .Height = 700}
                 dlg.ShowDialog(FindForm())
             End Using
         End Sub
