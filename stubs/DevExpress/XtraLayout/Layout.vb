@@ -340,7 +340,11 @@ Namespace DevExpress.XtraLayout
                 If a.TextOptions.WordWrap = WordWrap.Wrap Then flags = flags Or TextFormatFlags.WordBreak
             End If
             Dim color = If(a.Options.UseForeColor AndAlso Not a.ForeColor.IsEmpty, a.ForeColor, SystemColors.ControlText)
-            TextRenderer.DrawText(g, Text, If(a.Options.UseFont AndAlso a.Font IsNot Nothing, a.Font, font), New Rectangle(x, r.Y, r.Right - x, r.Height), color, flags Or TextFormatFlags.EndEllipsis)
+            Dim f = If(a.Options.UseFont AndAlso a.Font IsNot Nothing, a.Font, font)
+            ' Every line of the text is shown: a text taller than the item takes the height it needs, centred where it can be.
+            Dim need = TextRenderer.MeasureText(g, Text, f).Height
+            If need > r.Height Then r = New Rectangle(r.X, Math.Max(Bounds.Y, r.Y - (need - r.Height) \ 2), r.Width, need)
+            TextRenderer.DrawText(g, Text, f, New Rectangle(x, r.Y, r.Right - x, r.Height), color, flags Or TextFormatFlags.EndEllipsis)
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -449,6 +453,9 @@ Namespace DevExpress.XtraLayout
                         inner = New Rectangle(inner.X + w, inner.Y, inner.Width - w, inner.Height)
                 End Select
             End If
+            ' A label is at least one line of its font high, centred on its place, so that its text shows.
+            Dim lb = TryCast(_control, Label)
+            If lb IsNot Nothing AndAlso lb.PreferredHeight > inner.Height Then inner = New Rectangle(inner.X, inner.Y - (lb.PreferredHeight - inner.Height) \ 2, inner.Width, lb.PreferredHeight)
             _control.Bounds = New Rectangle(inner.X, inner.Y, Math.Max(0, inner.Width), Math.Max(0, inner.Height))
         End Sub
 
@@ -628,12 +635,17 @@ Namespace DevExpress.XtraLayout
             Dim pad = Insets()
             Dim content As New Rectangle(r.X + pad.Left, r.Y + pad.Top, Math.Max(0, r.Width - pad.Horizontal), Math.Max(0, r.Height - pad.Vertical))
             Dim shown = Visible().ToList()
-            Dim mapX = AxisMap.Build(shown.Where(Function(i) i.StretchesHorizontally()).Select(Function(i) (i.Location.X, i.Location.X + i.Size.Width)), content.Width - _designContent.Width)
-            Dim mapY = AxisMap.Build(shown.Where(Function(i) i.StretchesVertically()).Select(Function(i) (i.Location.Y, i.Location.Y + i.Size.Height)), content.Height - _designContent.Height)
+            Dim hidden = Items.Where(Function(i) i.IsHidden()).ToList()
+            Dim spanX = Function(i As BaseLayoutItem) (i.Location.X, i.Location.X + i.Size.Width)
+            Dim spanY = Function(i As BaseLayoutItem) (i.Location.Y, i.Location.Y + i.Size.Height)
+            ' The room that only hidden items take is closed up: the items after them move in, as in DevExpress.
+            Dim cX = AxisMap.Closing(hidden.Select(spanX), shown.Select(spanX)), cY = AxisMap.Closing(hidden.Select(spanY), shown.Select(spanY))
+            Dim mapX = AxisMap.Build(shown.Where(Function(i) i.StretchesHorizontally()).Select(Function(i) (cX.Map(i.Location.X), cX.Map(i.Location.X + i.Size.Width))), content.Width - cX.Map(_designContent.Width))
+            Dim mapY = AxisMap.Build(shown.Where(Function(i) i.StretchesVertically()).Select(Function(i) (cY.Map(i.Location.Y), cY.Map(i.Location.Y + i.Size.Height))), content.Height - cY.Map(_designContent.Height))
             For Each i In shown
-                Dim x1 = mapX.Map(i.Location.X), y1 = mapY.Map(i.Location.Y)
-                Dim x2 = If(i.StretchesHorizontally(), mapX.Map(i.Location.X + i.Size.Width), x1 + i.Size.Width)
-                Dim y2 = If(i.StretchesVertically(), mapY.Map(i.Location.Y + i.Size.Height), y1 + i.Size.Height)
+                Dim x1 = mapX.Map(cX.Map(i.Location.X)), y1 = mapY.Map(cY.Map(i.Location.Y))
+                Dim x2 = If(i.StretchesHorizontally(), mapX.Map(cX.Map(i.Location.X + i.Size.Width)), x1 + i.Size.Width)
+                Dim y2 = If(i.StretchesVertically(), mapY.Map(cY.Map(i.Location.Y + i.Size.Height)), y1 + i.Size.Height)
                 i.Arrange(New Rectangle(content.X + x1, content.Y + y1, x2 - x1, y2 - y1))
             Next
         End Sub
@@ -690,6 +702,15 @@ Namespace DevExpress.XtraLayout
             Next
             m._total = m._spans.Sum(Function(s) s.B - s.A)
             m._delta = Math.Max(delta, -m._total \ 2)
+            Return m
+        End Function
+
+        ''' Takes out the spans of the hidden items that no shown item shares.
+        Public Shared Function Closing(hidden As IEnumerable(Of (Integer, Integer)), shown As IEnumerable(Of (Integer, Integer))) As AxisMap
+            Dim m = Build(hidden, 0)
+            m._spans.RemoveAll(Function(h) shown.Any(Function(t) t.Item1 < h.B AndAlso h.A < t.Item2))
+            m._total = m._spans.Sum(Function(t) t.B - t.A)
+            m._delta = -m._total
             Return m
         End Function
 
