@@ -268,7 +268,9 @@ Namespace DevExpress.XtraBars
 
         Friend Overridable Sub ApplyView(ByVal link As BarItemLink, ByVal view As ToolStripItem)
             view.Text = m_Caption
-            view.ToolTipText = If(m_Hint <> "", m_Hint, m_Caption)
+            ' A sub-menu with an empty hint shows no tooltip (it would lie over its drop-down).
+            view.AutoToolTip = False
+            view.ToolTipText = If(m_Hint <> "" OrElse TypeOf view Is ToolStripDropDownItem, m_Hint, m_Caption)
             view.Image = CurrentImage()
             view.Enabled = m_Enabled
             view.Visible = IsShown AndAlso link.Visible
@@ -760,7 +762,7 @@ Namespace DevExpress.XtraBars
                 MyBase.ApplyView(link, view)
                 Return
             End If
-            host.ToolTipText = Caption
+            host.ToolTipText = Hint
             host.Enabled = Enabled
             host.Visible = IsShown AndAlso link.Visible
             Dim editor As DevExpress.XtraEditors.BaseEdit = TryCast(host.Control, DevExpress.XtraEditors.BaseEdit)

@@ -222,6 +222,13 @@ Namespace DevExpress.XtraEditors
             If _inner IsNot Nothing AndAlso _inner.CanFocus Then _inner.Focus()
         End Sub
 
+        ''' True while the editor or its inner control has the keyboard, as in DevExpress.
+        Public Overrides ReadOnly Property Focused As Boolean
+            Get
+                Return MyBase.Focused OrElse (_inner IsNot Nothing AndAlso _inner.Focused)
+            End Get
+        End Property
+
         Protected Overrides Sub OnClick(e As EventArgs)
             MyBase.OnClick(e)
             _properties.RaiseClick(Me, e)
@@ -457,6 +464,13 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
 
+        Private _typed As Boolean
+
+        Protected Overrides Sub OnTextTyped()
+            _typed = True
+            MyBase.OnTextTyped()
+        End Sub
+
         Public ReadOnly Property IsPopupOpen As Boolean
             Get
                 Return _dropDown IsNot Nothing AndAlso _dropDown.Visible
@@ -511,7 +525,14 @@ Namespace DevExpress.XtraEditors
             _dropDown.Show(Me, New Point(0, Height))
             ' The open popup's editor holds the focus: the one that had it leaves now, not when the popup closes.
             If CanFocus AndAlso Not ContainsFocus Then Focus()
-            content.Focus()
+            ' A popup opened by typing leaves the keyboard with the text box, so that the typing goes on there
+            ' (Mono's drop-down would take every key while it is open).
+            If _typed AndAlso Box.Focused Then
+                GetType(ToolStrip).GetProperty("KeyboardActive", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(_dropDown, False)
+            Else
+                content.Focus()
+            End If
+            _typed = False
             RaiseEvent Popup(Me, EventArgs.Empty)
             Properties.RaisePopup(Me, EventArgs.Empty)
         End Sub

@@ -223,6 +223,7 @@ Namespace DevExpress.XtraEditors
         Public Sub New()
             IntegralHeight = False
             AddHandler Items.CollectionChanged, Sub() SyncItems()
+            AddHandler Items.CheckStateChanged, AddressOf ItemCheckStateChanged
         End Sub
 
         Public Shadows ReadOnly Property Items As New CheckedListBoxItemCollection()
@@ -253,6 +254,13 @@ Namespace DevExpress.XtraEditors
             Finally
                 _syncing = False
             End Try
+        End Sub
+
+        ''' A state set in code on an item is drawn and raises ItemCheck, as a click does.
+        Private Sub ItemCheckStateChanged(item As CheckedListBoxItem)
+            Dim index = Items.IndexOf(item)
+            If _syncing OrElse index < 0 OrElse index >= MyBase.Items.Count Then Return
+            MyBase.SetItemCheckState(index, item.CheckState)
         End Sub
 
         Public Sub SetItemCheckState(index As Integer, state As CheckState)

@@ -298,7 +298,20 @@ Namespace DevExpress.XtraEditors.Controls
             Me.CheckState = checkState
         End Sub
 
+        Private _checkState As CheckState
+        Friend Owner As CheckedListBoxItemCollection
+
+        ''' A state set in code is told to the list that holds the item, as a click is.
         Public Property CheckState As CheckState
+            Get
+                Return _checkState
+            End Get
+            Set(value As CheckState)
+                If _checkState = value Then Return
+                _checkState = value
+                If Owner IsNot Nothing Then Owner.NotifyCheckStateChanged(Me)
+            End Set
+        End Property
         Public Property Enabled As Boolean = True
     End Class
 
@@ -331,6 +344,22 @@ Namespace DevExpress.XtraEditors.Controls
         ''' Tells the owner that a check state changed.
         Friend Sub NotifyChanged()
             OnCollectionChanged()
+        End Sub
+
+        Friend Event CheckStateChanged As Action(Of CheckedListBoxItem)
+
+        Friend Sub NotifyCheckStateChanged(item As CheckedListBoxItem)
+            RaiseEvent CheckStateChanged(item)
+        End Sub
+
+        Protected Overrides Sub InsertItem(index As Integer, item As CheckedListBoxItem)
+            item.Owner = Me
+            MyBase.InsertItem(index, item)
+        End Sub
+
+        Protected Overrides Sub SetItem(index As Integer, item As CheckedListBoxItem)
+            item.Owner = Me
+            MyBase.SetItem(index, item)
         End Sub
     End Class
 

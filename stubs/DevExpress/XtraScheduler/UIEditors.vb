@@ -84,7 +84,7 @@ Namespace DevExpress.XtraScheduler.UI
                 For Each i In Properties.Items
                     i.CheckState = If(m_Ids.Contains(i.Value), CheckState.Checked, CheckState.Unchecked)
                 Next
-                EditValue = String.Join(", ", Properties.Items.Where(Function(i) i.CheckState = CheckState.Checked).Select(Function(i) i.Description))
+                EditValue = Properties.JoinChecked()
             Finally
                 m_Syncing = False
             End Try
@@ -176,30 +176,29 @@ Namespace DevExpress.XtraScheduler.UI
                 If m_Control IsNot Nothing Then
                     m_Control.ResourceFilters.Remove(Me)
                     RemoveHandler m_Control.ResourcesChanged, AddressOf Rebuild
+                    RemoveHandler m_Control.Paint, AddressOf Rebuild
                 End If
                 m_Control = value
                 If m_Control IsNot Nothing Then
                     m_Control.ResourceFilters.Add(Me)
                     AddHandler m_Control.ResourcesChanged, AddressOf Rebuild
+                    AddHandler m_Control.Paint, AddressOf Rebuild
                 End If
                 Rebuild(Nothing, EventArgs.Empty)
             End Set
         End Property
 
+        ' The list follows the scheduler's resources when they change and when the scheduler is laid out (and
+        ' FilterResource asked) again; a resource keeps its check state while it is the same resource object.
         Private Sub Rebuild(sender As Object, e As EventArgs)
             If m_Control Is Nothing OrElse m_Control.Storage Is Nothing Then Return
             Dim resources = m_Control.Storage.Resources.Items.Where(Function(r) m_Control.Storage.IsResourceVisible(r)).ToList()
             Dim current = Items.OfType(Of ResourceCheckedListBoxItem)().ToList()
             If current.Count = Items.Count AndAlso resources.SequenceEqual(current.Select(Function(i) i.Resource)) Then Return
-            Dim old As New Dictionary(Of String, CheckState)
-            For Each i In current
-                old(If(i.Resource.Id, "").ToString()) = i.CheckState
-            Next
             Items.Clear()
             For Each r In resources
-                Dim st As CheckState = CheckState.Checked
-                If Not old.TryGetValue(If(r.Id, "").ToString(), st) Then st = CheckState.Checked
-                Items.Add(New ResourceCheckedListBoxItem(r, st))
+                Dim old = current.FirstOrDefault(Function(i) i.Resource Is r)
+                Items.Add(New ResourceCheckedListBoxItem(r, If(old Is Nothing, CheckState.Checked, old.CheckState)))
             Next
         End Sub
 
@@ -220,17 +219,11 @@ Namespace DevExpress.XtraScheduler.UI
             For Each i As CheckedListBoxItem In Items
                 i.CheckState = CheckState.Checked
             Next
-            For i = 0 To MyBase.Items.Count - 1
-                SetItemCheckState(i, CheckState.Checked)
-            Next
             If m_Control IsNot Nothing Then m_Control.Refresh()
         End Sub
         Public Sub UnCheckAll()
             For Each i As CheckedListBoxItem In Items
                 i.CheckState = CheckState.Unchecked
-            Next
-            For i = 0 To MyBase.Items.Count - 1
-                SetItemCheckState(i, CheckState.Unchecked)
             Next
             If m_Control IsNot Nothing Then m_Control.Refresh()
         End Sub
