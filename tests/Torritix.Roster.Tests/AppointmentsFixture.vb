@@ -32,6 +32,18 @@ Module AppointmentsFixture
         Return Tuple.Create(customerId, animalId)
     End Function
 
+    ''' <summary>A customer appointment "Check" of pEmp for a new customer and animal, from pStart (one hour, or to pEnd).</summary>
+    Function CustomerAppointment(ByVal pEmp As Integer, ByVal pStart As Date, Optional ByVal pEnd As Date? = Nothing) As Integer
+        Dim customer = CustomerWithAnimal()
+        Return DbFixture.Appointment(AppointmentTypes.Client_Appointments, pStart, Sub(a)
+                                                                                       a.col_EndDate = If(pEnd, pStart.AddHours(1))
+                                                                                       a.col_EmployeeID = ResourceIds(pEmp)
+                                                                                       a.col_Subject = "Check"
+                                                                                       a.col_CustomerID = customer.Item1
+                                                                                       a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
+                                                                                   End Sub)
+    End Function
+
     ''' <summary>The screen showing the day view of pDay with all resources on one page.</summary>
     Function OpenAppointmentsOn(ByVal pDay As Date) As Appointments
         Dim screen = UiFixture.Open(Of Appointments)()

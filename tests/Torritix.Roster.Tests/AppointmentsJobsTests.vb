@@ -134,13 +134,7 @@ Public Class AppointmentsJobsTests
     <Fact>
     Public Sub MovingAnAppointmentSavesItAndIntoThePastIsRefused()
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
-        Dim customer = AppointmentsFixture.CustomerWithAnimal()
-        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
-                                                                                                          a.col_EmployeeID = ResourceIds(emp)
-                                                                                                          a.col_Subject = "Check"
-                                                                                                          a.col_CustomerID = customer.Item1
-                                                                                                          a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
-                                                                                                      End Sub)
+        Dim aptId = AppointmentsFixture.CustomerAppointment(emp, Tomorrow.AddHours(9))
         Dim screen = OpenAppointmentsOn(Tomorrow)
         Try
             Dim apt = ShownAppointment(screen, aptId)
@@ -160,14 +154,7 @@ Public Class AppointmentsJobsTests
     <Fact>
     Public Sub AnEmployeesOnlyAppointmentIsResizedWhileASecondOverlappingOneIsRefused()
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
-        Dim customer = AppointmentsFixture.CustomerWithAnimal()
-        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(10), Sub(a)
-                                                                                                           a.col_EndDate = Tomorrow.AddHours(10.5)
-                                                                                                           a.col_EmployeeID = ResourceIds(emp)
-                                                                                                           a.col_Subject = "Check"
-                                                                                                           a.col_CustomerID = customer.Item1
-                                                                                                           a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
-                                                                                                       End Sub)
+        Dim aptId = AppointmentsFixture.CustomerAppointment(emp, Tomorrow.AddHours(10), Tomorrow.AddHours(10.5))
         Dim screen = OpenAppointmentsOn(Tomorrow)
         Try
             Dim apt = ShownAppointment(screen, aptId)
@@ -180,7 +167,7 @@ Public Class AppointmentsJobsTests
             second.Start = Tomorrow.AddHours(10.25)
             Assert.Single(UiFixture.Answering(DialogResult.OK, Sub() UiFixture.Scheduler(screen).Storage.Appointments.Add(second)))
             Using ctx As New TorriTixDataContext
-                Assert.Equal(1, ctx.tbl_RosterAppointments.Count(Function(a) a.col_CustomerID = customer.Item1))
+                Assert.Equal(1, ctx.tbl_RosterAppointments.Count(Function(a) a.col_CustomerID = AppointmentsFixture.Row(aptId).col_CustomerID))
             End Using
         Finally
             screen.Close()
@@ -190,13 +177,7 @@ Public Class AppointmentsJobsTests
     <Fact>
     Public Sub DeletingAnAppointmentAsksAndMarksItDeleted()
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
-        Dim customer = AppointmentsFixture.CustomerWithAnimal()
-        Dim aptId = DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(9), Sub(a)
-                                                                                                          a.col_EmployeeID = ResourceIds(emp)
-                                                                                                          a.col_Subject = "Check"
-                                                                                                          a.col_CustomerID = customer.Item1
-                                                                                                          a.col_AnimalID = Utility.AnimalXMLSerialize(customer.Item2)
-                                                                                                      End Sub)
+        Dim aptId = AppointmentsFixture.CustomerAppointment(emp, Tomorrow.AddHours(9))
         Dim screen = OpenAppointmentsOn(Tomorrow)
         Try
             Dim apt = ShownAppointment(screen, aptId)
