@@ -422,8 +422,13 @@ Namespace DevExpress.XtraScheduler
             Return list
         End Function
         Private Function ShownResources() As List(Of Resource)
+            Dim visible = VisibleResources()
+            ' The resource lists follow the resources that the scheduler is laid out with (FilterResource asked again).
+            For Each f In ResourceFilters.ToList()
+                f.Follow(visible)
+            Next
             If m_GroupType = SchedulerGroupType.None Then Return New List(Of Resource) From {ResourceEmpty.Resource}
-            Dim all = VisibleResources().Where(Function(r) ResourceFilters.All(Function(f) f.IsChecked(r))).ToList()
+            Dim all = visible.Where(Function(r) ResourceFilters.All(Function(f) f.IsChecked(r))).ToList()
             If all.Count = 0 Then Return New List(Of Resource) From {ResourceEmpty.Resource}
             Dim per = ActiveView.ResourcesPerPage
             If per <= 0 OrElse all.Count <= per Then

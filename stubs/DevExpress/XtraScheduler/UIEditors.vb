@@ -176,23 +176,24 @@ Namespace DevExpress.XtraScheduler.UI
                 If m_Control IsNot Nothing Then
                     m_Control.ResourceFilters.Remove(Me)
                     RemoveHandler m_Control.ResourcesChanged, AddressOf Rebuild
-                    RemoveHandler m_Control.Paint, AddressOf Rebuild
                 End If
                 m_Control = value
                 If m_Control IsNot Nothing Then
                     m_Control.ResourceFilters.Add(Me)
                     AddHandler m_Control.ResourcesChanged, AddressOf Rebuild
-                    AddHandler m_Control.Paint, AddressOf Rebuild
                 End If
                 Rebuild(Nothing, EventArgs.Empty)
             End Set
         End Property
 
-        ' The list follows the scheduler's resources when they change and when the scheduler is laid out (and
-        ' FilterResource asked) again; a resource keeps its check state while it is the same resource object.
         Private Sub Rebuild(sender As Object, e As EventArgs)
             If m_Control Is Nothing OrElse m_Control.Storage Is Nothing Then Return
-            Dim resources = m_Control.Storage.Resources.Items.Where(Function(r) m_Control.Storage.IsResourceVisible(r)).ToList()
+            Follow(m_Control.VisibleResources())
+        End Sub
+
+        ' The list follows the scheduler's resources when they change and when the scheduler is laid out (and
+        ' FilterResource asked) again; a resource keeps its check state while it is the same resource object.
+        Friend Sub Follow(resources As List(Of Resource))
             Dim current = Items.OfType(Of ResourceCheckedListBoxItem)().ToList()
             If current.Count = Items.Count AndAlso resources.SequenceEqual(current.Select(Function(i) i.Resource)) Then Return
             Items.Clear()
