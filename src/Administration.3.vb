@@ -27,10 +27,9 @@ Partial Class Administration
 
                     Dim resourceKey = Me.ResourcesCheckedListBoxControl1.Items(i).Value.ToString
 
-                    ' Keys are compared as strings: the list item's Value through ToString, the
-                    ' stored entries through DirectCast, so every stored Value must already be a
-                    ' String.
-                    If Me.m_UnSelectedResources.Where(Function(p) DirectCast(p.Value, String) = resourceKey).Count = 0 Then
+                    ' Keys are compared as strings: the list item's Value and the stored entries'
+                    ' Value, both through ToString.
+                    If Me.m_UnSelectedResources.Where(Function(p) p.Value.ToString = resourceKey).Count = 0 Then
                         Me.ResourcesCheckedListBoxControl1.Items(i).CheckState = CheckState.Checked
                     Else
                         Me.ResourcesCheckedListBoxControl1.Items(i).CheckState = CheckState.Unchecked

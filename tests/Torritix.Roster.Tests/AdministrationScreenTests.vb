@@ -224,4 +224,33 @@ Public Class AdministrationScreenTests
         End Try
     End Sub
 
+    ' The user unticks an employee in the resources list, then moves the roster a day on.
+    <Fact>
+    Public Sub AnUntickedEmployeeStaysUntickedAndHiddenAfterADateChange()
+        Dim day = NewDay()
+        Dim s = Staff(day)
+        Dim other = Staff(day)
+        For Each emp In {s.Emp, other.Emp}
+            Appointment(AppointmentTypes.EmployeeWorktime, day.AddDays(1).AddHours(8), Sub(a)
+                                                                                          a.col_EndDate = day.AddDays(1).AddHours(16)
+                                                                                          a.col_EmployeeID = ResourceIds(emp.col_ID)
+                                                                                      End Sub)
+        Next
+        Dim screen = OpenAdministrationOn(day)
+        Try
+            Dim list = CType(UiFixture.Field(screen, "ResourcesCheckedListBoxControl1"), DevExpress.XtraEditors.CheckedListBoxControl)
+            Dim item = Function(pId As Integer) list.Items.Cast(Of DevExpress.XtraEditors.Controls.CheckedListBoxItem).First(Function(i) i.Value.ToString = CStr(pId))
+            item(s.Emp.col_ID).CheckState = CheckState.Unchecked
+            UiFixture.Pump()
+            Dim scheduler = UiFixture.Scheduler(screen)
+            scheduler.Start = day.AddDays(1)
+            UiFixture.Pump()
+            Assert.Equal(CheckState.Unchecked, item(s.Emp.col_ID).CheckState)
+            Assert.Equal(CheckState.Checked, item(other.Emp.col_ID).CheckState)
+            Assert.DoesNotContain(CType(UiFixture.CallPrivate(scheduler, "ShownResources"), List(Of Resource)), Function(r) CInt(r.Id) = s.Emp.col_ID)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
 End Class
