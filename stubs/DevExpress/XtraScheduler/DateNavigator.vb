@@ -142,7 +142,7 @@ Namespace DevExpress.XtraScheduler
                 m_Syncing = True
                 Try
                     Dim days = Math.Max(1, CInt(([end] - start).TotalDays))
-                    If days > 1 AndAlso days <= 14 AndAlso (m_Scheduler.ActiveViewType = SchedulerViewType.Day) Then m_Scheduler.DayView.DayCount = days
+                    If days <= 14 AndAlso (m_Scheduler.ActiveViewType = SchedulerViewType.Day) Then m_Scheduler.DayView.DayCount = days
                     m_Scheduler.GoToDate(start)
                 Finally
                     m_Syncing = False
@@ -159,6 +159,7 @@ Namespace DevExpress.XtraScheduler
             SelectedRanges.Add(New DateRange(days(0), days(days.Count - 1).AddDays(1)))
             If days(0) < m_Month OrElse days(0) >= m_Month.AddMonths(MonthsShown()) Then m_Month = New Date(days(0).Year, days(0).Month, 1)
             Invalidate()
+            RaiseEvent EditValueChanged(Me, EventArgs.Empty)
         End Sub
 
         Public Function GetHitInfo(e As MouseEventArgs) As CalendarHitInfo
