@@ -524,7 +524,13 @@ Namespace DevExpress.XtraScheduler
         Friend Sub CommitOccurrenceChange(occ As Appointment, old As Appointment.State)
             occ.SetTypeSilently(AppointmentType.ChangedOccurrence)
             occ.CustomFields.SetSilently("ID", Nothing)
-            Add(occ)
+            ' While it is inserted, the storage no longer answers for the occurrence it replaces.
+            m_Owner.m_Changing = occ
+            Try
+                Add(occ)
+            Finally
+                m_Owner.m_Changing = Nothing
+            End Try
             If occ.Storage IsNot Me Then
                 occ.ApplyState(old)
                 occ.SetTypeSilently(AppointmentType.Occurrence)
@@ -963,7 +969,7 @@ Namespace DevExpress.XtraScheduler
                             For Each o In RecurrenceCalculator.Expand(apt, interval)
                                 If o.IsException Then
                                     If seenApt.Add(o) Then result.Add(o)
-                                ElseIf seen.Add(apt.GetHashCode().ToString() & ":" & o.RecurrenceIndex) Then
+                                ElseIf Not (m_Changing IsNot Nothing AndAlso m_Changing.RecurrencePattern Is apt AndAlso m_Changing.RecurrenceIndex = o.RecurrenceIndex) AndAlso seen.Add(apt.GetHashCode().ToString() & ":" & o.RecurrenceIndex) Then
                                     result.Add(o)
                                 End If
                             Next
