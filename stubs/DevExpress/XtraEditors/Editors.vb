@@ -82,22 +82,19 @@ Namespace DevExpress.XtraEditors
             Return New RepositoryItemSpinEdit()
         End Function
 
-        Friend Overrides Sub OnPropertiesChanged()
-            Dim p = TryCast(MyBase.Properties, RepositoryItemSpinEdit)
-            If p IsNot Nothing AndAlso p.Buttons.Count = 0 Then
-                p.Buttons.Add(New EditorButton(ButtonPredefines.SpinUp))
-                p.Buttons.Add(New EditorButton(ButtonPredefines.SpinDown))
-                Return
-            End If
-            MyBase.OnPropertiesChanged()
-        End Sub
+        ' The editor's own button (the designer's, or the default one) is its spin pair, one above the other in one button's width.
+        Protected Overrides Function ButtonText(b As EditorButton) As String
+            Return If(b.Kind = ButtonPredefines.Ellipsis, "↕", MyBase.ButtonText(b))
+        End Function
 
         Protected Overrides Sub OnButtonClick(button As EditorButton)
             Select Case button.Kind
-                Case ButtonPredefines.SpinUp, ButtonPredefines.Up, ButtonPredefines.Plus, ButtonPredefines.Glyph, ButtonPredefines.Ellipsis
+                Case ButtonPredefines.SpinUp, ButtonPredefines.Up, ButtonPredefines.Plus
                     DoSpin(True)
                 Case ButtonPredefines.SpinDown, ButtonPredefines.Down, ButtonPredefines.Minus
                     DoSpin(False)
+                Case ButtonPredefines.Glyph, ButtonPredefines.Ellipsis
+                    DoSpin(PointToClient(MousePosition).Y < Height \ 2)
             End Select
             MyBase.OnButtonClick(button)
         End Sub
@@ -360,6 +357,12 @@ Namespace DevExpress.XtraEditors
                 SelectedIndex = ListItems().IndexOf(value)
             End Set
         End Property
+
+        ' Without its text editor a combo still shows its value (read-only) beside its button.
+        Friend Overrides Sub OnPropertiesChanged()
+            MyBase.OnPropertiesChanged()
+            If Properties.TextEditStyle = TextEditStyles.HideTextEditor Then Box.Visible = True
+        End Sub
 
         Protected Overrides Sub OnEditValueChanged(e As EventArgs)
             MyBase.OnEditValueChanged(e)
