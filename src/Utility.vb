@@ -347,14 +347,14 @@ Public Class Utility
             lines.AddRange(From a In ctx.tbl_Animals Where animalIds.Contains(a.col_ID) Select a.col_Name)
         End Using
         If Not String.IsNullOrEmpty(pAppointment.Description) Then lines.Add(pAppointment.Description)
-        Using document As New System.Drawing.Printing.PrintDocument(), preview As New PrintPreviewDialog()
-            AddHandler document.PrintPage, Sub(sender, e)
-                                               Using font As New Font("Arial", 12)
-                                                   e.Graphics.DrawString(String.Join(Environment.NewLine, lines), font, Brushes.Black, e.MarginBounds)
-                                               End Using
-                                           End Sub
-            preview.Document = document
-            preview.ShowDialog(pOwner)
+        Using link As New DevExpress.XtraPrinting.PrintableComponentLink(New DevExpress.XtraPrinting.PrintingSystem())
+            AddHandler link.CreateReportHeaderArea, Sub(sender, e)
+                                                        e.Graph.Font = New Font("Arial", 12)
+                                                        e.Graph.StringFormat = New DevExpress.XtraPrinting.BrickStringFormat(StringAlignment.Near, StringAlignment.Near)
+                                                        e.Graph.DrawString(String.Join(Environment.NewLine, lines), New RectangleF(PointF.Empty, e.Graph.ClientPageSize))
+                                                    End Sub
+            link.CreateDocument()
+            link.ShowPreviewDialog(pOwner)
         End Using
     End Sub
 

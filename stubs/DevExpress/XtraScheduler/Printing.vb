@@ -89,19 +89,34 @@ Namespace DevExpress.XtraScheduler.Printing
             Controls.AddRange({ok, cancel})
             AcceptButton = ok
             CancelButton = cancel
-            AddHandler ok.Click, Sub() SchedulerPrinter.Landscape = landscape.Checked
+            AddHandler ok.Click, Sub()
+                                     SchedulerPrinter.Landscape = landscape.Checked
+                                     SchedulerPrinter.Style = CType(styles.SelectedItem, SchedulerPrintStyle)
+                                 End Sub
         End Sub
     End Class
 
     Friend Module SchedulerPrinter
         Public Landscape As Boolean = True
-        ' One page: the scheduler as it is drawn on screen, scaled to the page.
+        Public Style As SchedulerPrintStyle
+        ' One page: the scheduler as it is drawn on screen, scaled to the page; the Weekly style draws it in the week view,
+        ' the Monthly style in the month view from the first of the month, and then the view is turned back.
         Public Function CreateDocument(control As SchedulerControl) As PrintDocument
             Dim doc As New PrintDocument With {.DocumentName = If(control.FindForm() IsNot Nothing, control.FindForm().Text, "Scheduler")}
             doc.DefaultPageSettings.Landscape = Landscape
             Dim size = If(control.Width > 0 AndAlso control.Height > 0, control.Size, New Size(1000, 700))
             Dim bmp As New Bitmap(size.Width, size.Height)
+            Dim viewType = control.ActiveViewType, start = control.Start, weeks = control.MonthView.WeekCount
+            If TypeOf Style Is WeeklyPrintStyle Then control.ActiveViewType = SchedulerViewType.Week
+            If TypeOf Style Is MonthlyPrintStyle Then
+                control.MonthView.WeekCount = 6
+                control.Start = New Date(start.Year, start.Month, 1)
+                control.ActiveViewType = SchedulerViewType.Month
+            End If
             control.DrawToBitmap(bmp, New Rectangle(Point.Empty, size))
+            If TypeOf Style Is MonthlyPrintStyle Then control.MonthView.WeekCount = weeks
+            control.ActiveViewType = viewType
+            control.Start = start
             AddHandler doc.PrintPage, Sub(s, e)
                                           Dim m = e.MarginBounds
                                           Dim scale = Math.Min(m.Width / bmp.Width, m.Height / bmp.Height)
