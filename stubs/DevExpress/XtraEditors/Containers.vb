@@ -151,6 +151,12 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property LookAndFeel As New LookAndFeel.UserLookAndFeel()
         Public ReadOnly Property Appearance As New AppearanceObject()
+
+        ' As on Windows, a modal form that is hidden ends its ShowDialog (Cancel); Mono's modal loop would go on unseen.
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            MyBase.OnVisibleChanged(e)
+            If Not Visible AndAlso Modal AndAlso DialogResult = DialogResult.None Then DialogResult = DialogResult.Cancel
+        End Sub
     End Class
 
     Public Class XtraUserControl
