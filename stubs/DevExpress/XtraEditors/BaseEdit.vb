@@ -404,7 +404,7 @@ Namespace DevExpress.XtraEditors
                 If Not eb.Visible Then Continue For
                 Dim btn As New Button() With {.Dock = DockStyle.Right, .Width = If(eb.Width > 0, eb.Width, 20), .Enabled = eb.Enabled,
                     .FlatStyle = FlatStyle.Flat, .Image = eb.Image, .Text = If(eb.Image Is Nothing, ButtonText(eb), ""), .TabStop = False,
-                    .Margin = Padding.Empty, .Padding = Padding.Empty}
+                    .Margin = Padding.Empty, .Padding = Padding.Empty, .Tag = eb}
                 btn.FlatAppearance.BorderSize = 1
                 Dim target = eb
                 AddHandler btn.Click, Sub() OnButtonClick(target)
@@ -515,6 +515,7 @@ Namespace DevExpress.XtraEditors
             If _dropDown Is Nothing Then
                 _dropDown = New PopupDropDown() With {.Padding = Padding.Empty, .AutoSize = True}
                 AddHandler _dropDown.Closed, AddressOf DropDownClosed
+                AddHandler _dropDown.Closing, AddressOf DropDownClosing
             End If
             ReleaseContent()
             _content = content
@@ -535,6 +536,12 @@ Namespace DevExpress.XtraEditors
             _typed = False
             RaiseEvent Popup(Me, EventArgs.Empty)
             Properties.RaisePopup(Me, EventArgs.Empty)
+        End Sub
+
+        ''' A press on the popup's own button leaves it open: the click that follows closes it.
+        Private Sub DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs)
+            Dim b = TryCast(GetChildAtPoint(PointToClient(MousePosition)), Button)
+            If e.CloseReason = ToolStripDropDownCloseReason.AppClicked AndAlso TypeOf b?.Tag Is EditorButton Then e.Cancel = IsPopupButton(b.Tag)
         End Sub
 
         Private Sub DropDownClosed(sender As Object, e As ToolStripDropDownClosedEventArgs)

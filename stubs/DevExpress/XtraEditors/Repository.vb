@@ -143,6 +143,14 @@ Namespace DevExpress.XtraEditors.Repository
             Return edit
         End Function
 
+        ''' A grid's in-place editor: it works on a copy of these settings (a list given to it leaves the column's cells as they
+        ''' are) and raises their events.
+        Friend Function CreateInplaceEditor() As BaseEdit
+            Dim edit = CreateEditorInstance()
+            edit.UseProperties(CType(MemberwiseClone(), RepositoryItem))
+            Return edit
+        End Function
+
         Protected Overridable Function CreateEditorInstance() As BaseEdit
             Return New TextEdit()
         End Function

@@ -1119,8 +1119,6 @@ Namespace DevExpress.XtraGrid.Views.Base
         ' ---- lookup cells: edited by the editor that their repository item creates ----
 
         Private m_RepositoryEditor As DevExpress.XtraEditors.BaseEdit
-        Private m_RepositoryOwner As DevExpress.XtraEditors.BaseEdit
-        Private m_RepositoryDataSource As Object
         Private m_EditorShownAt As Date
 
         ''' <summary>Whether a grid column's cells are edited through their repository item's own editor.</summary>
@@ -1170,8 +1168,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             If ce.Cancel Then Return
             Dim c As GridColumn = CType(Grid.Columns(columnIndex).Tag, GridColumn)
             Dim item As RepositoryItem = c.ColumnEdit
-            m_RepositoryOwner = item.OwnerEdit
-            Dim edit As DevExpress.XtraEditors.BaseEdit = item.CreateEditor()
+            Dim edit As DevExpress.XtraEditors.BaseEdit = item.CreateInplaceEditor()
             edit.EditValue = GetRowCellValue(rowHandle, c)
             edit.Bounds = Grid.GetCellDisplayRectangle(columnIndex, rowHandle, False)
             AddHandler edit.EditValueChanged, Sub()
@@ -1191,13 +1188,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             m_EditorShownAt = Date.Now
             Grid.Controls.Add(edit)
             edit.Focus()
-            ' A list that ShownEditor gives the open editor (ActiveEditor.Properties) is that editor's own, as
-            ' DevExpress's in-place editor works on a copy of the column's repository item: the column's list
-            ' comes back when it closes. A list set on the repository item later on stays.
-            Dim lookup = CType(item, RepositoryItemLookUpEditBase)
-            Dim list As Object = lookup.DataSource
             RaiseEvent ShownEditor(Me, EventArgs.Empty)
-            m_RepositoryDataSource = If(lookup.DataSource Is list, Nothing, list)
         End Sub
 
         Private Sub CloseRepositoryEditor()
@@ -1205,9 +1196,6 @@ Namespace DevExpress.XtraGrid.Views.Base
             If edit Is Nothing Then Return
             m_RepositoryEditor = Nothing
             m_ActiveEditor = Nothing
-            edit.Properties._owner = m_RepositoryOwner
-            If m_RepositoryDataSource IsNot Nothing Then CType(edit.Properties, RepositoryItemLookUpEditBase).DataSource = m_RepositoryDataSource
-            m_RepositoryDataSource = Nothing
             Dim hadFocus As Boolean = edit.ContainsFocus
             edit.Visible = False
             Grid.Controls.Remove(edit)

@@ -871,11 +871,21 @@ Namespace DevExpress.XtraScheduler
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
             MouseService.OnMouseMove(e)
-            If ToolTipController IsNot Nothing AndAlso m_HintObject IsNot Nothing AndAlso m_HintObject IsNot CalcHitInfo(e.Location, False).HitObject Then
-                m_HintObject = Nothing
-                ToolTipController.HideHint()
-                ResetMouseEventArgs()
-            End If
+            If m_HintObject IsNot Nothing AndAlso m_HintObject IsNot CalcHitInfo(e.Location, False).HitObject Then HideHint()
+        End Sub
+        Protected Overrides Sub OnMouseLeave(e As EventArgs)
+            If m_HintObject IsNot Nothing Then HideHint()
+            MyBase.OnMouseLeave(e)
+        End Sub
+        ' A drop ends the hint too (here and on mouse up): no move comes after it, and Mono's drag gives its hover to the dragged control.
+        Protected Overrides Sub OnDragDrop(e As DragEventArgs)
+            HideHint()
+            MyBase.OnDragDrop(e)
+        End Sub
+        Private Sub HideHint()
+            m_HintObject = Nothing
+            If ToolTipController IsNot Nothing Then ToolTipController.HideHint()
+            ResetMouseEventArgs()
         End Sub
         ' The tooltip controller shows a hint for the cell or appointment under the mouse (its ActiveObject).
         Private m_HintObject As Object
@@ -889,6 +899,7 @@ Namespace DevExpress.XtraScheduler
             ToolTipController.ShowHint(New DevExpress.Utils.ToolTipControlInfo(vi, vi.ToolTipText))
         End Sub
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+            If m_HintObject IsNot Nothing Then HideHint()
             MyBase.OnMouseUp(e)
             MouseService.OnMouseUp(e)
         End Sub
