@@ -347,7 +347,7 @@ Partial Public Class Appointments
         isNewAppointment = apt.IsRecurring AndAlso (StorageClientAppointments.Appointments.IsNewAppointment(apt))
 
         'EX2016030720
-        If apt.IsRecurring Then
+        If apt.IsOccurrence Then
             apt.CustomFields("ID") = Nothing
         End If
 

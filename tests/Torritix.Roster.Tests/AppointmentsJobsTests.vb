@@ -175,6 +175,33 @@ Public Class AppointmentsJobsTests
     End Sub
 
     <Fact>
+    Public Sub ASeriesEditedThroughItsFormIsSavedToThePatternsRow()
+        Dim ui As New EditFormFixture
+        Try
+            Dim apt = ui.NewAppointment(13)
+            ui.OnDialog = Sub(d) d.Controls.OfType(Of Button).Single(Function(b) b.Text = "OK").PerformClick()
+            ui.Edit(apt, Sub(f)
+                             f.CheckEditFreeTextAppointment.Checked = True
+                             f.TextEditSubject.Text = "Staff meeting"
+                             f.SimpleButtonRecurrence.PerformClick()
+                             f.SimpleButtonOk.PerformClick()
+                         End Sub)
+            Dim id = CInt(apt.CustomFields("ID"))
+            Dim day2 = apt.Start.AddDays(1)
+            ui.Stored(id, day2)
+            ' A double-click on the second day's occurrence opens the series (RecurrentAppointmentEditAction = Series).
+            Dim occurrence = ui.Scheduler.Storage.GetAppointments(day2, day2.AddMinutes(30)).Cast(Of Appointment).Single(Function(a) a.IsOccurrence)
+            ui.Edit(occurrence, Sub(f)
+                                    f.TextEditSubject.Text = "Team meeting"
+                                    f.SimpleButtonOk.PerformClick()
+                                End Sub)
+            Assert.Equal("Team meeting", AppointmentsFixture.Row(id).col_Subject)
+        Finally
+            ui.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DeletingAnAppointmentAsksAndMarksItDeleted()
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim aptId = AppointmentsFixture.CustomerAppointment(emp, Tomorrow.AddHours(9))
