@@ -1072,20 +1072,9 @@ Namespace DevExpress.XtraScheduler
             ApplyEdit(d.Source, d.Edited)
         End Sub
 
-        ' Applies the edited copy to the appointment (an occurrence becomes a changed occurrence, or moves its series).
+        ' Applies the edited copy to the appointment (an occurrence becomes a changed occurrence; RecurrentAppointmentEditAction governs only the edit form).
         Private Sub ApplyEdit(source As Appointment, edited As Appointment)
             Dim target = source
-            If source.IsOccurrence AndAlso OptionsBehavior.RecurrentAppointmentEditAction = RecurrentAppointmentAction.Series AndAlso source.RecurrencePattern IsNot Nothing Then
-                Dim p = source.RecurrencePattern
-                Dim delta = edited.Start - source.Start
-                p.BeginUpdate()
-                p.Start = p.Start + delta
-                p.Duration = edited.Duration
-                p.ResourceIds.SetSilently(edited.ResourceIds.ToList())
-                p.RecurrenceInfo.Start = p.RecurrenceInfo.Start + delta
-                p.EndUpdate()
-                Return
-            End If
             target.BeginUpdate()
             target.Start = edited.Start
             target.End = edited.End
