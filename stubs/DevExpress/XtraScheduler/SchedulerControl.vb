@@ -479,6 +479,8 @@ Namespace DevExpress.XtraScheduler
             Dim days = VisibleDays(ActiveView)
             Dim res = ShownResources()
             Dim all As IList(Of Appointment) = If(m_Storage Is Nothing, New List(Of Appointment), m_Storage.GetAppointments(ActiveView.GetVisibleIntervals()).ToList())
+            ' Resources present but none shown: the plain column holds only the entries without a resource.
+            If m_GroupType <> SchedulerGroupType.None AndAlso m_Storage IsNot Nothing AndAlso TypeOf res(0) Is ResourceEmpty AndAlso m_Storage.Resources.Items.Count > 0 Then all = all.Where(Function(a) TypeOf a.ResourceId Is ResourceEmpty).ToList()
             Dim area = ClientRectangle
             If m_VScroll.Visible Then area.Width -= m_VScroll.Width
             If m_HScroll.Visible Then area.Height -= m_HScroll.Height
