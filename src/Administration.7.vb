@@ -573,6 +573,7 @@ Partial Public Class Administration
             RefreshControls()
         Finally
             m_SuspendRefresh = False
+            If SchedulerControl1.SelectedAppointments.Count - 1 = 0 Then m_DeleteAppointmentConfirmed = False
             ' Notification and cursor reset wait until every counted occurrence row has been
             ' deleted, or run at once when nothing was counted, as for a non-recurring delete.
             ' Example: a pattern with 3 rows notifies only on the third base deletion.

@@ -253,4 +253,27 @@ Public Class AdministrationScreenTests
         End Try
     End Sub
 
+    ' Two shifts deleted one after the other (Delete key on each), the question answered Yes.
+    <Fact>
+    Public Sub EachSingleRosterDeleteAsks()
+        Dim day = NewDay()
+        Dim s = Staff(day)
+        Dim ids = {9, 12}.Select(Function(h) Appointment(AppointmentTypes.RosterEntry, day.AddHours(h), Sub(a)
+                                                                                                          a.col_EmployeeID = ResourceIds(s.Emp.col_ID)
+                                                                                                          a.col_FunctionID = ResourceIds(s.Fn.col_ID)
+                                                                                                      End Sub)).ToList
+        Dim screen = OpenAdministrationOn(day)
+        Try
+            Dim scheduler = UiFixture.Scheduler(screen)
+            For Each id In ids
+                Dim apt = scheduler.Storage.Appointments.Items.First(Function(a) CInt(a.CustomFields("ID")) = id)
+                UiFixture.CallPrivate(scheduler, "SelectAppointment", apt, Nothing)
+                Assert.Single(UiFixture.Answering(DialogResult.Yes, Sub() UiFixture.CallPrivate(scheduler, "DeleteSelectedAppointments")))
+            Next
+            Assert.Empty(RowsOf("E", s.Emp.col_ID).Where(Function(a) a.col_AppointmentTypeID = AppointmentTypes.RosterEntry))
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
 End Class
