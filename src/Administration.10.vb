@@ -156,6 +156,8 @@ Partial Public Class Administration
         End If
         If InvokeRequired Then
             Invoke(New ConflictsListUserControl1_ChangeSchedulerControlGroupingDelegate(AddressOf ConflictsListUserControl1_ChangeSchedulerControlGrouping), New Object() {pGroupBy, pAppointmentType})
+        Else
+            RosterResourceFilter1.ComboBoxEditResource.SelectedIndex = pGroupBy
         End If
     End Sub
 

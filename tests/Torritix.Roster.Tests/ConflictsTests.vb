@@ -85,4 +85,44 @@ Public Class ConflictsTests
         Assert.Contains(sunday.AddHours(9), holiday)
     End Sub
 
+    ' Grouped by function, the user double-clicks an "Employees with Max. Functions Exceeded" row of the Conflicts dock.
+    <Fact>
+    Public Sub DoubleClickOnAnEmployeeConflictRegroupsByEmployeeAndSelectsIt()
+        Dim day = NewDay()
+        Dim s = Staff(day, pMaxFunctions:=1)
+        Dim other = Insert(New tbl_RosterFunction With {.col_Name = "Function " & Unique(), .col_DepartmentID = 1, .col_MaxConcurrentEmployees = 5})
+        Entry(s.Emp.col_ID, s.Fn.col_ID, day.AddHours(9), day.AddHours(11))
+        Entry(s.Emp.col_ID, other.col_ID, day.AddHours(10), day.AddHours(12))
+        Dim screen = OpenAdministrationOn(day)
+        Try
+            Dim box = CType(UiFixture.Field(UiFixture.Field(screen, "RosterResourceFilter1"), "ComboBoxEditResource"), DevExpress.XtraEditors.ComboBoxEdit)
+            box.SelectedIndex = 0
+            Dim list = CType(UiFixture.Field(screen, "ConflictsListUserControl1"), ConflictsListUserControl)
+            Dim until = Date.Now.AddSeconds(60)
+            Do
+                UiFixture.Pump()
+                Dim search = CType(UiFixture.Field(list, "m_SearchThread"), Threading.Thread)
+                If (search IsNot Nothing AndAlso Not search.IsAlive) OrElse Date.Now > until Then Exit Do
+            Loop
+            CType(UiFixture.Field(screen, "DockPanelConflicts"), DevExpress.XtraBars.Docking.DockPanel).Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
+            UiFixture.Pump()
+            Dim view = CType(UiFixture.Field(list, "GridViewConflicts"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim data = Function(h As Integer) TryCast(view.GetRowCellValue(h, "Data"), ConflictsManager.ConflictData_EmployeesWithMaxFunctionsExceeded)
+            Dim handle = Enumerable.Range(0, view.DataRowCount).First(Function(h) data(h) IsNot Nothing AndAlso data(h).RosterEmployee.col_ID = s.Emp.col_ID)
+            Dim grid = CType(UiFixture.Field(view.GridControl, "Grid"), DataGridView)
+            grid.FirstDisplayedScrollingRowIndex = handle
+            Dim cell = grid.GetCellDisplayRectangle(grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index, handle, False)
+            UiFixture.CallPrivate(list, "DoRowDoubleClick", view, view.GridControl.PointToClient(grid.PointToScreen(New System.Drawing.Point(cell.X + 2, cell.Y + 2))))
+            UiFixture.Pump()
+
+            Dim scheduler = UiFixture.Scheduler(screen)
+            Assert.Equal(1, box.SelectedIndex)
+            Assert.Equal(Enumerators.GroupByEnum.Employee, UiFixture.Field(screen, "m_GroupBy"))
+            Assert.Equal(s.Emp.col_ID, CInt(scheduler.SelectedResource.Id))
+            Assert.Equal(data(handle).Interval, scheduler.SelectedInterval)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
 End Class
