@@ -44,6 +44,22 @@ Public Class ReportsAndStateTests
     End Sub
 
     <Fact>
+    Public Sub TotalHoursLeaveOutADeletedCustomerAppointment()
+        Dim dept = Department()
+        Dim id = Employee(Sub(e) e.col_DepartmentID = dept.col_ID)
+        Dim day = New Date(2035, 4, 10, 9, 0, 0)
+        Appointment(CType(4, AppointmentTypes), day, Sub(a) a.col_EmployeeID = ResourceIds(id))
+        Appointment(CType(4, AppointmentTypes), day.AddHours(2), Sub(a)
+                                                                     a.col_EmployeeID = ResourceIds(id)
+                                                                     a.col_Deleted = True
+                                                                 End Sub)
+
+        Dim rows = New EmployeesTotalHoursReport().GetEmployeeTotalHours(day.Date, day.Date.AddDays(1), New List(Of Integer) From {dept.col_ID})
+
+        Assert.Equal(1.0, rows.Single().WorkTimeHours)
+    End Sub
+
+    <Fact>
     Public Sub AScreensCheckBoxIsAsTheUserLeftItWhenTheScreenOpensAgain()
         Dim screen = UiFixture.Open(Of Appointments)()
         Dim check = CType(UiFixture.Field(screen, "CheckEditShowPeopleNotAtWork"), CheckEdit)

@@ -81,14 +81,14 @@ Namespace Torritix.Data
         Public Function GetAppointmentsByTypes(ByVal pTypes As List(Of AppointmentTypes)) As List(Of tbl_RosterAppointment)
             Dim ids = pTypes.Select(Function(t) CInt(t)).ToList
             Using ctx = ReadOnlyContext()
-                Return (From a In ctx.tbl_RosterAppointments Where ids.Contains(a.col_AppointmentTypeID) Order By a.col_ID Select a).ToList
+                Return (From a In ctx.tbl_RosterAppointments Where ids.Contains(a.col_AppointmentTypeID) AndAlso Not a.col_Deleted Order By a.col_ID Select a).ToList
             End Using
         End Function
 
         Public Function GetAppointmentsByTypeReadOnly(ByVal pType As AppointmentTypes) As List(Of tbl_RosterAppointment)
             Dim id = CInt(pType)
             Using ctx = ReadOnlyContext()
-                Return (From a In ctx.tbl_RosterAppointments Where a.col_AppointmentTypeID = id Order By a.col_ID Select a).ToList
+                Return (From a In ctx.tbl_RosterAppointments Where a.col_AppointmentTypeID = id AndAlso Not a.col_Deleted Order By a.col_ID Select a).ToList
             End Using
         End Function
 
