@@ -46,17 +46,23 @@ Public Class ReportsAndStateTests
     <Fact>
     Public Sub TotalHoursLeaveOutADeletedCustomerAppointment()
         Dim dept = Department()
+        Dim fn = RosterFunction(dept.col_ID)
         Dim id = Employee(Sub(e) e.col_DepartmentID = dept.col_ID)
+        Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = id, .col_FunctionID = fn})
         Dim day = New Date(2035, 4, 10, 9, 0, 0)
-        Appointment(CType(4, AppointmentTypes), day, Sub(a) a.col_EmployeeID = ResourceIds(id))
-        Appointment(CType(4, AppointmentTypes), day.AddHours(2), Sub(a)
-                                                                     a.col_EmployeeID = ResourceIds(id)
-                                                                     a.col_Deleted = True
-                                                                 End Sub)
+        Dim customer = Sub(a As tbl_RosterAppointment)
+                           a.col_FunctionID = ResourceIds(fn)
+                           a.col_EmployeeID = ResourceIds(id)
+                       End Sub
+        Appointment(AppointmentTypes.Customer, day, customer)
+        Appointment(AppointmentTypes.Customer, day.AddHours(2), Sub(a)
+                                                                    customer(a)
+                                                                    a.col_Deleted = True
+                                                                End Sub)
 
         Dim rows = New EmployeesTotalHoursReport().GetEmployeeTotalHours(day.Date, day.Date.AddDays(1), New List(Of Integer) From {dept.col_ID})
 
-        Assert.Equal(1.0, rows.Single().WorkTimeHours)
+        Assert.Equal(1.0, rows.Single().CustomerHours)
     End Sub
 
     <Fact>
