@@ -52,7 +52,7 @@ Public Class ReportsAndStateTests
         Dim day = New Date(2035, 4, 10, 9, 0, 0)
         Dim customer = Sub(a As tbl_RosterAppointment)
                            a.col_FunctionID = ResourceIds(fn)
-                           a.col_EmployeeID = ResourceIds(id)
+                           a.col_EmployeeID = ResourceIds(fn)
                        End Sub
         Appointment(AppointmentTypes.Customer, day, customer)
         Appointment(AppointmentTypes.Customer, day.AddHours(2), Sub(a)
