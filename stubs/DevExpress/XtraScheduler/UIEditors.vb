@@ -191,20 +191,28 @@ Namespace DevExpress.XtraScheduler.UI
             Follow(m_Control.VisibleResources())
         End Sub
 
-        ' The list follows the scheduler's resources when they change and when the scheduler is laid out (and
-        ' FilterResource asked) again; a resource keeps its check state while it is the same resource object.
+        ' The list follows the scheduler's resources when they change, when the form reads the list (a remap inside
+        ' BeginUpdate changes what FilterResource answers) and when the scheduler is laid out (and FilterResource
+        ' asked) again; a resource keeps its check state while it is the same resource object.
+        Public Shadows ReadOnly Property Items As CheckedListBoxItemCollection
+            Get
+                Rebuild(Nothing, EventArgs.Empty)
+                Return MyBase.Items
+            End Get
+        End Property
+
         Friend Sub Follow(resources As List(Of Resource))
-            Dim current = Items.OfType(Of ResourceCheckedListBoxItem)().ToList()
-            If current.Count = Items.Count AndAlso resources.SequenceEqual(current.Select(Function(i) i.Resource)) Then Return
-            Items.Clear()
+            Dim current = MyBase.Items.OfType(Of ResourceCheckedListBoxItem)().ToList()
+            If current.Count = MyBase.Items.Count AndAlso resources.SequenceEqual(current.Select(Function(i) i.Resource)) Then Return
+            MyBase.Items.Clear()
             For Each r In resources
                 Dim old = current.FirstOrDefault(Function(i) i.Resource Is r)
-                Items.Add(New ResourceCheckedListBoxItem(r, If(old Is Nothing, CheckState.Checked, old.CheckState)))
+                MyBase.Items.Add(New ResourceCheckedListBoxItem(r, If(old Is Nothing, CheckState.Checked, old.CheckState)))
             Next
         End Sub
 
         Friend Function IsChecked(r As Resource) As Boolean
-            For Each i In Items.OfType(Of ResourceCheckedListBoxItem)()
+            For Each i In MyBase.Items.OfType(Of ResourceCheckedListBoxItem)()
                 If i.Resource Is r OrElse Object.Equals(i.Resource.Id, r.Id) Then Return i.CheckState <> CheckState.Unchecked
             Next
             Return True
