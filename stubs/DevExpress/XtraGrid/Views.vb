@@ -941,6 +941,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             AddHandler g.ColumnHeaderMouseClick, AddressOf OnColumnHeaderMouseClick
             AddHandler g.CurrentCellDirtyStateChanged, AddressOf OnCurrentCellDirtyStateChanged
             AddHandler g.CellContentClick, AddressOf OnCellContentClick
+            AddHandler g.MouseDown, AddressOf OnRowHeaderMouseDown
             m_ColumnsDirty = True
             MyBase.Attach()
         End Sub
@@ -962,6 +963,7 @@ Namespace DevExpress.XtraGrid.Views.Base
                 RemoveHandler g.ColumnHeaderMouseClick, AddressOf OnColumnHeaderMouseClick
                 RemoveHandler g.CurrentCellDirtyStateChanged, AddressOf OnCurrentCellDirtyStateChanged
                 RemoveHandler g.CellContentClick, AddressOf OnCellContentClick
+                RemoveHandler g.MouseDown, AddressOf OnRowHeaderMouseDown
             End If
             MyBase.Detach()
         End Sub
@@ -1253,6 +1255,13 @@ Namespace DevExpress.XtraGrid.Views.Base
         Private Sub OnCurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As EventArgs)
             ' a check box takes its new value at once
             If Grid.IsCurrentCellDirty AndAlso TypeOf Grid.CurrentCell Is DataGridViewCheckBoxCell Then Grid.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        End Sub
+
+        Private Sub OnRowHeaderMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+            ' A row header click focuses its row (the new item row too), as a click on one of its cells does.
+            Dim hit As DataGridView.HitTestInfo = Grid.HitTest(e.X, e.Y)
+            Dim col As Integer = If(Grid.CurrentCell IsNot Nothing, Grid.CurrentCell.ColumnIndex, FirstVisibleColumnIndex())
+            If hit.Type = DataGridViewHitTestType.RowHeader AndAlso hit.RowIndex >= 0 AndAlso col >= 0 Then Grid.CurrentCell = Grid.Rows(hit.RowIndex).Cells(col)
         End Sub
 
         Private Sub OnCellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
