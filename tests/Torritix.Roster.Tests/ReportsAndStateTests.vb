@@ -44,6 +44,28 @@ Public Class ReportsAndStateTests
     End Sub
 
     <Fact>
+    Public Sub TotalHoursLeaveOutADeletedCustomerAppointment()
+        Dim dept = Department()
+        Dim fn = RosterFunction(dept.col_ID)
+        Dim id = Employee(Sub(e) e.col_DepartmentID = dept.col_ID)
+        Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = id, .col_FunctionID = fn})
+        Dim day = New Date(2035, 4, 10, 9, 0, 0)
+        Dim customer = Sub(a As tbl_RosterAppointment)
+                           a.col_FunctionID = ResourceIds(fn)
+                           a.col_EmployeeID = ResourceIds(fn)
+                       End Sub
+        Appointment(AppointmentTypes.Customer, day, customer)
+        Appointment(AppointmentTypes.Customer, day.AddHours(2), Sub(a)
+                                                                    customer(a)
+                                                                    a.col_Deleted = True
+                                                                End Sub)
+
+        Dim rows = New EmployeesTotalHoursReport().GetEmployeeTotalHours(day.Date, day.Date.AddDays(1), New List(Of Integer) From {dept.col_ID})
+
+        Assert.Equal(1.0, rows.Single().CustomerHours)
+    End Sub
+
+    <Fact>
     Public Sub AScreensCheckBoxIsAsTheUserLeftItWhenTheScreenOpensAgain()
         Dim screen = UiFixture.Open(Of Appointments)()
         Dim check = CType(UiFixture.Field(screen, "CheckEditShowPeopleNotAtWork"), CheckEdit)
