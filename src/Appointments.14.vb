@@ -204,22 +204,20 @@ Partial Public Class Appointments
             Case SchedulerViewType.Day
                 mSelectedInterval.Start = DateNavigatorSelectDates.SelectionStart
                 mSelectedInterval.[End] = DateNavigatorSelectDates.SelectionEnd
-            ' Week views span seven days from the culture's first weekday; End is the day after
-            ' the last shown day.
+            ' Week views span seven days from the navigator's first day of the week; End is the day
+            ' after the last shown day.
             Case SchedulerViewType.Week, SchedulerViewType.FullWeek
-                mSelectedInterval.Start = DateNavigatorSelectDates.SelectionStart.StartOfWeek(CultureInfo.CurrentCulture.DateTimeFormat.FirstDayOfWeek)
+                mSelectedInterval.Start = DateNavigatorSelectDates.SelectionStart.StartOfWeek(DateNavigatorSelectDates.FirstDayOfWeek)
                 mSelectedInterval.[End] = mSelectedInterval.Start.AddDays(7)
             Case SchedulerViewType.WorkWeek
-                ' Five days from the culture's first weekday. If that weekday is Sunday, the range
-                ' runs Sunday to Thursday.
-                mSelectedInterval.Start = DateNavigatorSelectDates.SelectionStart.StartOfWeek(CultureInfo.CurrentCulture.DateTimeFormat.FirstDayOfWeek)
+                ' Five days from the navigator's first day of the week (Monday, as the designer sets it).
+                mSelectedInterval.Start = DateNavigatorSelectDates.SelectionStart.StartOfWeek(DateNavigatorSelectDates.FirstDayOfWeek)
                 mSelectedInterval.[End] = mSelectedInterval.Start.AddDays(5)
             Case SchedulerViewType.Month
-                ' Here End is the last day itself at midnight, unlike the week cases. A 30-day
-                ' month gives day 1 to day 30. Timeline and other views leave mSelectedInterval
-                ' unchanged.
+                ' As in the week cases, End is the day after the last day: the first of the next
+                ' month. Timeline and other views leave mSelectedInterval unchanged.
                 mSelectedInterval.Start = New DateTime(DateNavigatorSelectDates.SelectionStart.Year, DateNavigatorSelectDates.SelectionStart.Month, 1)
-                mSelectedInterval.[End] = mSelectedInterval.Start.AddMonths(1).AddDays(-1)
+                mSelectedInterval.[End] = mSelectedInterval.Start.AddMonths(1)
         End Select
 
         SetTopRowTimeToEarliestWorkTime()
