@@ -155,8 +155,11 @@ Namespace DevExpress.XtraScheduler
             If m_Scheduler Is Nothing OrElse m_Syncing Then Return
             Dim days = m_Scheduler.VisibleDays(m_Scheduler.ActiveView)
             If days.Count = 0 Then Return
+            ' Following the scheduler, one range a shown day (a work week holds five).
             SelectedRanges.Clear()
-            SelectedRanges.Add(New DateRange(days(0), days(days.Count - 1).AddDays(1)))
+            For Each d In days
+                SelectedRanges.Add(New DateRange(d, d.AddDays(1)))
+            Next
             If days(0) < m_Month OrElse days(0) >= m_Month.AddMonths(MonthsShown()) Then m_Month = New Date(days(0).Year, days(0).Month, 1)
             Invalidate()
             RaiseEvent EditValueChanged(Me, EventArgs.Empty)
