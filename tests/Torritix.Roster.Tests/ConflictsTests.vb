@@ -98,12 +98,11 @@ Public Class ConflictsTests
             Dim box = CType(UiFixture.Field(UiFixture.Field(screen, "RosterResourceFilter1"), "ComboBoxEditResource"), DevExpress.XtraEditors.ComboBoxEdit)
             box.SelectedIndex = 0
             Dim list = CType(UiFixture.Field(screen, "ConflictsListUserControl1"), ConflictsListUserControl)
-            Dim until = Date.Now.AddSeconds(60)
-            Do
-                UiFixture.Pump()
-                Dim search = CType(UiFixture.Field(list, "m_SearchThread"), Threading.Thread)
-                If (search IsNot Nothing AndAlso Not search.IsAlive) OrElse Date.Now > until Then Exit Do
-            Loop
+            UiFixture.Pump()
+            AppointmentsFixture.WaitFor(Function()
+                                            Dim search = CType(UiFixture.Field(list, "m_SearchThread"), Threading.Thread)
+                                            Return search IsNot Nothing AndAlso Not search.IsAlive
+                                        End Function, 60)
             CType(UiFixture.Field(screen, "DockPanelConflicts"), DevExpress.XtraBars.Docking.DockPanel).Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
             UiFixture.Pump()
             Dim view = CType(UiFixture.Field(list, "GridViewConflicts"), DevExpress.XtraGrid.Views.Grid.GridView)
