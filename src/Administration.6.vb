@@ -237,7 +237,7 @@ Partial Public Class Administration
             Dim apt As Appointment = e.Appointment
             Dim aptForm As RosterAppointmentEditForm = Nothing
 
-            If e.Appointment.IsRecurring Then
+            If e.Appointment.IsOccurrence Then
                 e.Appointment.CustomFields("ID") = Nothing
             End If
 

@@ -139,7 +139,8 @@ Partial Public Class EmployeeForm
 
 
         ' The first checked function that is not yet linked is enough to mark the list as changed,
-        ' so the loop stops there.
+        ' so the loop stops there. When every checked function is linked, fewer checks than links
+        ' means a linked function was unchecked, which changes the list too.
         For Each item As ListViewItem In ListViewEmployeesFunctions.CheckedItems
             Dim vF As tbl_RosterFunction = CType(item.Tag, tbl_RosterFunction)
 
@@ -149,6 +150,10 @@ Partial Public Class EmployeeForm
                 Exit For
             End If
         Next
+        If ListViewEmployeesFunctions.CheckedItems.Count <> m_Employee.tbl_RosterEmployeeFunctions.Count Then
+            vListHasChanged = True
+            m_Employee.IsDirty = True
+        End If
 
         ' Department links are rebuilt on every save. All existing links are queued for deletion
         ' and one row is inserted per checked department, stamped with the current user.

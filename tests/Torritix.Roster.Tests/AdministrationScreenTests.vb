@@ -224,6 +224,36 @@ Public Class AdministrationScreenTests
         End Try
     End Sub
 
+    ' Right-click > Edit Series on a roster series' entry opens the form on the series pattern.
+    <Fact>
+    Public Sub ARosterSeriesEditedThroughItsFormIsSaved()
+        Dim day = NewDay()
+        Dim s = Staff(day)
+        Dim id = Appointment(AppointmentTypes.RosterEntry, day.AddHours(9), Sub(a)
+                                                                               a.col_EmployeeID = ResourceIds(s.Emp.col_ID)
+                                                                               a.col_FunctionID = ResourceIds(s.Fn.col_ID)
+                                                                               a.col_Type = 1
+                                                                               a.col_RecurrenceInfo = String.Format("<RecurrenceInfo Id=""{0}"" Start=""{1:s}"" Range=""1"" Type=""0"" Periodicity=""1"" OccurrenceCount=""2"" WeekDays=""127"" />", Guid.NewGuid, day.AddHours(9))
+                                                                           End Sub)
+        Dim screen = OpenAdministrationOn(day)
+        Try
+            Dim scheduler = UiFixture.Scheduler(screen)
+            Dim occurrence = scheduler.Storage.GetAppointments(day, day.AddDays(1)).Cast(Of Appointment).Single(Function(a) a.IsOccurrence)
+            AdminFixture.WhenShown(Function(f) TypeOf f Is RosterAppointmentEditForm,
+                                   Sub(f)
+                                       CType(UiFixture.Field(f, "MemoEditDescription"), Control).Text = "series edited"
+                                       UiFixture.CallPrivate(f, "SimpleButtonOk_Click", f, EventArgs.Empty)
+                                   End Sub)
+            UiFixture.CallPrivate(scheduler, "SelectAppointment", occurrence, Nothing)
+            scheduler.ShowEditAppointmentForm(occurrence.RecurrencePattern)
+            Using ctx As New TorriTixDataContext
+                Assert.Equal("series edited", ctx.tbl_RosterAppointments.Single(Function(a) a.col_ID = id).col_Description)
+            End Using
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
     ' The user unticks an employee in the resources list, then moves the roster a day on.
     <Fact>
     Public Sub AnUntickedEmployeeStaysUntickedAndHiddenAfterADateChange()

@@ -201,6 +201,31 @@ Public Class AppointmentsJobsTests
         End Try
     End Sub
 
+    ' A free-text series whose second day was changed, as its rows stand after a restart.
+    <Fact>
+    Public Sub AChangedOccurrenceLoadedFromTheDatabaseClosesWithOkAndIsSaved()
+        Dim ui As New EditFormFixture
+        Try
+            Dim start = Tomorrow.AddHours(10)
+            Dim info = String.Format("<RecurrenceInfo Id=""{0}"" Start=""{1:s}"" Range=""1"" Type=""0"" Periodicity=""1"" OccurrenceCount=""3"" WeekDays=""127""", Guid.NewGuid, start)
+            Dim row = Function(pType As Integer, pStart As Date, pInfo As String) DbFixture.Appointment(AppointmentTypes.FREE_TEXT, pStart, Sub(a)
+                                                                                                                                                a.col_Type = pType
+                                                                                                                                                a.col_RecurrenceInfo = pInfo
+                                                                                                                                                a.col_EmployeeID = ResourceIds(ui.EmployeeID)
+                                                                                                                                            End Sub)
+            row(1, start, info & " />")
+            Dim changed = row(3, start.AddDays(1).AddHours(3), info & " Index=""1"" />")
+            Dim result = ui.Edit(ui.Stored(changed, start.AddDays(1)), Sub(f)
+                                                                           f.TextEditSubject.Text = "Changed day"
+                                                                           f.SimpleButtonOk.PerformClick()
+                                                                       End Sub)
+            Assert.Equal(DialogResult.OK, result)
+            Assert.Equal("Changed day", AppointmentsFixture.Row(changed).col_Subject)
+        Finally
+            ui.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DeletingAnAppointmentAsksAndMarksItDeleted()
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)

@@ -69,6 +69,27 @@ Public Class EmployeeFunctionFormTests
     End Sub
 
     <Fact>
+    Public Sub AnEmployeeSavedWithOneOfTwoFunctionsUntickedKeepsOnlyTheOther()
+        Dim dept = Department()
+        Dim keptFn = RosterFunction(dept.col_ID)
+        Dim droppedFn = RosterFunction(dept.col_ID)
+        Dim id = Employee()
+        Insert(New tbl_RosterEmployeeDepartment With {.col_EmployeeID = id, .col_DepartmentID = dept.col_ID, .col_UserID = 1})
+        For Each fn In {keptFn, droppedFn}
+            Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = id, .col_FunctionID = fn})
+        Next
+
+        Dim form = ListsFixture.Shown(New EmployeeForm(id))
+        Dim list = CType(UiFixture.Field(form, "ListViewEmployeesFunctions"), ListView)
+        list.Items.Cast(Of ListViewItem).Single(Function(i) CType(i.Tag, tbl_RosterFunction).col_ID = droppedFn).Checked = False
+        Click(form, "SaveEmployeeBarButtonItem_ItemClick")
+
+        Using ctx As New TorriTixDataContext
+            Assert.Equal({keptFn}, ctx.tbl_RosterEmployeeFunctions.Where(Function(f) f.col_EmployeeID = id).Select(Function(f) f.col_FunctionID).ToArray)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AnEmployeeWithAppointmentsIsNotDeletedOneWithoutIsDeletedWithItsLinks()
         Dim dept = Department()
         Dim busy = Employee()

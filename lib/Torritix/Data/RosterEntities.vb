@@ -43,8 +43,9 @@ Namespace Torritix.Data
         <Column> Public Property col_OneTimeChargePrice As Integer?
         <Column(UpdateCheck:=UpdateCheck.Never)> Public Property col_PricePercentage As Decimal?
 
-        ' Held in memory for the scheduler's custom fields; not stored.
-        Public Property IsValidated As Boolean
+        ' Held in memory for the scheduler's custom fields; not stored. IsValidated stays Nothing
+        ' (absent) until the screen validates the appointment.
+        Public Property IsValidated As Boolean?
         Public Property BelongsToOppositeGroup As Boolean
         Public Property TaskID As Integer?
 

@@ -390,7 +390,11 @@ Namespace DevExpress.XtraScheduler
             If interval Is Nothing Then Return
             m_SelectedResource = If(resource, ResourceEmpty.Resource)
             Dim days = VisibleDays(ActiveView)
-            If days.Count > 0 AndAlso (interval.Start < days(0) OrElse interval.Start >= days(days.Count - 1).AddDays(1)) Then Start = interval.Start.Date
+            If days.Count > 0 AndAlso (interval.Start < days(0) OrElse interval.Start >= days(days.Count - 1).AddDays(1)) Then
+                Start = interval.Start.Date
+                ' The day change may remap the resources: the selection keeps its resource by Id.
+                If m_Storage IsNot Nothing AndAlso Not TypeOf m_SelectedResource Is ResourceEmpty Then m_SelectedResource = m_Storage.Resources.GetResourceById(m_SelectedResource.Id)
+            End If
             m_SelectedInterval = interval.Clone()
             Dim dv = TryCast(ActiveView, DayView)
             If dv IsNot Nothing AndAlso Not interval.AllDay Then
@@ -1305,11 +1309,8 @@ Namespace DevExpress.XtraScheduler
 
         Private Sub ForSelection(a As Action(Of Appointment))
             For Each apt In SelectedAppointments.ToList()
-                If apt.IsOccurrence AndAlso OptionsBehavior.RecurrentAppointmentEditAction = RecurrentAppointmentAction.Series AndAlso apt.RecurrencePattern IsNot Nothing Then
-                    a(apt.RecurrencePattern)
-                Else
-                    a(apt)
-                End If
+                ' An occurrence changes only itself (it becomes a changed occurrence).
+                a(apt)
             Next
             LayoutChanged()
         End Sub
