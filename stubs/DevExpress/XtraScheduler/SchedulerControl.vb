@@ -1079,8 +1079,7 @@ Namespace DevExpress.XtraScheduler
         End Sub
 
         ' Applies the edited copy to the appointment (an occurrence becomes a changed occurrence; RecurrentAppointmentEditAction governs only the edit form).
-        Private Sub ApplyEdit(source As Appointment, edited As Appointment)
-            Dim target = source
+        Private Sub ApplyEdit(target As Appointment, edited As Appointment)
             target.BeginUpdate()
             target.Start = edited.Start
             target.End = edited.End
