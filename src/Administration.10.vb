@@ -521,8 +521,8 @@ Partial Public Class Administration
             tooltip.Items.Add(titleItem)
             tooltip.Items.Add(textItem1)
             For Each items In Pholidays
-                titleItem.Text = titleItem.Text + "Public Holiday"
-                textItem1.Text = items.Subject
+                titleItem.Text = "Public Holiday"
+                textItem1.Text = If(String.IsNullOrEmpty(textItem1.Text), items.Subject, textItem1.Text + Environment.NewLine + items.Subject)
             Next
         End If
         Return tooltip
