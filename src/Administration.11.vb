@@ -61,6 +61,10 @@ Partial Public Class Administration
             vGraphics.DrawImage(vFirstImage, 0, 0)
             vGraphics.DrawImage(vSecondImage, 0, 0)
             vDragImage = vAlphaImage.GetHicon
+            vGraphics.Dispose()
+            vFirstImage.Dispose()
+            vSecondImage.Dispose()
+            vAlphaImage.Dispose()
         End If
         Return vDragImage
     End Function
@@ -169,7 +173,7 @@ Partial Public Class Administration
         End If
 
         ' Indien je één werkweek hebt uitgekozen, dan wil je naar volgende werkweek naar voor moeten rollen!
-        If DateNavigator1.SelectedRanges.Count = 5 Then
+        If (SchedulerControl1.ActiveViewType = SchedulerViewType.Day AndAlso SchedulerControl1.DayView.DayCount = 5) OrElse SchedulerControl1.ActiveViewType = SchedulerViewType.WorkWeek Then
             SchedulerControl1.Start = vStart.AddDays(2)
         Else
             SchedulerControl1.Start = vStart
@@ -302,7 +306,7 @@ Partial Public Class Administration
             Dim vAppID As Integer = Nothing
             ' The occurrence is deleted by its "ID" custom field. This happens only when the
             ' field exists and parses as an integer; otherwise nothing is deleted.
-            If vAppointment.CustomFields.Count > 0 AndAlso Integer.TryParse(vAppointment.CustomFields("ID").ToString, vAppID) Then
+            If vAppointment.CustomFields.Count > 0 AndAlso Integer.TryParse(Convert.ToString(vAppointment.CustomFields("ID")), vAppID) Then
                 AppointmentService.DeleteAppointment(CInt(vAppointment.CustomFields("ID")))
             End If
         End If

@@ -510,7 +510,7 @@ Partial Public Class Administration
             Dim result As Boolean
 
             If pApt.CustomFields.Count() > 0 Then
-                strVal = pApt.CustomFields("ID").ToString
+                strVal = Convert.ToString(pApt.CustomFields("ID"))
                 Dim intvalue As Integer = 0
                 result = Int32.TryParse(strVal, intvalue)
             Else

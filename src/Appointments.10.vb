@@ -158,7 +158,7 @@ Partial Public Class Appointments
                 ' An appointment with no custom fields, or with an ID that does not parse as an
                 ' integer, is not deleted from the database.
                 If apt.CustomFields.Count > 0 Then
-                    Dim str As String = apt.CustomFields("ID").ToString
+                    Dim str As String = Convert.ToString(apt.CustomFields("ID"))
                     Dim intOut As Integer = 0
                     canConvert = Integer.TryParse(str, intOut)
                 Else
