@@ -278,8 +278,8 @@ Partial Public Class Administration
     End Function
 
     ''' <summary>
-    ''' Returns an empty list when nothing matches, but returns Nothing when any exception is raised
-    ''' while scanning.
+    ''' Returns an empty list when nothing matches, and passes on any exception raised while
+    ''' scanning.
     ''' </summary>
     Private Function GetEmployeesByFunctionAndDepartmentList(ByVal pFunctionID As Integer, ByVal vSelectedDepts As Generic.List(Of Integer)) As Generic.List(Of tbl_RosterEmployee)
         Try
@@ -301,7 +301,7 @@ Partial Public Class Administration
             Return tmplst
         Catch ex As Exception
 
-            Return Nothing
+            Throw
         End Try
 
     End Function
@@ -525,7 +525,7 @@ Partial Public Class Administration
             RefreshCustomDrawCollections()
             Exit Sub
         End If
-        If m_CustomDrawVisibleInteval.Start <> SchedulerControl1.ActiveView.GetVisibleIntervals.Interval.Start And m_CustomDrawVisibleInteval.End <> SchedulerControl1.ActiveView.GetVisibleIntervals.Interval.End Then
+        If m_CustomDrawVisibleInteval.Start <> SchedulerControl1.ActiveView.GetVisibleIntervals.Interval.Start Or m_CustomDrawVisibleInteval.End <> SchedulerControl1.ActiveView.GetVisibleIntervals.Interval.End Then
             RefreshCustomDrawCollections()
             Exit Sub
         End If
