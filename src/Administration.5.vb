@@ -202,7 +202,7 @@ Partial Public Class Administration
         For Each lEmployee In m_EmployeeList
             If lEmployee.col_ID = pEmployeeID Then
                 For Each lEmployeeFunction In m_EmployeeFunctionList
-                    If lEmployeeFunction.col_FunctionID = pFunctionID Then
+                    If lEmployeeFunction.col_EmployeeID = pEmployeeID AndAlso lEmployeeFunction.col_FunctionID = pFunctionID Then
                         Return True
                     End If
                 Next
