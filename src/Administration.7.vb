@@ -574,10 +574,10 @@ Partial Public Class Administration
         Finally
             m_SuspendRefresh = False
             If SchedulerControl1.SelectedAppointments.Count - 1 = 0 Then m_DeleteAppointmentConfirmed = False
-            ' Notification and cursor reset wait until every counted occurrence row has been
-            ' deleted, or run at once when nothing was counted, as for a non-recurring delete.
-            ' Example: a pattern with 3 rows notifies only on the third base deletion.
-            If vOcurrenceCount = vDeleteCount Or vOcurrenceCount = 0 Then
+            ' Notification and cursor reset run once a base appointment's delete has been
+            ' attempted, or at once when nothing was counted, as for a non-recurring delete.
+            ' Example: a pattern with 3 rows notifies after its base deletion.
+            If vOcurrenceCount = vDeleteCount Or vOcurrenceCount = 0 Or lApt.IsBase Then
                 InterScheduleCommunication.RaiseRosterScheduleHasChanged()
                 SetCursor(False)
                 vOcurrenceCount = 0
