@@ -310,6 +310,7 @@ Partial Public Class Administration
                 RibbonControl1_SelectedPageChanged(Nothing, Nothing)
                 DateNavigator1.Refresh()
             Catch ex As ArgumentException
+                XtraMessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 SchedulerControl1.EndUpdate()
                 Me.Cursor = Cursors.Default

@@ -435,10 +435,10 @@ Partial Public Class Appointments
                 'ignore subscription event
             End If
         Catch ex As ArgumentException 'try/catch needed during development when clicking shared with
-            ' ignore
+            XtraMessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The pending flag is cleared even when the change is ignored as belonging to another
-            ' clinic, or when an ArgumentException is swallowed.
+            ' clinic, or when an ArgumentException is shown.
             m_PendingUpdates = False
             SchedulerControl1.EndUpdate()
             Me.Cursor = Cursors.Default
