@@ -79,13 +79,13 @@ Partial Public Class Administration
     ''Checks if a resource has time falling inside time of a resource already assigned to another appointment 
     Private Function ResourceHasOverlappingWorktimeAssignments(pResource As Resource,
                                                                pInterval As TimeInterval,
-                                                               Optional pConflictAppointment As Appointment = Nothing) As Boolean
+                                                               Optional ByRef pConflictAppointment As Appointment = Nothing) As Boolean
 
         If GroupBy = Enumerators.GroupByEnum.Function Then
 
             For Each appointment As Appointment In StorageFunctionsWorkTime.GetAppointments(pInterval, False)
 
-                If appointment.Start <= pInterval.Start AndAlso appointment.End >= pInterval.End Then
+                If appointment.ResourceIds.Contains(pResource.Id) AndAlso appointment.Start <= pInterval.Start AndAlso appointment.End >= pInterval.End Then
 
                     pConflictAppointment = appointment
                     Return True
@@ -98,7 +98,7 @@ Partial Public Class Administration
 
             For Each appointment As Appointment In StorageEmployeesWorktime.GetAppointments(pInterval, False)
 
-                If appointment.Start <= pInterval.Start AndAlso appointment.End >= pInterval.End Then
+                If appointment.ResourceIds.Contains(pResource.Id) AndAlso appointment.Start <= pInterval.Start AndAlso appointment.End >= pInterval.End Then
 
                     pConflictAppointment = appointment
                     Return True
@@ -602,8 +602,12 @@ Partial Public Class Administration
 
     Private Sub HideFreeTimeSearchBar()
 
+        Dim removedControls As Control() = PanelTop.Controls.Cast(Of Control)().ToArray()
         PanelTop.Controls.Clear()
         PanelTop.Height = 0
+        For Each removedControl As Control In removedControls
+            removedControl.Dispose()
+        Next
 
     End Sub
 
