@@ -360,14 +360,14 @@ Partial Public Class Administration
                 ' On the roster page, appointments assigned only to the empty resource are hidden
                 ' unless off-duty entries are shown. On the worktime page they stay hidden unless
                 ' default worktimes are shown.
-                If lApt.ResourceIds.Count = 1 AndAlso lApt.ResourceId Is ResourceEmpty.Resource Then
+                If lApt.ResourceIds.Count = 1 AndAlso lApt.ResourceId Is ResourceEmpty.Id Then
                     e.Cancel = True
 
                 End If
             ElseIf RibbonControl1.SelectedPage.Name = RibbonPageWorkTime.Name Then
                 If m_ShowDefaultWorktimes Then Return
 
-                If lApt.ResourceIds.Count = 1 AndAlso lApt.ResourceId Is ResourceEmpty.Resource Then
+                If lApt.ResourceIds.Count = 1 AndAlso lApt.ResourceId Is ResourceEmpty.Id Then
                     e.Cancel = True
 
                 End If
@@ -388,14 +388,14 @@ Partial Public Class Administration
 
                 If m_ShowOffDutyFunctions Then Return
 
-                If lApt.ResourceIds.Count = 1 AndAlso lApt.ResourceId Is ResourceEmpty.Resource Then
+                If lApt.ResourceIds.Count = 1 AndAlso lApt.ResourceId Is ResourceEmpty.Id Then
                     e.Cancel = True
 
                 End If
             ElseIf RibbonControl1.SelectedPage.Name = RibbonPageWorkTime.Name Then
                 If m_ShowDefaultWorktimes Then Exit Sub
 
-                If lApt.ResourceIds.Count = 1 AndAlso lApt.ResourceId Is ResourceEmpty.Resource Then
+                If lApt.ResourceIds.Count = 1 AndAlso lApt.ResourceId Is ResourceEmpty.Id Then
                     e.Cancel = True
 
 

@@ -759,12 +759,12 @@ Public Module AppointmentService
         Using context As New TorriTixDataContext
             Try
 
-                ' A disposed appointment, or one without a source object, ends the whole call at
-                ' once. Changes collected for earlier items in the list are then never submitted.
+                ' A disposed appointment is skipped. One without a source object ends the whole
+                ' call at once, and changes collected for earlier items are then never submitted.
                 For Each vAppointment As Appointment In pAppointmentsChanged 'apps
 
                     If vAppointment.IsDisposed Then 'deleted recurring appointment
-                        Exit Sub
+                        Continue For
                     End If
                     'The appointment originally set as a source of the specified appointment.
                     vApt = vAppointment.GetSourceObject(pSchedulerStorage)
@@ -825,7 +825,8 @@ Public Module AppointmentService
                     If vDBApt IsNot Nothing Then
 
                         If vApt.col_Label > 0 Then
-                            vApt.col_SMSText = mSMSTemplateService.SMSRepository.getByRosterLabelId(vApt.col_Label).ToString
+                            vDBApt.col_SMSText = mSMSTemplateService.SMSRepository.getByRosterLabelId(vApt.col_Label).ToString
+                            If String.IsNullOrEmpty(vDBApt.col_SMSText) Then vDBApt.col_SMSText = Settings.Clinic.SmsContentAppointment
                         End If
 
                         MovePropertiesFromInstanceAppointmentToOriginalAppointment(vApt, vDBApt)
@@ -857,7 +858,7 @@ Public Module AppointmentService
                     vApt = vAppointment.GetSourceObject(pSchedulerStorage)
 
                     Dim vResourceIDs As String = String.Empty
-                    If Not vAppointment.ResourceId Is ResourceEmpty.Resource Then
+                    If Not vAppointment.ResourceId Is ResourceEmpty.Id Then
                         'the first item is written as string to the column
                         'because only one string can be saved in this column
                         Dim resourceIds As AppointmentResourceIdCollection = vAppointment.ResourceIds
@@ -951,7 +952,7 @@ Public Module AppointmentService
                     MovePropertiesFromInstanceAppointmentToOriginalAppointment(vApt, vDBApt)
 
                     context.tbl_RosterAppointments.InsertOnSubmit(vDBApt)
-                    ' This submits once per appointment, not once per batch. Each new row gets its
+                    ' This submits per appointment, not once per batch. Each new row gets its
                     ' col_ID before the task update and custom fields below use it, and rows
                     ' already inserted stay saved if a later appointment throws.
                     context.SubmitChanges()
@@ -976,6 +977,7 @@ Public Module AppointmentService
                         If String.IsNullOrEmpty(vDBApt.col_SMSText) Then
                             vDBApt.col_SMSText = Settings.Clinic.SmsContentAppointment
                         End If
+                        context.SubmitChanges()
                     End If
 
                     Try
@@ -1072,12 +1074,12 @@ Public Module AppointmentService
                                     vSelectedFunctionIds = New List(Of Integer) From {vSelectedEmployee.col_ID}
                                     Dim vAppointmentsFromCurrentView As IEnumerable(Of Appointment) = pEmployeeRosterAppointmentStorage.GetAppointments(pStart, pEnd)
                                     For Each vAppointment In vAppointmentsFromCurrentView
-                                        ' The interval start must lie after the appointment start
-                                        ' and no later than its end. For an 08:00–12:00 shift, a
-                                        ' start of 08:00 does not match, while 08:15 and 12:00 do.
+                                        ' The interval start must lie at or after the appointment
+                                        ' start and no later than its end. For an 08:00–12:00
+                                        ' shift, starts of 08:00, 08:15 and 12:00 all match.
                                         ' When several appointments match, the last one in the
                                         ' loop sets the function id.
-                                        If (vAppointment.ResourceIds.Contains(vSelectedEmployee.col_ID) AndAlso pStart > vAppointment.Start AndAlso pStart <= vAppointment.End) Then
+                                        If (vAppointment.ResourceIds.Contains(vSelectedEmployee.col_ID) AndAlso pStart >= vAppointment.Start AndAlso pStart <= vAppointment.End) Then
                                             ' This reads the first custom field by position, so
                                             ' the order of custom field mappings in the passed
                                             ' storage decides what is read. An empty list throws
