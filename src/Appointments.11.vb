@@ -59,9 +59,9 @@ Partial Public Class Appointments
 
                         For Each item In resourceApts
 
-                            ' Only the first ID in the serialized EmployeeID list is compared, so
-                            ' the appointment counts only for its first employee.
-                            If DeserializeResourceIds(CStr(item.CustomFields("EmployeeID")))(0).Equals(CInt(cell.Resource.Id)) Then
+                            ' Every ID in the serialized EmployeeID list is compared, so the
+                            ' appointment counts for each of its employees.
+                            If DeserializeResourceIds(CStr(item.CustomFields("EmployeeID"))).Contains(CInt(cell.Resource.Id)) Then
                                 m_functionResource = StorageRosterAppointmentsByFunction.Resources.GetResourceById(item.ResourceId)
                                 With cell.Appearance
                                     ' The first matching duty sets the cell colour, and any later
@@ -111,7 +111,7 @@ Partial Public Class Appointments
                                     TextColor = Invert(cell.Appearance.BackColor2)
                                 End If
                                 Using font As New Font("Arial", 10, GraphicsUnit.Pixel)
-                                    Using format As New StringFormat(StringFormatFlags.DirectionRightToLeft)
+                                    Using format As New StringFormat(StringFormatFlags.DisplayFormatControl)
                                         format.Alignment = StringAlignment.Center
                                         Using brush As New SolidBrush(TextColor)
                                             cell.Appearance.DrawVString(e.Cache, m_cellFunctionName, font, brush, m_functionRect, format, angle)
@@ -507,7 +507,7 @@ Partial Public Class Appointments
                 End If
 
             Catch ex As Exception
-
+                XtraMessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Finally
             SchedulerControl1.EndUpdate()
