@@ -302,6 +302,7 @@ Partial Public Class Administration
 
         ' A reload runs only when the form is shown and has a live handle.
         If Me.Visible AndAlso Not Me.IsDisposed AndAlso Me.IsHandleCreated Then
+            SchedulerControl1.BeginUpdate()
             Try
                 DataCache.UpdateAppointmentsCache()
                 MyReloader.ReloadAll()

@@ -141,9 +141,9 @@ Partial Public Class Appointments
 
     Private Function GetEmplyeeNamesForAppointment(pEmployeeIds As DevExpress.XtraScheduler.AppointmentResourceIdCollection) As String
         Try
-            ' Names are built only when grouping by function; any other grouping returns an empty
+            ' Names are built only when grouping by employee; any other grouping returns an empty
             ' string.
-            If GroupBy = Enumerators.GroupByEnum.Function Then
+            If GroupBy = Enumerators.GroupByEnum.Employee Then
                 Dim employeeNamesString As New System.Text.StringBuilder
                 For loopCounter As Integer = 0 To pEmployeeIds.Count - 1
                     With employeeNamesString
@@ -398,6 +398,8 @@ Partial Public Class Appointments
         If IsHandleCreated = False Then
             Return
         End If
+
+        SchedulerControl1.BeginUpdate()
 
         Try
 
