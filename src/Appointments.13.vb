@@ -39,6 +39,8 @@ Partial Public Class Appointments
             If Not app.CustomFields("AnimalID") Is Nothing Then
                 ' The animal list is kept as XML in the custom field and converted to ids here.
                 animalIDs = Utility.AnimalXMLDeserializeToList(app.CustomFields("AnimalID").ToString)
+            Else
+                animalIDs = New List(Of Integer)
             End If
 
             Dim RostherRegistrationID As Integer = app.CustomFields("ID")
@@ -65,10 +67,10 @@ Partial Public Class Appointments
 
                         Dim appVisit As tbl_RosterAppointment = CType(app.GetSourceObject(StorageClientAppointments), tbl_RosterAppointment)
 
-                        ' Return leaves the whole loop, so appointments selected after one with no
-                        ' source row get no SMS.
+                        ' An appointment with no source row is skipped; the following selected
+                        ' appointments are still handled.
                         If appVisit Is Nothing Then
-                            Return
+                            Continue For
                         End If
 
                         Using customerDs As New CustomerDataSet
@@ -357,9 +359,9 @@ Partial Public Class Appointments
 
         Catch mf As MissingFieldException
             If XtraMessageBox.Show(mf.Message & vbCrLf & vbCrLf & ErrorsRes.SendExceptionToTorriTix, _
-              My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Error) <> System.Windows.Forms.DialogResult.Yes Then
-                ' The exception is rethrown unless the user answers Yes. A plain Throw keeps the
-                ' original stack trace, and after a Yes the method returns 0.
+              My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Error) = System.Windows.Forms.DialogResult.Yes Then
+                ' The exception is rethrown when the user answers Yes. A plain Throw keeps the
+                ' original stack trace, and after a No the method returns 0.
                 Throw
             End If
         End Try
