@@ -105,7 +105,7 @@ Partial Public Class Appointments
                     Using form As New CustomerAppointmentEditForm(SchedulerControl1, appointment, False)
                         form.ShowDialog(Me)
                     End Using
-                    Me.SendToBack()
+                    Me.Activate()
                     SchedulerControl1.BringToFront()
                 End If
 
@@ -296,9 +296,8 @@ Partial Public Class Appointments
                 ' today. Other dates use 08:00, and views other than day and work week are
                 ' left unchanged.
                 If DateNavigatorSelectDates.SelectedRanges.Start.Date = Now.Date Then
-                    ' Sorted descending, so this picks the appointment with the latest start,
-                    ' not the earliest.
-                    Dim appts = SchedulerControl1.DayView.GetAppointments.OrderByDescending(Function(a) a.Start)
+                    ' Sorted ascending, so this picks the appointment with the earliest start.
+                    Dim appts = SchedulerControl1.DayView.GetAppointments.OrderBy(Function(a) a.Start)
                     Dim firstAppt = appts.FirstOrDefault
                     Select Case SchedulerControl1.ActiveViewType
                         Case SchedulerViewType.Day
@@ -315,7 +314,7 @@ Partial Public Class Appointments
                                 SchedulerControl1.DayView.TopRowTime = TimeSpan.FromMinutes((DateTime.Now.AddMinutes(TimeOffset).Hour * 60) + DateTime.Now.AddMinutes(TimeOffset).Minute).Duration
                             End If
                         Case SchedulerViewType.WorkWeek
-                            Dim wwAppts = SchedulerControl1.WorkWeekView.GetAppointments().OrderByDescending(Function(a) a.Start)
+                            Dim wwAppts = SchedulerControl1.WorkWeekView.GetAppointments().OrderBy(Function(a) a.Start)
                             firstAppt = wwAppts.FirstOrDefault
                             If firstAppt IsNot Nothing Then
                                 If System.DateTime.Now > firstAppt.Start Then
