@@ -266,6 +266,7 @@ Partial Public Class Appointments
                 MyReloader.ReloadFunctionWorktime = False
 
             Catch ex As Exception
+                Throw
 
             Finally
                 .EndUpdate()
