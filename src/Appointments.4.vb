@@ -228,7 +228,9 @@ Partial Public Class Appointments
     Private Function EditorHasChanged(ByVal pEditor As BaseEdit) As Boolean
         ' An unfocused editor never counts as changed, so values set from code are ignored.
         If pEditor.ContainsFocus Then
-            If Not pEditor.EditValue.Equals(pEditor.OldEditValue) AndAlso pEditor.OldEditValue IsNot Nothing Then
+            If Object.Equals(pEditor.EditValue, pEditor.OldEditValue) Then
+                Return False
+            Else
                 If pEditor.OldEditValue Is Nothing Then
                     If TypeOf pEditor.EditValue Is String AndAlso CStr(pEditor.EditValue) = String.Empty Then
                         Return False
