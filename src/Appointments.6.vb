@@ -63,8 +63,8 @@ Partial Public Class Appointments
                 Return True
             End If
 
-            ' Like is translated to SQL LIKE with the card's address as the pattern, so any %
-            ' or _ in that address acts as a wildcard.
+            ' The card's address is compared for equality with each normalised customer
+            ' address, so no character in it acts as a wildcard.
             Dim q = From c In ctx.tbl_Customers _
             Where (c.col_Address.Replace(" ", "") _
                 .Replace("-", "") _
@@ -72,7 +72,7 @@ Partial Public Class Appointments
                 .Replace("vn.", "") _
                 .Replace("pl.", "") _
                 .Replace("v.", "") _
-                .Replace("g.", "") Like vcardAddress) _
+                .Replace("g.", "") = vcardAddress) _
             Select c
 
             Dim lst = q.ToList
@@ -156,7 +156,11 @@ Partial Public Class Appointments
                                 ctx.tbl_ContactCustomers.InsertOnSubmit(contactDetails)
                                 ctx.SubmitChanges()
                             Catch ex As Exception
-
+                                contactDetails.tbl_Customer = Nothing
+                                contactDetails.tbl_ContactType = Nothing
+                                ctx.tbl_ContactCustomers.DeleteOnSubmit(contactDetails)
+                                XtraMessageBox.Show(ex.Message, StringsRes.YellowPageNewNumber,
+                                                    MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End Try
 
                         Next
@@ -207,7 +211,11 @@ Partial Public Class Appointments
                                         ctx.tbl_ContactCustomers.InsertOnSubmit(contactDetails)
                                         ctx.SubmitChanges()
                                     Catch ex As Exception
-
+                                        contactDetails.tbl_Customer = Nothing
+                                        contactDetails.tbl_ContactType = Nothing
+                                        ctx.tbl_ContactCustomers.DeleteOnSubmit(contactDetails)
+                                        XtraMessageBox.Show(ex.Message, StringsRes.YellowPageNewNumber,
+                                                            MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     End Try
 
                                 Next
