@@ -233,6 +233,8 @@ Partial Public Class Appointments
     ''' </summary>
     Private Sub BackgroundWorkerPhoneSearch_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         If e.Cancelled Then Exit Sub
+        ' Results from a worker that is no longer the current one are dropped.
+        If sender IsNot BackgroundWorkerPhoneSearch Then Exit Sub
         If e.Error IsNot Nothing Then Exit Sub
         ' Once the form handle is gone, for example after closing, the result is discarded rather
         ' than invoked onto a dead form.
@@ -259,11 +261,12 @@ Partial Public Class Appointments
     Private Function SearchForCustomerOnWeb() As VCard
 
         Dim vCard As VCard = Nothing
-        Dim lNo As String = ButtonEditPhone.Text.Trim()
+        Dim lText As String = CStr(Invoke(New System.Func(Of String)(Function() ButtonEditPhone.Text)))
+        Dim lNo As String = lText.Trim()
 
         Using ypService As New YellowPagesService
             ' Only the first hit of the free-text search is used.
-            Dim lList = ypService.SearchByFreetext(ButtonEditPhone.Text)
+            Dim lList = ypService.SearchByFreetext(lText)
             If lList IsNot Nothing AndAlso lList.Any() Then
                 vCard = lList(0)
             End If
