@@ -171,8 +171,14 @@ Partial Public Class Appointments
 
         If hitInfo.HitTest = SchedulerHitTest.Cell Then
             m_HoveredCell = CType(hitInfo.ViewInfo, DevExpress.XtraScheduler.Drawing.TimeCell)
+        Else
+            m_HoveredCell = Nothing
         End If
+    End Sub
+
+    Private Sub SchedulerControl1_DragLeave(ByVal sender As Object, ByVal e As EventArgs) Handles SchedulerControl1.DragLeave
         m_HoveredCell = Nothing
+        SchedulerControl1.Invalidate()
     End Sub
 #End Region
 
@@ -253,6 +259,7 @@ Partial Public Class Appointments
 
 
     Private Sub SchedulerControl1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SchedulerControl1.DragDrop
+        m_HoveredCell = Nothing
         Try
             Dim formats() As String
             formats = e.Data.GetFormats
@@ -332,10 +339,12 @@ Partial Public Class Appointments
             Application.DoEvents()
 
             ' The replay must run on the form's thread.
-            If Me.InvokeRequired Then
-                Me.Invoke(New MethodInvoker(AddressOf DeferAppointmentRequest))
-            Else
-                DeferAppointmentRequest()
+            If m_LoadCompleted Then
+                If Me.InvokeRequired Then
+                    Me.Invoke(New MethodInvoker(AddressOf DeferAppointmentRequest))
+                Else
+                    DeferAppointmentRequest()
+                End If
             End If
 
         End If
@@ -489,6 +498,10 @@ Partial Public Class Appointments
         ' The icon handle is also kept in vDragImage. LayoutControlAppointment_DragDrop resets the
         ' field to IntPtr.Zero.
         vDragImage = vRenderImage.GetHicon()
+        g.Dispose()
+        vRegularBitmap.Dispose()
+        vSemiTransparentBitmap.Dispose()
+        vRenderImage.Dispose()
         '4. get the Bitmap to return an Icon handle (a pointer to the icon...that can be used in methods
         '   like DoDragDrop
 
