@@ -79,7 +79,7 @@ Partial Public Class Appointments
 
                     ' In function grouping, a private appointment that already has a resource is
                     ' always hidden.
-                    If Not tmpAppointment.ResourceId Is Nothing Then
+                    If Not tmpAppointment.ResourceId Is Nothing AndAlso Not tmpAppointment.ResourceId Is DevExpress.XtraScheduler.ResourceEmpty.Id Then
 
                         If tmpType = AppointmentTypes.Private Then
                             e.Cancel = True
@@ -191,12 +191,11 @@ Partial Public Class Appointments
 
         Finally
             AddHandler StorageClientAppointments.AppointmentsChanged, AddressOf StorageClientAppointments_AppointmentsChanged
+
+            ' Cleared in Finally, so validation of appointment changes resumes once this
+            ' appointment has been filtered.
+            m_IgnoreValidationOnAppointmentChanges = False
         End Try
-
-
-        ' Cleared after the Try, so validation of appointment changes resumes once this
-        ' appointment has been filtered.
-        m_IgnoreValidationOnAppointmentChanges = False
 
     End Sub
 
