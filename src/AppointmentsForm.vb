@@ -204,10 +204,10 @@ Partial Public Class Appointments
         End If
 
         If Not IsDateValid(m_VisibleTime) Then
-            ' This interval ends at midnight on the last day of the month. The month interval
-            ' above ends on the 1st of the following month.
+            ' This interval covers the current month and, like the month interval above, ends
+            ' on the 1st of the following month.
             m_VisibleTime.Start = New Date(Date.Now.Year, Date.Now.Month, 1)
-            m_VisibleTime.End = New Date(Date.Now.Year, Date.Now.Month, Date.DaysInMonth(Date.Now.Year, Date.Now.Month))
+            m_VisibleTime.End = m_VisibleTime.Start.AddMonths(1)
         End If
 
     End Sub
@@ -292,6 +292,8 @@ Partial Public Class Appointments
             'default value = 15 minutes
             Return TimeSpan.FromMinutes(15)
         Catch ex As Exception
+            'default value = 15 minutes
+            Return TimeSpan.FromMinutes(15)
         Finally
             m_SuspendFiltering = False
         End Try
@@ -329,6 +331,8 @@ Partial Public Class Appointments
             'default value = 15 minutes
             Return TimeSpan.FromMinutes(15)
         Catch ex As Exception
+            'default value = 15 minutes
+            Return TimeSpan.FromMinutes(15)
         Finally
             m_SuspendFiltering = False
         End Try
@@ -394,7 +398,7 @@ Partial Public Class Appointments
         ' SmsSent is set only for SMS subscribers. A customer value that does not parse as an
         ' integer is stored as False.
         If SubscribesToSMSService() Then
-            Dim cusId As String = CType(Me.SearchableGridLookUpEditCustomer.EditValue, Object).ToString
+            Dim cusId As String = Convert.ToString(Me.SearchableGridLookUpEditCustomer.EditValue)
             Dim cusIntId As Integer = 0
             If Integer.TryParse(cusId, cusIntId) Then
                 new_apt.CustomFields("SmsSent") = m_SmsHandler.CheckCustomerHasSmsNumber(CInt(Me.SearchableGridLookUpEditCustomer.EditValue), False, Nothing)
