@@ -43,6 +43,10 @@ Public Class AssociateEmployeeAndUserDialog
     End Sub
     Private Sub SimpleButtonOk_Click(sender As Object, e As EventArgs) Handles SimpleButtonOk.Click
         Dim selectedUser As tbl_User = DirectCast(LookUpEditUsers.EditValue, tbl_User)
+        If selectedUser Is Nothing Then
+            Me.Close()
+            Return
+        End If
         ' Both rows are loaded again in this context so SubmitChanges tracks and saves the new
         ' link.
         Using ctx As New TorriTixDataContext()
