@@ -86,6 +86,7 @@ Public Class ConflictsListUserControl
     ''' </summary>
     Private Sub StartSearch()
 
+        If m_ConflictsManager Is Nothing Then Return
         m_ConflictsManager.FindConflicts_NonWorktimeAssignments()
         m_ConflictsManager.FindConflicts_FunctionsWithMaxEmployeeExceeded_AND_FunctionsWithLessThanMinEmployeesAssigned()
         m_ConflictsManager.FindConflicts_EmployeesWithMaxFunctionsExceeded()
@@ -123,6 +124,14 @@ Public Class ConflictsListUserControl
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
     End Sub
+    Private Sub AddConflict(pConflict As ConflictsManager.Conflict)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of ConflictsManager.Conflict)(AddressOf AddConflict), pConflict)
+            Return
+        End If
+        m_ConflictList.Add(pConflict)
+        GridControlConflicts.RefreshDataSource()
+    End Sub
     ''' <summary>
     ''' The reported period runs from the earliest start to the latest end of the simultaneous
     ''' appointments. For example, 08:00-12:00 and 10:00-14:00 give 08:00-14:00. The collection must
@@ -145,8 +154,7 @@ Public Class ConflictsListUserControl
         ' format. The span colours mark counts in red and names and dates in blue.
         lDescription = "<span style=" + Chr(34) + "color:red" + Chr(34) + ">" + pNumberOfSimultaneousEmployees.ToString + "</span> employees are allocated to the function <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + pFunction.col_Name + "</span> in period from <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + lStartDate.ToString + "</span> to <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + lEndDate.ToString + "</span>. Maximum is <span style=" + Chr(34) + "color:red" + Chr(34) + ">" + pFunction.col_MaxConcurrentEmployees.ToString + "</span>"
 
-        m_ConflictList.Add(New ConflictsManager.Conflict(ConflictsManager.ConflictType.FunctionsWithMaxEmployeeExceeded, lDescription, New ConflictsManager.ConflictData_FunctionsWithMaxEmployeeExceeded_AND_FunctionsWithLessThanMinEmployeesAssigned(lTimeInterval, pFunction)))
-        GridControlConflicts.RefreshDataSource()
+        AddConflict(New ConflictsManager.Conflict(ConflictsManager.ConflictType.FunctionsWithMaxEmployeeExceeded, lDescription, New ConflictsManager.ConflictData_FunctionsWithMaxEmployeeExceeded_AND_FunctionsWithLessThanMinEmployeesAssigned(lTimeInterval, pFunction)))
 
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
@@ -169,8 +177,7 @@ Public Class ConflictsListUserControl
         ' uses col_MaxConcurrentEmployees instead.
         lDescription = "<span style=" + Chr(34) + "color:red" + Chr(34) + ">" + pNumberOfSimultaneousEmployees.ToString + "</span> employees are allocated to the function <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + pFunction.col_Name + "</span> in period from <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + lStartDate.ToString + "</span> to <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + lEndDate.ToString + "</span>. Minimum is <span style=" + Chr(34) + "color:red" + Chr(34) + ">" + pFunction.col_StaffingRequirement.ToString + "</span>"
 
-        m_ConflictList.Add(New ConflictsManager.Conflict(ConflictsManager.ConflictType.FunctionsWithLessThanMinEmployeesAssigned, lDescription, New ConflictsManager.ConflictData_FunctionsWithMaxEmployeeExceeded_AND_FunctionsWithLessThanMinEmployeesAssigned(lTimeInterval, pFunction)))
-        GridControlConflicts.RefreshDataSource()
+        AddConflict(New ConflictsManager.Conflict(ConflictsManager.ConflictType.FunctionsWithLessThanMinEmployeesAssigned, lDescription, New ConflictsManager.ConflictData_FunctionsWithMaxEmployeeExceeded_AND_FunctionsWithLessThanMinEmployeesAssigned(lTimeInterval, pFunction)))
 
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
@@ -188,8 +195,7 @@ Public Class ConflictsListUserControl
         Dim lTimeInterval As New TimeInterval(lStartDate, lEndDate)
         lDescription = "<span style=" + Chr(34) + "color:red" + Chr(34) + ">" + pNumberOfSimultaneousFunction.ToString + "</span> functions are allocated to the employee <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + pEmployee.FullName + "</span> in period from <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + lStartDate.ToString + "</span> to <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + lEndDate.ToString + "</span>. Maximum is <span style=" + Chr(34) + "color:red" + Chr(34) + ">" + pEmployee.col_ConcurrentFunctions.ToString + "</span>"
 
-        m_ConflictList.Add(New ConflictsManager.Conflict(ConflictsManager.ConflictType.EmployeesWithMaxFunctionsExceeded, lDescription, New ConflictsManager.ConflictData_EmployeesWithMaxFunctionsExceeded(lTimeInterval, pEmployee)))
-        GridControlConflicts.RefreshDataSource()
+        AddConflict(New ConflictsManager.Conflict(ConflictsManager.ConflictType.EmployeesWithMaxFunctionsExceeded, lDescription, New ConflictsManager.ConflictData_EmployeesWithMaxFunctionsExceeded(lTimeInterval, pEmployee)))
 
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
@@ -225,8 +231,7 @@ Public Class ConflictsListUserControl
         ' The stored interval covers every free gap, so the double-click selects the whole span,
         ' including any assigned time between gaps.
         Dim lTimeInterval As New TimeInterval(lStartDate, lEndDate)
-        m_ConflictList.Add(New ConflictsManager.Conflict(ConflictsManager.ConflictType.EmployeesWithoutAssignmentsInWorktime, lDescription, New ConflictsManager.ConflictData_EmployeesWithoutAssignmentsInWorktime(lTimeInterval, pEmployee)))
-        GridControlConflicts.RefreshDataSource()
+        AddConflict(New ConflictsManager.Conflict(ConflictsManager.ConflictType.EmployeesWithoutAssignmentsInWorktime, lDescription, New ConflictsManager.ConflictData_EmployeesWithoutAssignmentsInWorktime(lTimeInterval, pEmployee)))
 
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
@@ -237,8 +242,7 @@ Public Class ConflictsListUserControl
     Private Sub Conflict_Function_NonWorktimeAssignmentsHandler(pFunction As tbl_RosterFunction, pAppointment As Appointment)
 
         Dim lDescription As String = "Appointment <span style=" + Chr(34) + "color:red" + Chr(34) + ">" + pAppointment.Start.Date.ToShortDateString + " " + pAppointment.Start.TimeOfDay.ToString + "-" + pAppointment.End.TimeOfDay.ToString + " '" + pAppointment.Subject + "'</span> was scheduled out of working time for function <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + pFunction.col_Name + "</span>"
-        m_ConflictList.Add(New ConflictsManager.Conflict(ConflictsManager.ConflictType.FunctionNonWorktimeAssignments, lDescription, New ConflictsManager.ConflictData_FunctionNonWorktimeAssignments(pAppointment, pFunction)))
-        GridControlConflicts.RefreshDataSource()
+        AddConflict(New ConflictsManager.Conflict(ConflictsManager.ConflictType.FunctionNonWorktimeAssignments, lDescription, New ConflictsManager.ConflictData_FunctionNonWorktimeAssignments(pAppointment, pFunction)))
 
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
@@ -246,8 +250,7 @@ Public Class ConflictsListUserControl
     Private Sub Conflict_Employee_NonWorktimeAssignmentsHandler(pEmployee As tbl_RosterEmployee, pAppointment As Appointment)
 
         Dim lDescription As String = "Appointment <span style=" + Chr(34) + "color:red" + Chr(34) + ">" + pAppointment.Start.Date.ToShortDateString + " " + pAppointment.Start.TimeOfDay.ToString + "-" + pAppointment.End.TimeOfDay.ToString + " '" + pAppointment.Subject + "'</span> was scheduled out of working time for employee <span style=" + Chr(34) + "color:blue" + Chr(34) + ">" + pEmployee.FullName + "</span>"
-        m_ConflictList.Add(New ConflictsManager.Conflict(ConflictsManager.ConflictType.EmployeeNonWorktimeAssignments, lDescription, New ConflictsManager.ConflictData_EmployeesNonWorktimeAssignments(pAppointment, pEmployee)))
-        GridControlConflicts.RefreshDataSource()
+        AddConflict(New ConflictsManager.Conflict(ConflictsManager.ConflictType.EmployeeNonWorktimeAssignments, lDescription, New ConflictsManager.ConflictData_EmployeesNonWorktimeAssignments(pAppointment, pEmployee)))
 
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
@@ -270,8 +273,7 @@ Public Class ConflictsListUserControl
 
         ' The appointment type is stored with the row because the double-click uses it to choose
         ' the grouping to show.
-        m_ConflictList.Add(New ConflictsManager.Conflict(ConflictsManager.ConflictType.AssignmentsOnPublicHoliday, String.Format("{0} - {1}", lAppointmentTypeDescription, lFormattedDescription), New ConflictsManager.ConflictData_PublicHolidayAssignments(pAppointment, pAppointmentType)))
-        GridControlConflicts.RefreshDataSource()
+        AddConflict(New ConflictsManager.Conflict(ConflictsManager.ConflictType.AssignmentsOnPublicHoliday, String.Format("{0} - {1}", lAppointmentTypeDescription, lFormattedDescription), New ConflictsManager.ConflictData_PublicHolidayAssignments(pAppointment, pAppointmentType)))
 
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
@@ -303,8 +305,7 @@ Public Class ConflictsListUserControl
         lDescription += "</span>"
 
         Dim lTimeInterval As New TimeInterval(lStartDate, lEndDate)
-        m_ConflictList.Add(New ConflictsManager.Conflict(ConflictsManager.ConflictType.FunctionsWithoutAssignmentsInWorktime, lDescription, New ConflictsManager.ConflictData_FunctionsWithoutAssignmentsInWorktime(lTimeInterval, pFunction)))
-        GridControlConflicts.RefreshDataSource()
+        AddConflict(New ConflictsManager.Conflict(ConflictsManager.ConflictType.FunctionsWithoutAssignmentsInWorktime, lDescription, New ConflictsManager.ConflictData_FunctionsWithoutAssignmentsInWorktime(lTimeInterval, pFunction)))
 
         RaiseEvent ConflictFound(Me.NumberOfConflicts)
 
