@@ -19,6 +19,7 @@ Partial Public Class ConflictsManager
         Dim dataStorage As New SchedulerStorage
         Dim handler As PersistentObjectCancelEventHandler = New PersistentObjectCancelEventHandler(AddressOf FilterAppointmentByFunction)
         AddHandler dataStorage.FilterAppointment, handler
+        Try
 
 
         dataStorage.BeginUpdate()
@@ -148,6 +149,11 @@ Partial Public Class ConflictsManager
             Next 'next function
 
         End Using
+
+        Finally
+            RemoveHandler dataStorage.FilterAppointment, handler
+            dataStorage.Dispose()
+        End Try
 
     End Sub
 

@@ -190,6 +190,8 @@ Partial Public Class ConflictsManager
                 Next
             Next
         End Using
+        s.Dispose()
+        s2.Dispose()
     End Sub
 
 

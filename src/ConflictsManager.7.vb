@@ -171,6 +171,8 @@ Partial Public Class ConflictsManager
                 Next
             Next
         End Using
+        assignmentStorage.Dispose()
+        worktimeStorage.Dispose()
     End Sub
 
     ''' <summary>
