@@ -71,7 +71,7 @@ Partial Class ConflictsManager
                           Where a.col_AppointmentTypeID = 1 AndAlso
                           (a.col_StartDate > Now.Date Or
                           a.col_RecurrenceEnd > Now.Date Or
-                          a.col_RecurrenceEnd = Nothing Or
+                          a.col_RecurrenceEnd Is Nothing Or
                           a.col_RecurrenceStart = a.col_RecurrenceEnd)
                           Select a
 
