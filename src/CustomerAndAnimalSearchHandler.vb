@@ -425,6 +425,7 @@ Public Class CustomerAndAnimalSearchHandler
                             RestoreAnimalSelection()
                             RaiseEvent FillSubject()
                         Catch ex As Exception
+                            XtraMessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                     End If
                 End Using
@@ -530,9 +531,10 @@ Public Class CustomerAndAnimalSearchHandler
     Private Sub LoadCustomerForm(ByVal pEditCustomer As Boolean)
         If pEditCustomer Then
             If Not TypeOf (m_SearchableLookUpEditCustomer.EditValue) Is Integer Then Exit Sub
-            Dim f As Form = Torritix.Interop.Interfaces.Main.GetCustomerForm
-            CType(f, Torritix.Common.Bll.IPVForm).GotoRec(CType(m_SearchableLookUpEditCustomer.EditValue, Int32))
-            CType(f, Torritix.Journal.BaseForm).ShowDialog(m_ParentForm)
+            Using f As Form = Torritix.Interop.Interfaces.Main.GetCustomerForm
+                CType(f, Torritix.Common.Bll.IPVForm).GotoRec(CType(m_SearchableLookUpEditCustomer.EditValue, Int32))
+                CType(f, Torritix.Journal.BaseForm).ShowDialog(m_ParentForm)
+            End Using
         Else
             Using f As Form = Torritix.Interop.Interfaces.Main.GetCustomerForm(Nothing, "AddContact", m_CustomerLookUpText)
                 CType(f, Torritix.Journal.BaseForm).ShowDialog(m_ParentForm)
@@ -616,6 +618,7 @@ Public Class CustomerAndAnimalSearchHandler
         ' An empty ID list leaves CustomerID unchanged and the list empty.
         If pAnimalIds.Count < 1 Then Exit Sub
         Dim customer As CustomerCompact = m_Context.CustomerRepository.Instance.GetCustomerByAnimalID(pAnimalIds.Item(0))
+        If customer Is Nothing Then Exit Sub
         CustomerID = customer.col_ID
         Dim animals As List(Of ShortAnimal) = m_Context.AnimalRepository.Instance.GetAnimalsLookupList(CustomerID)
         CreateListviewColumns(False)
