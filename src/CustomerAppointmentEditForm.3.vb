@@ -235,11 +235,14 @@ Partial Public Class CustomerAppointmentEditForm
         Return Nothing
     End Function
 
+    Private m_FormTitleBaseText As String
+
     Private Sub SetFormTitle(ByVal Title As String)
         If Not String.IsNullOrEmpty(Title) Then
-            ' Each call prepends to the current caption, so reloading through UpdateForm stacks
-            ' titles, e.g. "B - A - Form".
-            Text = String.Format("{0} - {1}", Title, Text)
+            ' The caption before the first call is kept, so reloading through UpdateForm replaces
+            ' the title, e.g. "B - Form".
+            If m_FormTitleBaseText Is Nothing Then m_FormTitleBaseText = Text
+            Text = String.Format("{0} - {1}", Title, m_FormTitleBaseText)
         End If
     End Sub
 
