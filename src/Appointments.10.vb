@@ -181,6 +181,7 @@ Partial Public Class Appointments
             If AppointmentValidation.BasicAppointmentValidationFailed(apt, AppointmentValidation.CRUDSOperation.Delete, AppointmentValidation.ValidationFeedback.Feedback) OrElse DoAccessValidationForAppointment(apt, AppointmentValidation.CRUDSOperation.Delete, AppointmentValidation.ValidationFeedback.Feedback) Then
                 AppointmentValidation.SetAppointmentIsValid(apt, False)
                 e.Cancel = True
+                InterScheduleCommunication.RaiseIsAppointmentDeleted()
                 Exit Sub
             End If
 
@@ -218,6 +219,7 @@ Partial Public Class Appointments
                     'This appointment is being deleted because it has been deleted from the GUI
                     If XtraMessageBox.Show(StringsRes.DeleteSelectedAppointment, StringsRes.DeleteAppointment, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
                         e.Cancel = True
+                        InterScheduleCommunication.RaiseIsAppointmentDeleted()
                         Exit Sub
                     End If
 

@@ -64,7 +64,7 @@ Partial Public Class CustomerAppointmentEditForm
         Me.LayoutControlItemCustomer.Control.Enabled = True
         Me.LayoutControlItemAnimal.Control.Enabled = True
         Me.DropDownButtonLinkedAppointments.Visible = False
-        If Not LayoutControlItemSendSMS.Control.Enabled Then
+        If Not SubscribesToSMSService() Then
             Me.LayoutControlItemSendSMS.Control.Enabled = False
         Else
             If SubscribesToSMSService() Then Me.LayoutControlItemSendSMS.Control.Enabled = True

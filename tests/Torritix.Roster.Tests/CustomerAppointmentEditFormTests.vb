@@ -114,6 +114,22 @@ Public Class CustomerAppointmentEditFormTests
     End Sub
 
     <Fact>
+    Public Sub ADeleteAnsweredNoKeepsTheFormOpenAndTheAppointmentStored()
+        Dim customer = DbFixture.Customer()
+        Dim start = Date.Today.AddDays(2).AddHours(13)
+        Dim id = Visit(customer, Animal(customer), start)
+        ui.Answer = DialogResult.No
+
+        Dim result = ui.Edit(ui.Stored(id, start), Sub(f)
+                                                       f.SimpleButtonDelete.PerformClick()
+                                                       Assert.True(f.Visible)
+                                                   End Sub)
+
+        Assert.NotEqual(DialogResult.OK, result)
+        Assert.False(Row(id).col_Deleted)
+    End Sub
+
+    <Fact>
     Public Sub APrivateAppointmentIsStoredAsType2WithoutCustomer()
         Dim apt = ui.NewAppointment(12)
 
