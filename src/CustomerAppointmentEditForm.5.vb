@@ -73,7 +73,7 @@ Partial Public Class CustomerAppointmentEditForm
 
         Dim label As tbl_RosterLabel = m_labels.Where(Function(l) l.col_LabelID.Value = pLabelID).FirstOrDefault
         If label IsNot Nothing Then
-            Return label.col_SmsTemplateID.Value
+            Return label.col_SmsTemplateID.GetValueOrDefault()
         End If
 
         ' If no label matches, the result is 0, the same value used for "no template".
@@ -371,7 +371,7 @@ Partial Public Class CustomerAppointmentEditForm
             ' Any custom field that differs between the source and the copy counts as a change,
             ' even if the base fields match. The free-text state has no flag comparison of its own
             ' because it shows up through the AppointmentTypeID comparison.
-            If Not SourceCustomAnimalID.Equals(CustomAnimalIDs) OrElse Not SourceCustomCustomerID.Equals(CustomCustomerID) OrElse Not SourceCustomLinkedAppointments.Equals(CustomLinkedAppointments) OrElse Not SourceCustomIsPrivate.Equals(CustomIsPrivate) OrElse Not SourceCustomSmsSent.Equals(CustomSmsSent) _
+            If Not String.Equals(SourceCustomAnimalID, CustomAnimalIDs) OrElse Not SourceCustomCustomerID.Equals(CustomCustomerID) OrElse Not String.Equals(SourceCustomLinkedAppointments, CustomLinkedAppointments) OrElse Not SourceCustomIsPrivate.Equals(CustomIsPrivate) OrElse Not SourceCustomSmsSent.Equals(CustomSmsSent) _
                 OrElse Not SourceCustomAppointmentID.Equals(CustomAppointmentID) OrElse Not SourceUserID.Equals(CustomUserID) OrElse Not SourceCustomAppointmentTypeID.Equals(Me.CustomAppointmentTypeID) OrElse Not SourceCustomCustomTaskID.Equals(CustomTaskID) Then
                 Return True
             End If
