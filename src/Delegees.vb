@@ -62,6 +62,22 @@ Public Class Delegees
     Private Sub Delegees_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         GridViewDelegates.CloseEditor()
         Validate()
+        ' Deleted rows are no longer in the grid, so queued deletions are checked first.
+        If m_Context.GetChangeSet().Deletes.Count > 0 Then
+            Select Case XtraMessageBox.Show("Would you like to save your changes?", "Data changed", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                Case Windows.Forms.DialogResult.Yes
+                    m_Context.SubmitChanges()
+                    Return
+
+                Case Windows.Forms.DialogResult.Cancel
+                    e.Cancel = True
+                    Return
+
+                Case Else
+                    Return
+
+            End Select
+        End If
         For i As Integer = 0 To (GridViewDelegates.RowCount - 1)
             Dim l_Delegee As tbl_RosterEmployeeDelegate = GridViewDelegates.GetRow(i)
 
@@ -97,14 +113,17 @@ Public Class Delegees
         GridViewDelegates.BeginSort()
         Try
             Dim nSelectedRowIndex As Integer
-            For nSelectedRowIndex = 0 To GridViewDelegates.SelectedRowsCount - 1
-                Dim l_Delegee As tbl_RosterEmployeeDelegate = GridViewDelegates.GetRow(GridViewDelegates.GetSelectedRows(nSelectedRowIndex))
+            Dim l_SelectedRows As Integer() = GridViewDelegates.GetSelectedRows()
+            Array.Sort(l_SelectedRows)
+            For nSelectedRowIndex = l_SelectedRows.Length - 1 To 0 Step -1
+                Dim l_Delegee As tbl_RosterEmployeeDelegate = GridViewDelegates.GetRow(l_SelectedRows(nSelectedRowIndex))
                 ' Only queued. The row leaves the database on the next SubmitChanges, from Save or
                 ' the closing prompt.
                 m_Context.tbl_RosterEmployeeDelegates.DeleteOnSubmit(l_Delegee)
-                GridViewDelegates.DeleteRow(GridViewDelegates.GetSelectedRows(nSelectedRowIndex))
+                GridViewDelegates.DeleteRow(l_SelectedRows(nSelectedRowIndex))
             Next
         Catch ex As Exception
+            XtraMessageBox.Show(ex.Message, "Delete", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             GridViewDelegates.EndSort()
         End Try

@@ -278,7 +278,7 @@ Partial Public Class EmployeeForm
                 GridViewDelegates.DeleteRow(GridViewDelegates.GetSelectedRows()(i))
             Next
         Catch ex As Exception
-
+            XtraMessageBox.Show(ex.Message, "Delete", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             GridViewDelegates.EndSort()
 
