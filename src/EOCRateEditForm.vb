@@ -17,6 +17,7 @@ Public Class EOCRateEditForm
     Private openRecurrenceForm As Boolean = False
     Private suspendUpdateCount As Integer
     Private controller As MyAppointmentFormController
+    Private m_BaseTitle As String = Nothing
 #End Region
 
 #Region "Properties"
@@ -455,7 +456,8 @@ Public Class EOCRateEditForm
     ''' </summary>
     Private Sub SetFormTitle(ByVal Title As String)
         If (String.IsNullOrEmpty(Title) = False) Then
-            Me.Text = String.Format("{0} - {1}", Title, Me.Text)
+            If (Me.m_BaseTitle Is Nothing) Then Me.m_BaseTitle = Me.Text
+            Me.Text = String.Format("{0} - {1}", Title, Me.m_BaseTitle)
         End If
     End Sub
 
@@ -489,6 +491,9 @@ Public Class EOCRateEditForm
 
     Private Sub SimpleButtonOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SimpleButtonOk.Click
         If Not Me.AppointmentFormInputValidates() Then
+            Return
+        End If
+        If Not Me.controller.IsConflictResolved() Then
             Return
         End If
         Me.SaveAppointment()
