@@ -117,14 +117,14 @@ Partial Public Class EmployeeForm
         End If
 
 
-        If m_Employee.col_ConcurrentFunctions.Equals(CInt(TextEditMaxConcurrentFunctions.Text)) = False And _
-           String.IsNullOrEmpty(TextEditMaxConcurrentFunctions.Text) = False Then
+        If IsNumeric(TextEditMaxConcurrentFunctions.Text) AndAlso _
+           m_Employee.col_ConcurrentFunctions.Equals(CInt(TextEditMaxConcurrentFunctions.Text)) = False Then
 
             m_Employee.col_ConcurrentFunctions = CInt(TextEditMaxConcurrentFunctions.Text)
         End If
 
-        If m_Employee.col_ConcurrentAppointments.Equals(CInt(TextEditMaxConcurrentApts.Text)) = False And _
-               String.IsNullOrEmpty(TextEditMaxConcurrentApts.Text) = False Then
+        If IsNumeric(TextEditMaxConcurrentApts.Text) AndAlso _
+               m_Employee.col_ConcurrentAppointments.Equals(CInt(TextEditMaxConcurrentApts.Text)) = False Then
 
             m_Employee.col_ConcurrentAppointments = CInt(TextEditMaxConcurrentApts.Text)
         End If
@@ -270,12 +270,14 @@ Partial Public Class EmployeeForm
         GridViewDelegates.BeginSort()
         Try
 
-            For i As Integer = 0 To GridViewDelegates.SelectedRowsCount - 1
-                Dim vDelegee As tbl_RosterEmployeeDelegate = CType(GridViewDelegates.GetRow(GridViewDelegates.GetSelectedRows()(i)), tbl_RosterEmployeeDelegate)
+            Dim vSelectedRows As Integer() = GridViewDelegates.GetSelectedRows()
+            Array.Sort(vSelectedRows)
+            For i As Integer = vSelectedRows.Length - 1 To 0 Step -1
+                Dim vDelegee As tbl_RosterEmployeeDelegate = CType(GridViewDelegates.GetRow(vSelectedRows(i)), tbl_RosterEmployeeDelegate)
 
                 m_Context.tbl_RosterEmployeeDelegates.DeleteOnSubmit(vDelegee)
 
-                GridViewDelegates.DeleteRow(GridViewDelegates.GetSelectedRows()(i))
+                GridViewDelegates.DeleteRow(vSelectedRows(i))
             Next
         Catch ex As Exception
             XtraMessageBox.Show(ex.Message, "Delete", MessageBoxButtons.OK, MessageBoxIcon.Error)

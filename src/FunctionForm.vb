@@ -219,7 +219,7 @@ Public Class FunctionForm
         If m_Function.tbl_Department Is Nothing OrElse Not m_Function.tbl_Department.Equals(LookUpEditDepartment.EditValue) Then
             m_Function.tbl_Department = LookUpEditDepartment.EditValue
         End If
-        If m_Function.col_DefaultAppointmentDuration.Equals(CInt(TextEditDefAppDuration.Text)) = False Then m_Function.col_DefaultAppointmentDuration = CInt(TextEditDefAppDuration.Text)
+        If IsNumeric(TextEditDefAppDuration.Text) AndAlso m_Function.col_DefaultAppointmentDuration.Equals(CInt(TextEditDefAppDuration.Text)) = False Then m_Function.col_DefaultAppointmentDuration = CInt(TextEditDefAppDuration.Text)
         ' The insert is scheduled only once. Clearing IsNew makes later saves update the row, and
         ' it also makes closing the form ask about unsaved changes from then on.
         If IsNew Then
