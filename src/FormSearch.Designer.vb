@@ -10,10 +10,11 @@ Partial Class FormSearch
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormSearch))
+        Me.components = New System.ComponentModel.Container()
         Me.Time1TimeEdit = New DevExpress.XtraEditors.TimeEdit()
         Me.LayoutControl1 = New DevExpress.XtraLayout.LayoutControl()
         Me.SearchableGridLookUpEditAnimalAndOwner = New Torritix.Controls.MultiColumnGridLookupEditBase.SearchableGridLookUpEdit()
-        Me.BarManager1 = New DevExpress.XtraBars.BarManager()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.Bar2 = New DevExpress.XtraBars.Bar()
         Me.SearchBarButtonItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ResetBarButtonItem = New DevExpress.XtraBars.BarButtonItem()
