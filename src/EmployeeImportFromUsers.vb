@@ -12,8 +12,8 @@ Public Class EmployeeImportFromUsers
 #Region "Private subs"
     Private Sub GetUsers(pShowInactive As Boolean)
         ' The query always asks for all users, inactive included, and the parameter only filters
-        ' in memory. Each call builds a new list, so ticks and departments set before a toggle are
-        ' not kept.
+        ' in memory. Each call builds a new list, so ticks and departments set before a call are
+        ' not kept; a toggle only rebinds the existing list.
         m_UserListForImporting = (From u In m_Context.RosterFunctionRepository.Instance.GetUsersForImporting(True)
                     Order By u.col_Name
                     Select u).ToList()
@@ -185,11 +185,7 @@ Public Class EmployeeImportFromUsers
 #End Region
 
     Private Sub CheckBoxShowInactive_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxShowInactive.CheckedChanged
-        If CheckBoxShowInactive.Checked Then
-            Me.GetUsers(True)
-        Else
-            Me.GetUsers(False)
-        End If
+        RefreshGrid()
     End Sub
 
 
