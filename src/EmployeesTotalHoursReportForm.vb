@@ -108,9 +108,9 @@ Public Class EmployeesTotalHoursReportForm
 
     Private Function GetSelectedDepartmentIds() As List(Of Integer)
         Dim l As New List(Of Integer)
-        For Each item As CheckedListBoxItem In RepositoryItemCheckedComboBoxEditDepartment.Items
-            If item.CheckState = CheckState.Checked Then
-                l.Add(item.Value)
+        For Each part As String In Convert.ToString(BarEditItemDepartments.EditValue).Split(New Char() {RepositoryItemCheckedComboBoxEditDepartment.SeparatorChar}, StringSplitOptions.RemoveEmptyEntries)
+            If part.Trim() <> "" Then
+                l.Add(ConvertStringToInt(part.Trim()))
             End If
         Next
 
