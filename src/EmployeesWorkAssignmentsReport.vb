@@ -57,7 +57,11 @@ Public Class EmployeesWorkAssignmentsReport : Implements IDisposable
 
 		RosterSchedulerStorage.Resources.Mappings.Id = "col_ID"
 		RosterSchedulerStorage.Resources.Mappings.Caption = "FullName"
-		Return PopulateDataSource(RosterSchedulerStorage)
+		Try
+			Return PopulateDataSource(RosterSchedulerStorage)
+		Finally
+			RosterSchedulerStorage.Dispose()
+		End Try
 	End Function
 
 	Private Function PopulateDataSource(pRosterStorage As SchedulerStorage) As DataSet
@@ -103,18 +107,17 @@ Public Class EmployeesWorkAssignmentsReport : Implements IDisposable
 							m_FunctionsDatatable.Rows.Add(InfoRow)
 							CurrDate = m_StartDate
 							Do Until CurrDate > m_EndDate
-								' The full appointment length (End - Start) is added, not just the
-								' part inside this day. An 08:00 to 16:30 shift adds 8.5 hours to
-								' every day in which GetAppointments returns it.
+								' Only the part of the appointment inside this day is added, so an
+								' overnight shift is split between the days it touches.
 								For Each CurrAppointment In pRosterStorage.GetAppointments(CurrDate, CurrDate.AddDays(1), False).Where(Function(a As Appointment) a.ResourceIds.ToArray.Contains(CurrEmployeeId)).Select(Function(a) a)
 									' col_FunctionID holds XML with ResourceId values. An
 									' appointment listing several functions adds its full hours to
 									' each of them.
 									If ResourceXMLDeserializeToList(CurrAppointment.CustomFields("col_FunctionID").ToString).Contains(CurrFunction.col_ID) Then
 										If Not IsDBNull(InfoRow(CurrDate.ToShortDateString)) Then
-											InfoRow(CurrDate.ToShortDateString) = CDbl(InfoRow(CurrDate.ToShortDateString)) + (CurrAppointment.End - CurrAppointment.Start).TotalHours
+											InfoRow(CurrDate.ToShortDateString) = CDbl(InfoRow(CurrDate.ToShortDateString)) + HoursWithinDay(CurrAppointment, CurrDate)
 										Else
-											InfoRow(CurrDate.ToShortDateString) = (CurrAppointment.End - CurrAppointment.Start).TotalHours
+											InfoRow(CurrDate.ToShortDateString) = HoursWithinDay(CurrAppointment, CurrDate)
 										End If
 									End If
 								Next
@@ -147,9 +150,9 @@ Public Class EmployeesWorkAssignmentsReport : Implements IDisposable
 								For Each CurrAppointment In pRosterStorage.GetAppointments(CurrDate, CurrDate.AddDays(1), False).Where(Function(a As Appointment) a.ResourceIds.ToArray.Contains(CurrEmployeeId)).Select(Function(a) a)
 									If ResourceXMLDeserializeToList(CurrAppointment.CustomFields("col_FunctionID").ToString).Contains(CurrFunction.col_ID) Then
 										If Not IsDBNull(InfoRow(CurrFunction.col_Name)) Then
-											InfoRow(CurrFunction.col_Name) = CDbl(InfoRow(CurrFunction.col_Name)) + (CurrAppointment.End - CurrAppointment.Start).TotalHours
+											InfoRow(CurrFunction.col_Name) = CDbl(InfoRow(CurrFunction.col_Name)) + HoursWithinDay(CurrAppointment, CurrDate)
 										Else
-											InfoRow(CurrFunction.col_Name) = (CurrAppointment.End - CurrAppointment.Start).TotalHours
+											InfoRow(CurrFunction.col_Name) = HoursWithinDay(CurrAppointment, CurrDate)
 										End If
 									End If
 								Next
@@ -291,6 +294,17 @@ Public Class EmployeesWorkAssignmentsReport : Implements IDisposable
 			sb.Append("," + id.ToString())
 		Next id
 		Return sb.ToString()
+	End Function
+
+	''' <summary>
+	''' Private function returns the hours of the appointment that fall inside the given day
+	''' </summary>
+	Private Function HoursWithinDay(pAppointment As Appointment, pDay As Date) As Double
+		Dim DayEnd As Date = pDay.AddDays(1)
+		Dim StartTime As Date = If(pAppointment.Start > pDay, pAppointment.Start, pDay)
+		Dim EndTime As Date = If(pAppointment.End < DayEnd, pAppointment.End, DayEnd)
+		If EndTime <= StartTime Then Return 0
+		Return (EndTime - StartTime).TotalHours
 	End Function
 
 #End Region
