@@ -385,21 +385,26 @@ Public Class EmployeesWorkAssignmentsReportForm
         m_HeaderAdded = False
 
         'Create the report link
-        Dim lRep = New PrintableComponentLink(New PrintingSystem())
+        Using lPrintingSystem As New PrintingSystem()
+            Using lRep As New PrintableComponentLink(lPrintingSystem)
 
-        'Event to create the header part, before the report is printed
-        AddHandler lRep.CreateReportHeaderArea, AddressOf CreateReportHeaderArea
+                'Event to create the header part, before the report is printed
+                AddHandler lRep.CreateReportHeaderArea, AddressOf CreateReportHeaderArea
 
-        'Set the link component to be the gridcontrol
-        lRep.Component = GridControlWorkAssignment
-        lRep.Landscape = True
+                'Set the link component to be the gridcontrol
+                lRep.Component = GridControlWorkAssignment
+                lRep.Landscape = True
 
-        lRep.Margins.Top = 30
-        lRep.Margins.Bottom = 40
+                lRep.Margins.Top = 30
+                lRep.Margins.Bottom = 40
 
-        'Show the report with a preview window
-        lRep.CreateDocument()
-        lRep.ShowPreview()
+                'Show the report with a preview window
+                lRep.CreateDocument()
+                lRep.ShowPreviewDialog()
+
+                RemoveHandler lRep.CreateReportHeaderArea, AddressOf CreateReportHeaderArea
+            End Using
+        End Using
 
 
     End Sub
