@@ -258,10 +258,12 @@ Public Class FunctionForm
         Dim RowIndex As Integer
         GridViewDelegates.BeginSort()
         Try
-            For RowIndex = 0 To GridViewDelegates.SelectedRowsCount - 1 Step 1
-                Dim vFunctionDelegate As tbl_RosterFunctionDelegate = DirectCast(GridViewDelegates.GetRow(GridViewDelegates.GetSelectedRows(RowIndex)), tbl_RosterFunctionDelegate)
+            Dim vSelectedRows As Integer() = GridViewDelegates.GetSelectedRows()
+            Array.Sort(vSelectedRows)
+            For RowIndex = vSelectedRows.Length - 1 To 0 Step -1
+                Dim vFunctionDelegate As tbl_RosterFunctionDelegate = DirectCast(GridViewDelegates.GetRow(vSelectedRows(RowIndex)), tbl_RosterFunctionDelegate)
                 m_Context.tbl_RosterFunctionDelegates.DeleteOnSubmit(vFunctionDelegate)
-                GridViewDelegates.DeleteRow(GridViewDelegates.GetSelectedRows(RowIndex))
+                GridViewDelegates.DeleteRow(vSelectedRows(RowIndex))
             Next
         Finally
             GridViewDelegates.EndSort()
