@@ -257,18 +257,17 @@ Public Class HolidayAppointmentEditForm
             Return
         End If
         SaveAppointment()
+        If Not controller.IsConflictResolved() Then
+            Return
+        End If
         DialogResult = DialogResult.OK
         Close()
     End Sub
 
 #Region "SaverAppointment"
     Private Sub SaveAppointment()
-        ' Applies nothing when conflicts are unresolved, though the OK handler still closes the
-        ' dialog.
-        If Not Controller.IsConflictResolved() Then
-            Return
-        End If
-
+        ' Applies nothing when conflicts are unresolved, and the OK handler then keeps the
+        ' dialog open.
         controller.Subject = TextEditSubject.Text
         controller.Description = MemoEditDescription.Text
         controller.SetStatus(AppointmentStatusEdit1.Status)
@@ -281,6 +280,10 @@ Public Class HolidayAppointmentEditForm
 
         ' The saved appointment carries no resource IDs, whatever it had before.
         controller.ResourceIds.Clear()
+
+        If Not controller.IsConflictResolved() Then
+            Return
+        End If
 
         controller.ApplyChanges()
 
