@@ -299,6 +299,8 @@ Partial Public Class ImportWizard
         ' associate employee with department(s)
         For Each dept In pImportUser.Departments.Split(";"c)
 
+            If dept.Trim.Length = 0 Then Continue For
+
             Dim d As New tbl_RosterEmployeeDepartment()
             d.tbl_RosterEmployee = newRosterEmployee
             ' Names come from the checked combo text, so Trim in the lookup removes spaces left
