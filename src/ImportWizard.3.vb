@@ -188,8 +188,7 @@ Partial Public Class ImportWizard
         ProgressBarControl1.Properties.Maximum = allAppointments.Count()
         Dim tmpCount As Integer = 0
         For Each timeAppointment In allAppointments
-            ' An exception here drops this record and the loop carries on. Rows queued before it
-            ' stay pending.
+            ' An exception here stops the import and is passed on to the caller.
             Try
                 ProgressBarControl1.Increment(1)
                 ProgressBarControl1.Refresh()
@@ -263,7 +262,7 @@ Partial Public Class ImportWizard
                     tmpCount = 0
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
         Next
         ' This writes the final batch of fewer than 2000.
