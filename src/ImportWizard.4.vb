@@ -198,7 +198,7 @@ Partial Public Class ImportWizard
     If CheckBoxSelectAll.Checked = True Then
 
       Dim count As Integer = GridViewUserSelect.DataRowCount
-      For x As Integer = 0 To count Step +1
+      For x As Integer = 0 To count - 1 Step +1
 
         If Not CBool(GridViewUserSelect.GetRowCellValue(x, GridViewUserSelect.Columns("IsFunction"))) Then
           GridViewUserSelect.SetRowCellValue(x, GridViewUserSelect.Columns("IsEmployee"), 1)
@@ -209,7 +209,7 @@ Partial Public Class ImportWizard
     Else
 
       Dim count As Integer = GridViewUserSelect.DataRowCount
-      For x As Integer = 0 To count Step +1
+      For x As Integer = 0 To count - 1 Step +1
 
         GridViewUserSelect.SetRowCellValue(x, GridViewUserSelect.Columns("IsEmployee"), 0)
 
@@ -230,7 +230,7 @@ Partial Public Class ImportWizard
     CheckBoxSelectAll.CheckState = CheckState.Unchecked
 
     Dim count As Integer = GridViewUserSelect.DataRowCount
-    For x As Integer = 0 To count Step +1
+    For x As Integer = 0 To count - 1 Step +1
 
       GridViewUserSelect.SetRowCellValue(x, GridViewUserSelect.Columns("IsEmployee"), 0)
       GridViewUserSelect.SetRowCellValue(x, GridViewUserSelect.Columns("IsFunction"), 0)
