@@ -26,12 +26,17 @@ Public Class LabelHandler
 
         'Black Border
         Dim vBitmap16x16 = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
-        Dim gr = Graphics.FromImage(vBitmap16x16)
-        ' The 14x14 fill at offset 1 leaves this black as a 1-pixel border.
-        gr.FillRectangle(New SolidBrush(Color.Black), New Rectangle(0, 0, 16, 16))
-        ' col_Color must have a value. For example, -1 from CreateEmptyLabel draws as opaque
-        ' white.
-        gr.FillRectangle(New SolidBrush(Color.FromArgb(pLabel.col_Color.Value)), New Rectangle(1, 1, 14, 14))
+        Using gr = Graphics.FromImage(vBitmap16x16)
+            ' The 14x14 fill at offset 1 leaves this black as a 1-pixel border.
+            Using vBorderBrush As New SolidBrush(Color.Black)
+                gr.FillRectangle(vBorderBrush, New Rectangle(0, 0, 16, 16))
+            End Using
+            ' col_Color must have a value. For example, -1 from CreateEmptyLabel draws as opaque
+            ' white.
+            Using vFillBrush As New SolidBrush(Color.FromArgb(pLabel.col_Color.Value))
+                gr.FillRectangle(vFillBrush, New Rectangle(1, 1, 14, 14))
+            End Using
+        End Using
 
         Return vBitmap16x16
     End Function
