@@ -203,7 +203,7 @@ Public Class LabelsUserControl
                 label.col_Color = Color.White.ToArgb
             End If
             ' + assign the label id 
-            label.col_LabelID = m_Context.tbl_RosterLabels.Count + 1
+            label.col_LabelID = (From l In m_Context.tbl_RosterLabels Select l.col_LabelID).Max().GetValueOrDefault() + 1
             'handle not deleted.
             label.col_Deleted = False
             'handle no appointment type selected.
@@ -253,6 +253,11 @@ Public Class LabelsUserControl
 
             m_Context.SubmitChanges()
             lView.UpdateCurrentRow()
+            Try
+                InterScheduleCommunication.RaiseCustomLabelsHaveChanged()
+            Catch ex As Exception
+                ' do not show error message. 
+            End Try
 
         End If
     End Sub
@@ -316,7 +321,7 @@ Public Class LabelsUserControl
     End Sub
 
     Private Sub GridViewLabels_InitNewRow(sender As Object, e As InitNewRowEventArgs) Handles GridViewLabels.InitNewRow
-        GridViewLabels.ActiveEditor.BackColor = Color.Yellow
+        If GridViewLabels.ActiveEditor IsNot Nothing Then GridViewLabels.ActiveEditor.BackColor = Color.Yellow
         m_IsAddNew = True
     End Sub
 

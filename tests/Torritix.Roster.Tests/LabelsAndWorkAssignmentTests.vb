@@ -32,6 +32,10 @@ Public Class LabelsAndWorkAssignmentTests
         Dim view As GridView = Nothing
         Dim grid = LabelsGrid(view)
         Dim name = "New label " & Unique()
+        Using ctx As New TorriTixDataContext
+            ' A gap in the label ids: the next free id is above the number of labels.
+            DbFixture.Insert(New tbl_RosterLabel With {.col_LabelID = ctx.tbl_RosterLabels.Count() + 2, .col_DisplayName = "Gap " & Unique(), .col_Deleted = False})
+        End Using
 
         Cell(grid, -1, "col_DisplayName", name)
         Cell(grid, grid.CurrentCell.RowIndex, "col_Color")
@@ -44,6 +48,7 @@ Public Class LabelsAndWorkAssignmentTests
             Assert.Equal({Color.Red.ToArgb, 0}, {saved.col_Color.Value, saved.col_AppointmentTypeID.Value})
             Assert.Equal({False, False}, {saved.col_Deleted.Value, saved.col_Predefined})
             Assert.NotNull(saved.col_LabelID)
+            Assert.Equal(1, ctx.tbl_RosterLabels.Count(Function(l) l.col_LabelID = saved.col_LabelID))
         End Using
     End Sub
 
