@@ -27,6 +27,7 @@ Public Class LinkedAppointmentsChangeDialog
     Public ReadOnly Property AffectLinkedAppointmentsList() As List(Of tbl_RosterAppointment)
         Get
 
+            m_AffectLinkedAppointmentsList = New List(Of tbl_RosterAppointment)
             For intIndex As Integer = 0 To Me.CheckedListBoxControlAffectLinkedAppointments.Items.Count - 1 Step 1
                 ' Only fully checked items are counted; indeterminate items are left out.
                 If CheckedListBoxControlAffectLinkedAppointments.Items(intIndex).CheckState = Windows.Forms.CheckState.Checked Then
