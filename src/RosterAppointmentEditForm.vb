@@ -134,7 +134,9 @@ Partial Public Class RosterAppointmentEditForm
                     End If
                 Else
                     'Employees
-                    Return CType(SourceAppointment.ResourceId, Integer)
+                    If (Not TypeOf SourceAppointment.ResourceId Is EmptyResourceId) Then
+                        Return CType(SourceAppointment.ResourceId, Integer)
+                    End If
                 End If
                 Return Nothing
             End Get
@@ -469,9 +471,8 @@ Partial Public Class RosterAppointmentEditForm
             MemoEditDescription.Text = controller.Description
 
 
-            ' The status editor is reset to status id 0 on every refresh, whatever the appointment
-            ' held.
-            AppointmentStatusEdit1.Status = StorageAppointments.Statuses.GetById(0)
+            ' The status editor shows the status held by the edited appointment.
+            AppointmentStatusEdit1.Status = StorageAppointments.Statuses.GetById(controller.StatusKey)
             Me.ImageComboBoxEditLabels.EditValue = Me.SetLabel(controller.LabelKey)
             
             DateEditStartDate.DateTime = controller.DisplayStart.Date
@@ -523,9 +524,14 @@ Partial Public Class RosterAppointmentEditForm
         Return Nothing
     End Function
 
+    Private m_BaseTitle As String
+
     Private Sub SetFormTitle(Title As String)
+        If m_BaseTitle Is Nothing Then
+            m_BaseTitle = Me.Text
+        End If
         If Not [String].IsNullOrEmpty(Title) Then
-            Me.Text = [String].Format("{0} - {1}", Title, Me.Text)
+            Me.Text = [String].Format("{0} - {1}", Title, m_BaseTitle)
         End If
     End Sub
 
@@ -652,7 +658,9 @@ Partial Public Class RosterAppointmentEditForm
 
             controller.SetStatus(TryCast(AppointmentStatusEdit1.Status, IAppointmentStatus))
 
-            controller.LabelKey = CType(CType(ImageComboBoxEditLabels.SelectedItem, ImageComboBoxItem).Value, Data.tbl_RosterLabel).col_LabelID.Value
+            If ImageComboBoxEditLabels.SelectedItem IsNot Nothing Then
+                controller.LabelKey = CType(CType(ImageComboBoxEditLabels.SelectedItem, ImageComboBoxItem).Value, Data.tbl_RosterLabel).col_LabelID.Value
+            End If
 
             controller.DisplayStart = DateEditStartDate.DateTime.Date + TimeEditStart.Time.TimeOfDay
             controller.DisplayEnd = DateEditEnd.DateTime.Date + TimeEditEndTime.Time.TimeOfDay
@@ -690,7 +698,8 @@ Partial Public Class RosterAppointmentEditForm
 
             Return True
         Catch ex As Exception
-            Return True
+            XtraMessageBox.Show(ex.Message, LanguageLib.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         End Try
 
 

@@ -254,6 +254,35 @@ Public Class AdministrationScreenTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ARosterEntryEditedThroughItsFormKeepsItsStatus()
+        Dim day = NewDay()
+        Dim s = Staff(day)
+        Dim id = Appointment(AppointmentTypes.RosterEntry, day.AddHours(9), Sub(a)
+                                                                               a.col_EmployeeID = ResourceIds(s.Emp.col_ID)
+                                                                               a.col_FunctionID = ResourceIds(s.Fn.col_ID)
+                                                                               a.col_Status = 2
+                                                                           End Sub)
+        Dim screen = OpenAdministrationOn(day)
+        Try
+            Dim scheduler = UiFixture.Scheduler(screen)
+            Dim entry = scheduler.Storage.GetAppointments(day, day.AddDays(1)).Cast(Of Appointment).Single(Function(a) CInt(a.CustomFields("ID")) = id)
+            AdminFixture.WhenShown(Function(f) TypeOf f Is RosterAppointmentEditForm,
+                                   Sub(f)
+                                       CType(UiFixture.Field(f, "MemoEditDescription"), Control).Text = "status kept"
+                                       UiFixture.CallPrivate(f, "SimpleButtonOk_Click", f, EventArgs.Empty)
+                                   End Sub)
+            UiFixture.CallPrivate(scheduler, "SelectAppointment", entry, Nothing)
+            scheduler.ShowEditAppointmentForm(entry)
+            Using ctx As New TorriTixDataContext
+                Dim row = ctx.tbl_RosterAppointments.Single(Function(a) a.col_ID = id)
+                Assert.Equal({"status kept", "2"}, {row.col_Description, CStr(row.col_Status)})
+            End Using
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
     ' The user unticks an employee in the resources list, then moves the roster a day on.
     <Fact>
     Public Sub AnUntickedEmployeeStaysUntickedAndHiddenAfterADateChange()
