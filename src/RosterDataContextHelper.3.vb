@@ -71,9 +71,9 @@ Partial Public Class RosterDataContextHelper
             Select Case CInt(pDateComparation)
                 Case DateComparation.IsEqualTo
                     If pDate1 IsNot Nothing Then
-                        ' Both bounds are exclusive: for pDate1 = 10 March 00:00 it keeps starts
-                        ' after that instant and before 11 March 00:00.
-                        resQuery = resQuery.Where(Function(t) t.col_StartDate > CDate(pDate1) AndAlso t.col_StartDate < CDate(pDate1).AddDays(1))
+                        ' The lower bound is inclusive and the upper exclusive: for pDate1 = 10 March 00:00
+                        ' it keeps starts from that instant up to before 11 March 00:00.
+                        resQuery = resQuery.Where(Function(t) t.col_StartDate >= CDate(pDate1) AndAlso t.col_StartDate < CDate(pDate1).AddDays(1))
                     End If
                 Case DateComparation.IsBefore
                     If pDate1 IsNot Nothing Then
@@ -85,7 +85,7 @@ Partial Public Class RosterDataContextHelper
                     End If
                 Case DateComparation.IsNotBetween
                     If pDate1 IsNot Nothing AndAlso pDate2 IsNot Nothing Then
-                        resQuery = resQuery.Where(Function(t) t.col_StartDate > CDate(pDate1) And t.col_StartDate < CDate(pDate2))
+                        resQuery = resQuery.Where(Function(t) t.col_StartDate < CDate(pDate1) OrElse t.col_StartDate > CDate(pDate2))
                     End If
             End Select
 
@@ -111,7 +111,7 @@ Partial Public Class RosterDataContextHelper
                     End If
                 Case DateComparation.IsNotBetween
                     If pTime1 IsNot Nothing AndAlso pTime2 IsNot Nothing Then
-                        resQuery = resQuery.Where(Function(t) t.col_StartDate.TimeOfDay > CDate(pTime1).TimeOfDay And t.col_StartDate.TimeOfDay < CDate(pTime2).TimeOfDay)
+                        resQuery = resQuery.Where(Function(t) t.col_StartDate.TimeOfDay < CDate(pTime1).TimeOfDay OrElse t.col_StartDate.TimeOfDay > CDate(pTime2).TimeOfDay)
                     End If
             End Select
 
