@@ -33,6 +33,9 @@ Public Class Accessor
     ''' <remarks></remarks>
     Public Shared Property Context(Optional ByVal pUseSharedContext As Boolean = True) As RosterDataContextHelper
         Get
+            If Not pUseSharedContext Then
+                Return New RosterDataContextHelper()
+            End If
             If m_Context Is Nothing Then
                 ' Created on first read, then shared by every member of this class until
                 ' Refresh or the setter replaces it.
@@ -52,7 +55,7 @@ Public Class Accessor
             ' m_Context is read directly here, so Context must have been read at least once or
             ' this throws NullReferenceException. SubmitChanges and the Discard methods have
             ' the same precondition.
-            m_Context.Refresh(mode)
+            m_Context.Refresh(mode, Entity)
         Else
             'We dont have shared tbl_Department anymore, so it is enough to refresh entire context
             m_Context = New RosterDataContextHelper
@@ -129,10 +132,12 @@ Public Class Accessor
     ''' </summary>
     ''' <remarks></remarks>
     Public Shared Sub SetQueryNotificationPermissionForUser(ByVal pPermission As RosterDataContextHelper.ChangeNotificationPermission)
-        Accessor.Context.SetChangeNotificationPermissionForUser(RosterDataContextHelper.ChangeNotificationPermission.REVOKE)
+        Accessor.Context.SetChangeNotificationPermissionForUser(pPermission)
         ' SqlDependency.Stop ends the notification listener for this connection string. No
         ' further change notifications arrive until Start is called again.
-        System.Data.SqlClient.SqlDependency.Stop(Context.Connection.ConnectionString)
+        If pPermission = RosterDataContextHelper.ChangeNotificationPermission.REVOKE Then
+            System.Data.SqlClient.SqlDependency.Stop(Context.Connection.ConnectionString)
+        End If
     End Sub
 
 #End Region
