@@ -100,6 +100,8 @@ Partial Public Class RosterDataContextHelper
                 ' Add our event handler.
                 RemoveHandler dependency.OnChange, AddressOf AppointmentList_ServerChangesDetected
                 AddHandler dependency.OnChange, AddressOf AppointmentList_ServerChangesDetected
+                connection.Open()
+                command.ExecuteReader().Close()
 
 
             End Using
