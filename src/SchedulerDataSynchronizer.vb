@@ -37,6 +37,8 @@ Public Class SchedulerDataSynchronizer
     Public Sub UpdateSchedulerStorage(SchedulerCtrl As SchedulerControl, pRunEveryNoOfMinutes As Integer,
                                       pGetAppointmentType As DevTypes.AppointmentTypes, pUserID As Integer)
 
+        m_UserID = pUserID
+
         ' Check if there are changes first
         Dim changeCount As Integer
 
@@ -44,9 +46,9 @@ Public Class SchedulerDataSynchronizer
             ' The count only reads rows, so entity tracking is switched off.
             l_Context.ObjectTrackingEnabled = False
             ' Counts rows newer than the last seen row that were written by another user and carry
-            ' a timestamp later than Now.
+            ' a timestamp up to Now.
             changeCount = l_Context.tbl_RosterAppointmentsChangelogs.Where(Function(l) (l.col_ID > m_LastChangeLogRowID AndAlso
-                l.col_UserID <> User.UserId AndAlso l.col_Timestamp > Now)).Select(Function(l) l).Count
+                l.col_UserID <> User.UserId AndAlso l.col_Timestamp <= Now)).Select(Function(l) l).Count
         End Using
 
         If (changeCount > 0) Then
@@ -70,7 +72,7 @@ Public Class SchedulerDataSynchronizer
 
             Dim a_Select = m_SchedulerAppointments.Find(AddressOf MatchAppointmentID)
             If a_Select IsNot Nothing Then
-                a_Select = a
+                m_SchedulerAppointments(m_SchedulerAppointments.IndexOf(a_Select)) = a
             End If
 
 #Enable Warning BC42016 ' Conversion from 'Integer' to 'Boolean' is not valid. Consider using one of the 'CBool', 'To', or 'IsTrue' operators instead.
