@@ -49,37 +49,40 @@ Public Class TestDataGenerator
         Me.SimpleButtonReset.Enabled = False
         Me.SimpleButtonCancel.Enabled = True
         Me.Cursor = Cursors.WaitCursor
-        ' SelectedItem holds an AppointmentTypes value added by InitTypeCombo. With nothing
-        ' selected, CInt(Nothing) is 0, so no branch runs unless a member of AppointmentTypes
-        ' equals 0.
-        Select Case CInt(Me.ComboBoxEditTypeAppointments.SelectedItem)
-            Case AppointmentTypes.Roster
+        Try
+            ' SelectedItem holds an AppointmentTypes value added by InitTypeCombo. With nothing
+            ' selected, CInt(Nothing) is 0, so no branch runs unless a member of AppointmentTypes
+            ' equals 0.
+            Select Case CInt(Me.ComboBoxEditTypeAppointments.SelectedItem)
+                Case AppointmentTypes.Roster
 
-                Me.AddRosterAppointments()
+                    Me.AddRosterAppointments()
 
-            Case AppointmentTypes.EmployeeWorktime
+                Case AppointmentTypes.EmployeeWorktime
 
-                Me.AddEmployeeWorktimeAppointments()
+                    Me.AddEmployeeWorktimeAppointments()
 
-            Case AppointmentTypes.FunctionWorktime
+                Case AppointmentTypes.FunctionWorktime
 
-                Me.AddFunctionWorkTimeAppointments()
+                    Me.AddFunctionWorkTimeAppointments()
 
-            Case AppointmentTypes.Customer
+                Case AppointmentTypes.Customer
 
-                Me.AddCustomerAppointments()
+                    Me.AddCustomerAppointments()
 
-            Case AppointmentTypes.Private
+                Case AppointmentTypes.Private
 
-                Me.AddPrivateAppointments()
+                    Me.AddPrivateAppointments()
 
-        End Select
-        Me.Cursor = Cursors.Default
-        Me.LayoutControlItemProgress.ContentVisible = False
-        Me.LayoutControlItemSavingData.ContentVisible = False
-        Me.SimpleButtonRun.Enabled = True
-        Me.SimpleButtonReset.Enabled = True
-        Me.SimpleButtonCancel.Enabled = False
+            End Select
+        Finally
+            Me.Cursor = Cursors.Default
+            Me.LayoutControlItemProgress.ContentVisible = False
+            Me.LayoutControlItemSavingData.ContentVisible = False
+            Me.SimpleButtonRun.Enabled = True
+            Me.SimpleButtonReset.Enabled = True
+            Me.SimpleButtonCancel.Enabled = False
+        End Try
     End Sub
 
     ''' <summary>
@@ -444,6 +447,7 @@ Public Class TestDataGenerator
                 vAppointemntStorage.Mappings.Status = "col_Status"
                 vAppointemntStorage.Mappings.Subject = "col_Subject"
                 vAppointemntStorage.Mappings.Type = "col_Type"
+                vAppointemntStorage.CustomFieldMappings.Clear()
                 Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("ID", "col_ID"))
                 Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("EmployeeID", "col_EmployeeID"))
                 Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("AppointmentTypeID", "col_AppointmentTypeID"))
@@ -463,9 +467,9 @@ Public Class TestDataGenerator
                 vAppointemntStorage.DataSource = vAppointments
 
             Catch ex As Exception
-                ' Loading errors are swallowed here, and AddRosterAppointments still calls
-                ' GenerateData afterwards.
-                Exit Sub
+                ' Loading errors are passed on to the caller, so AddRosterAppointments does not
+                ' reach GenerateData.
+                Throw
 
             End Try
 
@@ -512,6 +516,7 @@ Public Class TestDataGenerator
             vAppointemntStorage.Mappings.Status = "col_Status"
             vAppointemntStorage.Mappings.Subject = "col_Subject"
             vAppointemntStorage.Mappings.Type = "col_Type"
+            vAppointemntStorage.CustomFieldMappings.Clear()
             Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("ID", "col_ID"))
             Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("FunctionID", "col_FunctionID"))
             Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("AppointmentTypeID", "col_AppointmentTypeID"))
@@ -527,7 +532,7 @@ Public Class TestDataGenerator
             vAppointemntStorage.DataSource = vAppointments
 
         Catch ex As Exception
-            Exit Sub
+            Throw
         Finally
             Me.StorageTestData.EndUpdate()
         End Try
@@ -571,6 +576,7 @@ Public Class TestDataGenerator
             vAppointemntStorage.Mappings.Status = "col_Status"
             vAppointemntStorage.Mappings.Subject = "col_Subject"
             vAppointemntStorage.Mappings.Type = "col_Type"
+            vAppointemntStorage.CustomFieldMappings.Clear()
             Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("ID", "col_ID"))
             Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("EmployeeID", "col_EmployeeID"))
             Me.StorageTestData.Appointments.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("AppointmentTypeID", "col_AppointmentTypeID"))
@@ -587,7 +593,7 @@ Public Class TestDataGenerator
             vAppointemntStorage.DataSource = vAppointments
 
         Catch ex As Exception
-            Exit Sub
+            Throw
         Finally
             Me.StorageTestData.EndUpdate()
         End Try
@@ -646,7 +652,7 @@ Public Class TestDataGenerator
                 vAppointemntStorage.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("ID", "col_ID"))
                 vAppointemntStorage.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("AppointmentTypeID", "col_AppointmentTypeID"))
                 vAppointemntStorage.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("FunctionID", "col_FunctionID"))
-                vAppointemntStorage.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("CustomerID", "col_col_CustomerID"))
+                vAppointemntStorage.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("CustomerID", "col_CustomerID"))
                 vAppointemntStorage.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("AnimalID", "col_AnimalID"))
                 vAppointemntStorage.CustomFieldMappings.Add(New AppointmentCustomFieldMapping("LinkedAppointments", "col_LinkedAppointments"))
 
