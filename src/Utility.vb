@@ -192,6 +192,8 @@ Public Class Utility
         Dim bm2 As New Bitmap(CType(bm.Width * pScaleFactor, Int32), CType(bm.Height * pScaleFactor, Int32))
         Dim g As Graphics = Graphics.FromImage(bm2)
         g.DrawImage(bm, 0, 0, bm2.Width + 1, bm2.Height + 1)
+        g.Dispose()
+        bm.Dispose()
         Return bm2
     End Function
 
@@ -203,6 +205,8 @@ Public Class Utility
         Dim bm2 As New Bitmap(CType(pWidth, Int32), CType(pHeight, Int32))
         Dim g As Graphics = Graphics.FromImage(bm2)
         g.DrawImage(bm, 0, 0, bm2.Width + 1, bm2.Height + 1)
+        g.Dispose()
+        bm.Dispose()
         Return bm2
 
     End Function
@@ -395,7 +399,7 @@ Public Class Utility
     ''' </summary>
     Public Shared Function IsValidEmailAddress(ByVal strEmail As String) As Boolean
         Dim pattern As String = "^[a-z0-9][_a-z0-9-\.]+@[_a-z0-9-\.]+\.([a-z]{2,4})$"
-        Dim match As Boolean = Regex.IsMatch(strEmail, pattern)
+        Dim match As Boolean = Regex.IsMatch(strEmail, pattern, RegexOptions.IgnoreCase)
         If match Then
             Try
                 ' The framework parser runs second, to reject addresses the pattern accepts but
