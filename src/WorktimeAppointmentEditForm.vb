@@ -249,9 +249,12 @@ Public Class WorktimeAppointmentEditForm
     End Function
 
 
+    Private m_BaseFormTitle As String = Nothing
+
     Private Sub SetFormTitle(ByVal Title As String)
+        If m_BaseFormTitle Is Nothing Then m_BaseFormTitle = Me.Text
         If Not String.IsNullOrEmpty(Title) Then
-            Me.Text = String.Format("{0} - {1}", Title, Me.Text)
+            Me.Text = String.Format("{0} - {1}", Title, m_BaseFormTitle)
         End If
     End Sub
 
@@ -288,6 +291,7 @@ Public Class WorktimeAppointmentEditForm
     ' OK Button click handler
     Private Sub SimpleButtonOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SimpleButtonOk.Click
         If Not AppointmentFormInputValidates() Then Return
+        If controller.IsConflictResolved() = False Then Return
         SaveAppointment()
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
@@ -304,8 +308,10 @@ Public Class WorktimeAppointmentEditForm
         controller.Location = TextEditLocation.Text
         controller.SetStatus(AppointmentStatusEdit1.Status)
         ' Needs a selected item whose col_LabelID holds a value. CreateCustomLabels selects index
-        ' 0.
-        controller.LabelKey = DirectCast(DirectCast(ImageComboBoxEditLabels.SelectedItem, ImageComboBoxItem).Value, tbl_RosterLabel).col_LabelID.Value
+        ' 0. With no selected item the label key is left as it is.
+        If ImageComboBoxEditLabels.SelectedItem IsNot Nothing Then
+            controller.LabelKey = DirectCast(DirectCast(ImageComboBoxEditLabels.SelectedItem, ImageComboBoxItem).Value, tbl_RosterLabel).col_LabelID.Value
+        End If
         controller.DisplayStart = DateEditStartDate.DateTime.Date + TimeEditStart.Time.TimeOfDay
         controller.DisplayEnd = DateEditEnd.DateTime.Date + TimeEditEndTime.Time.TimeOfDay
 
