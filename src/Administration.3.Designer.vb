@@ -1,4 +1,0 @@
-Partial Class Administration
-    Inherits Journal.BaseForm
-
-End Class

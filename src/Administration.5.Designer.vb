@@ -1,4 +1,0 @@
-Partial Class Administration
-    Inherits Torritix.Journal.BaseForm
-
-End Class
