@@ -86,7 +86,7 @@ Partial Public Class Administration
             m_SuspendRefresh = value
         End Set
     End Property
-#If False Then ' older Reloader, left out: the Structure in Administration.11.vb serves
+#If False Then ' older Reloader, left out: the Structure in Administration.ViewNavigation.vb serves
     Public Enum Reloader
         None
         Employees
