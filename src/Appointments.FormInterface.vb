@@ -18,7 +18,7 @@ Partial Public Class Appointments
 
 #Region "Properties"
 
-#If False Then ' older Reloader, left out: the Structure in Appointments.14.vb serves
+#If False Then ' older Reloader, left out: the Structure in Appointments.RemindersAndNavigator.vb serves
     Private Class Reloader
         Public Property Finished As Boolean
         Public Property MustReload As Boolean
