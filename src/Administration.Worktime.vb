@@ -545,13 +545,6 @@ Partial Public Class Administration
                 Exit Sub
             End If
         End If
-        If lApt.IsBase AndAlso lApt.IsRecurring Then
-            'count of all occurrences 
-            vOcurrenceCount = m_Context.tbl_RosterAppointments.Where(Function(f) Not f.col_RecurrenceInfo Is Nothing AndAlso _
-            f.col_RecurrenceInfo.ToString.Contains(CType(lApt.RecurrenceInfo, IPersistentObject).Id.ToString)).Count
-            vDeleteCount = 0
-        End If
-
         Try
             ' Only base appointments that have a database row are deleted. Occurrences are handled
             ' in StorageRoster_AppointmentsDeleted.
@@ -560,7 +553,6 @@ Partial Public Class Administration
 
                 AppointmentService.DeleteAppointment(dbApt)
 
-                vDeleteCount += 1
                 MapStorages()
 
             End If
@@ -574,15 +566,9 @@ Partial Public Class Administration
         Finally
             m_SuspendRefresh = False
             If SchedulerControl1.SelectedAppointments.Count - 1 = 0 Then m_DeleteAppointmentConfirmed = False
-            ' Notification and cursor reset run once a base appointment's delete has been
-            ' attempted, or at once when nothing was counted, as for a non-recurring delete.
-            ' Example: a pattern with 3 rows notifies after its base deletion.
-            If vOcurrenceCount = vDeleteCount Or vOcurrenceCount = 0 Or lApt.IsBase Then
-                InterScheduleCommunication.RaiseRosterScheduleHasChanged()
-                SetCursor(False)
-                vOcurrenceCount = 0
-                vDeleteCount = 0
-            End If
+            ' Notification and cursor reset run after every delete, also when it failed.
+            InterScheduleCommunication.RaiseRosterScheduleHasChanged()
+            SetCursor(False)
 
         End Try
     End Sub

@@ -106,7 +106,5 @@ Partial Public Class Administration
     ''' three and each starts at 0.
     ''' </summary>
     Dim p As Integer
-    Dim vOcurrenceCount As Integer
-    Dim vDeleteCount As Integer
 
 End Class
