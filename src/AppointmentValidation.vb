@@ -100,8 +100,8 @@ Public Class AppointmentValidation
                     If AppointmentHasRegisteredVisit(pApt) Then
                         If (pFeedback = ValidationFeedback.Feedback) Then
                             DevExpress.XtraEditors.XtraMessageBox.Show(StringsRes.AppointmentValidationChangeWithVisitNotAllowed, My.Resources.WarningMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                            Return True
                         End If
+                        Return True
                     End If
                     If pApt.Start.Date < Now.Date OrElse pApt.Start < Now.Date Then
                         If (pFeedback = ValidationFeedback.Feedback) Then
@@ -160,7 +160,9 @@ Public Class AppointmentValidation
         ' Without an employee the check fails, unless off-roster appointments are permitted. In
         ' that case every permission check below is skipped.
         If pEmployee Is Nothing And Not (pPermitOffRosterAppointments) Then
-            DevExpress.XtraEditors.XtraMessageBox.Show(My.Resources.Message_EmployeeNonWorkingHoursPart2, StringsRes.AppointmentValidationFailed, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If (pFeedback = ValidationFeedback.Feedback) Then
+                DevExpress.XtraEditors.XtraMessageBox.Show(My.Resources.Message_EmployeeNonWorkingHoursPart2, StringsRes.AppointmentValidationFailed, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
             Return True
         ElseIf pEmployee Is Nothing And pPermitOffRosterAppointments Then
             Return False
@@ -224,7 +226,8 @@ Public Class AppointmentValidation
 
     ''' <summary>
     ''' Permitted when delegees are off or the employee belongs to the user. Otherwise it is
-    ''' permitted only if at least one delegate row of the employee passes the filter below.
+    ''' permitted only if a delegate row of the employee grants one of the user's employees a
+    ''' private-appointment right.
     ''' </summary>
     Public Shared Function UserIsNotPermittedToViewPrivateAppointmentsForEmployee(ByVal pEmployeeId As Integer, ByVal pUserID As Integer) As Boolean
         If Not (Settings.Enterprise.IsUsingDelegeesInRoster) Then Return False
@@ -233,7 +236,7 @@ Public Class AppointmentValidation
         Dim vEmployeeDelegates As IQueryable(Of tbl_RosterEmployeeDelegate) = m_Context.RosterEmployeeRepository.Instance.GetEmployeeDelegates(pEmployeeId)
         vEmployeeDelegates = From d In vEmployeeDelegates
                          Where _
-                                      (d.col_CanViewPrivateAppointments = True Or d.col_CanAddPrivateAppointments = True Or d.col_CanEditPrivateAppointments = True) Or (d.col_CanDeletePrivateAppointments = True And Not (vEmployeeID.Contains(d.col_Delegee)))
+                                      (d.col_CanViewPrivateAppointments = True Or d.col_CanAddPrivateAppointments = True Or d.col_CanEditPrivateAppointments = True Or d.col_CanDeletePrivateAppointments = True) And vEmployeeID.Contains(d.col_Delegee)
                           Select d
         If vEmployeeDelegates.Count < 1 Then
             Return True
@@ -251,7 +254,7 @@ Public Class AppointmentValidation
         Dim vEmployeeDelegates As IQueryable(Of tbl_RosterEmployeeDelegate) = m_Context.RosterEmployeeRepository.Instance.GetEmployeeDelegates(pEmployeeId)
         vEmployeeDelegates = From d In vEmployeeDelegates
                           Where _
-  (d.col_CanViewPrivateAppointments = True Or d.col_CanAddPrivateAppointments = True Or d.col_CanEditPrivateAppointments = True) Or (d.col_CanDeletePrivateAppointments = True And Not (vEmployeeID.Contains(d.col_Delegee)))
+  (d.col_CanViewPrivateAppointments = True Or d.col_CanAddPrivateAppointments = True Or d.col_CanEditPrivateAppointments = True Or d.col_CanDeletePrivateAppointments = True) And vEmployeeID.Contains(d.col_Delegee)
                           Select d
         If vEmployeeDelegates.Count < 1 Then
             Return True
@@ -336,6 +339,7 @@ Public Class AppointmentValidation
     End Function
 
     Private Shared Function UserIsNotPermittedToDeletePrivateAppointmentsForEmployee(ByVal pEmployee As Torritix.Data.tbl_RosterEmployee, ByVal pUserID As Integer) As Boolean
+        If Not (Settings.Enterprise.IsUsingDelegeesInRoster) Then Return False
         Dim vEmployeeID As List(Of Integer) = m_Context.RosterEmployeeRepository.Instance.GetEmployeesAssociatedWithUser(pUserID).Select(Function(e) e.col_ID).ToList
         If pEmployee.col_RefUserID IsNot Nothing Then
             If vEmployeeID.Contains(pEmployee.col_ID) Then Return False
@@ -447,8 +451,8 @@ Public Class AppointmentValidation
     End Function
 
     ''' <summary>
-    ''' Function counterpart of the access check. The helpers treat a missing function as not
-    ''' permitted for Insert, Update and Delete.
+    ''' Function counterpart of the access check. Without a function the check fails, unless
+    ''' off-roster appointments are permitted, which skips the permission checks as for employees.
     ''' </summary>
     Public Shared Function FunctionAppointmentAccessValidationFailed(ByVal pFunction As Torritix.Data.tbl_RosterFunction, ByVal pInterval As TimeInterval, ByVal pStorageClientAppointments As SchedulerStorage, ByVal pStorageFunctionWorktime As SchedulerStorage, ByVal pStorageRosterAppointmentsByFunction As SchedulerStorage, ByVal pGroupedBy As Enumerators.GroupByEnum, ByVal pPermitOffRosterAppointments As Boolean, ByVal pUserID As Integer, ByVal pCRUDOperation As CRUDSOperation, ByVal pFeedback As ValidationFeedback) As Boolean
         If pFunction Is Nothing And Not (pPermitOffRosterAppointments) Then
@@ -456,6 +460,8 @@ Public Class AppointmentValidation
                 DevExpress.XtraEditors.XtraMessageBox.Show(My.Resources.Message_FunctionNonWorkingHoursPart2, StringsRes.AppointmentValidationFailed, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return True
             End If
+        ElseIf pFunction Is Nothing Then
+            Return False
         End If
         Select Case pCRUDOperation
             Case CRUDSOperation.Insert
