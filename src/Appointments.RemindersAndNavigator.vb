@@ -39,8 +39,9 @@ Partial Public Class Appointments
 #Region "RemindersFormShowing"
 
     ''' <summary>
-    ''' Runs once per batch of due reminders and decides whether the built-in reminders form is
-    ''' suppressed. Appointment-change validation is switched off here and switched back on only in
+    ''' Runs once per batch of due reminders and decides whether the batch is hidden or shown in
+    ''' the custom reminders form in place of the built-in one. Appointment-change validation is
+    ''' switched off here and switched back on when the batch is hidden or in
     ''' remindersForm_FormClosed.
     ''' </summary>
     Private Sub SchedulerControl1_RemindersFormShowing(sender As Object, e As RemindersFormEventArgs) Handles SchedulerControl1.RemindersFormShowing
@@ -56,8 +57,8 @@ Partial Public Class Appointments
         AddHandler CType(customRemindersForm, Form).FormClosed, AddressOf remindersForm_FormClosed
 
         ' Setting e.Handled to True suppresses the built-in reminders form, so showForm = True
-        ' means hide. Each pass overwrites e.Handled, so only the last notification's result
-        ' counts. An empty list leaves e.Handled as it came in.
+        ' means hide. The first notification sets e.Handled and any later one to show clears it,
+        ' so the batch is hidden only when every notification is.
         For Each p As ReminderAlertNotification In e.AlertNotifications
 
             If BarCheckItemMyOwnAndMyDelegatorsReminders.Checked Then
@@ -126,8 +127,16 @@ Partial Public Class Appointments
             End If
 
             'Show ReminderForm?
-            e.Handled = showForm
+            If p Is e.AlertNotifications(0) OrElse Not showForm Then e.Handled = showForm
         Next
+
+        If e.Handled Then
+            m_IgnoreValidationOnAppointmentChanges = False
+        Else
+            customRemindersForm.OnReminderAlert(myAlertNotifications)
+            customRemindersForm.Show(Me)
+            e.Handled = True
+        End If
 
     End Sub
 

@@ -65,10 +65,9 @@ Partial Public Class Appointments
                         ' text is rebuilt.
                         Dim valueChanged As Boolean = True
                         If apt.Start = srcAppointment.col_StartDate Then
-                            ' col_CustomerID is nullable, so when it is Nothing the comparison
-                            ' yields Nothing and GetValueOrDefault gives False. A missing stored
-                            ' customer therefore counts as unchanged.
-                            If Not (CInt(apt.CustomFields("CustomerID")) <> srcAppointment.col_CustomerID).GetValueOrDefault() Then
+                            ' A missing stored customer compares as 0, as a missing customer field
+                            ' does, so assigning a customer counts as a change.
+                            If Not (CInt(apt.CustomFields("CustomerID")) <> srcAppointment.col_CustomerID.GetValueOrDefault()) Then
                                 If CStr(apt.CustomFields("AnimalID")) = srcAppointment.col_AnimalID Then
                                     If CBool(apt.CustomFields("SmsSent")) = srcAppointment.col_SmsIsSent Then
                                         valueChanged = (CInt(apt.LabelKey) <> srcAppointment.col_Label)
@@ -148,12 +147,12 @@ Partial Public Class Appointments
     End Sub
 
     Private Sub StorageClientAppointments_AppointmentsDeleted(ByVal sender As Object, ByVal e As PersistentObjectsEventArgs) Handles StorageClientAppointments.AppointmentsDeleted
-        If e.Objects.Count > 0 Then
-            ' Only the first object's type is inspected. DirectCast throws if it is not an
+        For Each deleted As Object In e.Objects
+            ' Each object's type is inspected. DirectCast throws if it is not an
             ' AppointmentInstance.
-            Dim type As AppointmentType = DirectCast(e.Objects(0), Internal.Implementations.AppointmentInstance).Type
+            Dim type As AppointmentType = DirectCast(deleted, Internal.Implementations.AppointmentInstance).Type
             If type = AppointmentType.DeletedOccurrence Then
-                Dim apt As Appointment = CType(e.Objects(0), Appointment)
+                Dim apt As Appointment = CType(deleted, Appointment)
                 Dim canConvert As Boolean
                 ' An appointment with no custom fields, or with an ID that does not parse as an
                 ' integer, is not deleted from the database.
@@ -168,7 +167,7 @@ Partial Public Class Appointments
                     AppointmentService.DeleteAppointment(CInt(apt.CustomFields("ID")))
                 End If
             End If
-        End If
+        Next
     End Sub
 
     Private Sub StorageClientAppointments_AppointmentDeleting(ByVal sender As Object, ByVal e As PersistentObjectCancelEventArgs) Handles StorageClientAppointments.AppointmentDeleting

@@ -135,7 +135,8 @@ Public Class BookingService
         SearchInFunction = Nothing
         Dim vFound As TimeInterval = Nothing
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        Dim vSearchDate = SearchInInterval.Start
+        ' A backward search starts on the last day of the window.
+        Dim vSearchDate = If(SearchDirectionForward, SearchInInterval.Start, SearchInInterval.End.AddDays(-1))
         Dim vPreferredVeterinarian As tbl_User
         If pPreferredVetId.HasValue Then
             vPreferredVeterinarian = DataCache.GetUsers.Where(Function(f) f.col_ID = pPreferredVetId.Value).FirstOrDefault
@@ -231,7 +232,8 @@ SkipSearchDate:
             ' the 22nd, keeping the preferred time of day.
             vEnd = pPreferredDate.AddDays(pMeetingInterval + pDaysAhead)
         Else
-            vStart = pPreferredDate.Subtract(pPreferredDate.TimeOfDay).AddHours(24).AddDays(21)
+            ' A backward search covers the preferred day and the 20 days before it.
+            vStart = pPreferredDate.Subtract(pPreferredDate.TimeOfDay).AddHours(24).AddDays(-21)
             vEnd = pPreferredDate.Subtract(pPreferredDate.TimeOfDay).AddHours(24)
         End If
 

@@ -361,11 +361,10 @@ Partial Public Class CustomerAppointmentEditForm
 
             If Not m_IsFreeTextAppointment Then
 
-                If AppointmentValidation.AppointmentHasRegisteredVisit(apt) Then Return True
-
                 ' The edited copy is validated before ApplyChanges, so a failure leaves the stored
-                ' appointment unchanged.
-                If AppointmentValidation.BasicAppointmentValidationFailed(controller.EditedAppointmentCopy, crudsop,
+                ' appointment unchanged. With a registered visit the check is left to the storage's
+                ' update check, which asks once.
+                If Not AppointmentValidation.AppointmentHasRegisteredVisit(apt) AndAlso AppointmentValidation.BasicAppointmentValidationFailed(controller.EditedAppointmentCopy, crudsop,
                                                                           AppointmentValidation.ValidationFeedback.Feedback) Then
                     Return False
                 End If

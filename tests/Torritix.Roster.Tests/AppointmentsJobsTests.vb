@@ -227,6 +227,29 @@ Public Class AppointmentsJobsTests
     End Sub
 
     <Fact>
+    Public Sub DeletingASeriesRemovesTheRowsOfItsDeletedOccurrences()
+        Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim start = Tomorrow.AddHours(14)
+        Dim info = String.Format("<RecurrenceInfo Id=""{0}"" Start=""{1:s}"" Range=""1"" Type=""0"" Periodicity=""1"" OccurrenceCount=""3"" WeekDays=""127""", Guid.NewGuid, start)
+        Dim row = Function(pType As Integer, pStart As Date, pInfo As String) DbFixture.Appointment(AppointmentTypes.FREE_TEXT, pStart, Sub(a)
+                                                                                                                                            a.col_Type = pType
+                                                                                                                                            a.col_RecurrenceInfo = pInfo
+                                                                                                                                            a.col_EmployeeID = ResourceIds(emp)
+                                                                                                                                        End Sub)
+        Dim pattern = row(1, start, info & " />")
+        Dim deleted = row(4, start.AddDays(1), info & " Index=""1"" />")
+        Dim screen = OpenAppointmentsOn(Tomorrow)
+        Try
+            UiFixture.Answering(DialogResult.Yes, Sub() ShownAppointment(screen, pattern).Delete())
+            Using ctx As New TorriTixDataContext
+                Assert.False(ctx.tbl_RosterAppointments.Any(Function(a) a.col_ID = deleted))
+            End Using
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DeletingAnAppointmentAsksAndMarksItDeleted()
         Dim emp = AppointmentsFixture.RosteredEmployee(Tomorrow)
         Dim aptId = AppointmentsFixture.CustomerAppointment(emp, Tomorrow.AddHours(9))
@@ -237,6 +260,34 @@ Public Class AppointmentsJobsTests
             Assert.False(AppointmentsFixture.Row(aptId).col_Deleted)
             Assert.Single(UiFixture.Answering(DialogResult.Yes, Sub() apt.Delete()))
             Assert.True(AppointmentsFixture.Row(aptId).col_Deleted)
+        Finally
+            screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OwnRemindersShowInTheRemindersFormWhateverTheirPlaceInTheBatch()
+        Dim mine = AppointmentsFixture.RosteredEmployee(Tomorrow)
+        Dim other = AppointmentsFixture.RosteredEmployee(Tomorrow, False)
+        Dim withReminder = Function(pEmp As Integer, pHour As Integer) DbFixture.Appointment(AppointmentTypes.Client_Appointments, Tomorrow.AddHours(pHour), Sub(a)
+                                                                                                                                                               a.col_EmployeeID = ResourceIds(pEmp)
+                                                                                                                                                               a.col_ReminderInfo = "<Reminders><Reminder TimeBeforeStart=""00:15:00"" /></Reminders>"
+                                                                                                                                                           End Sub)
+        Dim own = withReminder(mine, 9)
+        Dim foreign = withReminder(other, 10)
+        Dim screen = OpenAppointmentsOn(Tomorrow)
+        Try
+            CType(UiFixture.Field(screen, "BarCheckItemShowMyOwnReminders"), BarCheckItem).Checked = True
+            Dim alerts As New ReminderAlertNotificationCollection From {New ReminderAlertNotification(ShownAppointment(screen, own).Reminder),
+                                                                        New ReminderAlertNotification(ShownAppointment(screen, foreign).Reminder)}
+            Dim e As New RemindersFormEventArgs(alerts)
+            UiFixture.CallPrivate(screen, "SchedulerControl1_RemindersFormShowing", UiFixture.Scheduler(screen), e)
+
+            Dim shown = Application.OpenForms.OfType(Of DevExpress.XtraScheduler.Forms.RemindersForm).SingleOrDefault
+            Assert.NotNull(shown)
+            Assert.True(e.Handled)
+            shown.Close()
+            Assert.False(screen.IgnoreValidationOnAppointmentChanges)
         Finally
             screen.Close()
         End Try
@@ -376,6 +427,32 @@ Public Class AppointmentsJobsTests
 
         Assert.Equal(StringsRes.NoAvailableVeterinarian, result.Message)
         Assert.Null(result.Start)
+    End Sub
+
+    <Fact>
+    Public Sub ABackwardBookingFindsASlotOnARosterDayBeforeThePreferredDate()
+        UiFixture.MainWindow()
+        Dim fn = Insert(New tbl_RosterFunction With {.col_Name = "Function " & DbFixture.Unique(), .col_DepartmentID = 1, .col_UseInAppointments = True, .col_DefaultAppointmentDuration = 30}).col_ID
+        Dim emp = AppointmentsFixture.RosteredEmployee(Date.Today.AddDays(60))
+        Insert(New tbl_RosterEmployeeFunction With {.col_EmployeeID = emp, .col_FunctionID = fn})
+        Dim day = Date.Today.AddDays(61)
+        DbFixture.Appointment(AppointmentTypes.Roster, day.AddHours(8), Sub(a)
+                                                                            a.col_EndDate = day.AddHours(16)
+                                                                            a.col_EmployeeID = ResourceIds(emp)
+                                                                            a.col_FunctionID = ResourceIds(fn)
+                                                                        End Sub)
+        Dim animal = AppointmentsFixture.CustomerWithAnimal().Item2
+        Dim journal = Insert(New tbl_Journal With {.col_AnimalID = animal, .col_DepartmentID = 1}).col_ID
+        Dim type = Insert(New tbl_ReminderType With {.col_MeetingDays = 5, .col_BookingIntervalDaysAhead = 7, .col_UseAutobooking = True, .col_ResponsibleFunctions = CStr(fn)}).col_ID
+        Dim reminder = Insert(New tbl_Reminder With {.col_DepartmentID = 1, .col_ReminderTypeID = type, .col_JournalID = journal}).col_ID
+
+        ' The roster cache holds these days and these rows, as after a screen showed the days and saved them.
+        DataCache.SetAppointmentCacheStart(day, day.AddDays(3))
+        DataCache.UpdateAppointmentsCache()
+
+        Dim result = New BookingService().PreviewReminderBooking(reminder, day.AddDays(3), Guid.NewGuid, False)
+
+        Assert.Equal(day, result.Start.Value.Date)
     End Sub
 
 End Class

@@ -130,6 +130,49 @@ Public Class CustomerAppointmentEditFormTests
     End Sub
 
     <Fact>
+    Public Sub AnAppointmentWithARegisteredVisitIsSavedOnceTheVisitQuestionIsAnsweredYes()
+        Dim customer = DbFixture.Customer()
+        Dim animal = CustomerAppointmentEditFormTests.Animal(customer)
+        Dim start = Date.Today.AddDays(2).AddHours(15)
+        Dim id = Visit(customer, animal, start)
+        DbFixture.Insert(New tbl_AppointmentVisit With {.col_AppointmentID = id, .col_AnimalID = animal, .col_JournalID = 5})
+        ui.Answer = DialogResult.Yes
+
+        Dim result = ui.Edit(ui.Stored(id, start), Sub(f)
+                                                       f.TextEditSubject.Text = "Changed"
+                                                       f.SimpleButtonOk.PerformClick()
+                                                   End Sub)
+
+        Assert.Equal(DialogResult.OK, result)
+        Assert.Single(ui.Messages)
+        Assert.Equal("Changed", Row(id).col_Subject)
+    End Sub
+
+    <Fact>
+    Public Sub ACustomerGivenToAStoredAppointmentWithoutOneIsSentItsSms()
+        Dim customer = AppointmentsFixture.CustomerWithAnimal("0702" & DbFixture.Unique())
+        Dim start = Date.Today.AddDays(2).AddHours(17)
+        Dim id = Visit(customer.Item1, customer.Item2, start)
+        Using ctx As New TorriTixDataContext
+            Dim stored = ctx.tbl_RosterAppointments.Single(Function(a) a.col_ID = id)
+            stored.col_CustomerID = Nothing
+            stored.col_SmsIsSent = True
+            ctx.SubmitChanges()
+        End Using
+        ' The gateway the host sets up at start (another test may have taken it away).
+        Torritix.Journal.WebServiceClient.SendSms.Service = Torritix.Host.SmsGateway.Instance
+
+        ui.Edit(ui.Stored(id, start), Sub(f)
+                                          PickCustomer(f, customer.Item1)
+                                          f.SimpleButtonOk.PerformClick()
+                                      End Sub)
+
+        Assert.Equal(customer.Item1, Row(id).col_CustomerID)
+        Dim handler As New Torritix.Communication.Appointments.SmsHandler(New WindowsFormsSynchronizationContext())
+        Assert.True(AppointmentsFixture.WaitFor(Function() handler.GetExistingSmsMessagesForAppointment(Row(id)).Count = 1))
+    End Sub
+
+    <Fact>
     Public Sub APrivateAppointmentIsStoredAsType2WithoutCustomer()
         Dim apt = ui.NewAppointment(12)
 
