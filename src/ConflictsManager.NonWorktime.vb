@@ -189,12 +189,12 @@ Partial Public Class ConflictsManager
                 ' current clock time.
                 maxDateAssignmentOfEmployeesToWorkTimesOfEmployees = Now.AddMonths(6)
             Else
-                ' Only assignments starting after today set the horizon. Occurrences of an
-                ' older series that fall past the latest future end date are never expanded or
-                ' checked.
+                ' Assignments starting after today set the horizon, never nearer than the six
+                ' months above, so the occurrences of an older series are checked as far.
                 maxDateAssignmentOfEmployeesToWorkTimesOfEmployees = (From a In db.tbl_RosterAppointments
                                                                       Where a.col_AppointmentTypeID = 1 AndAlso
                                                                             a.col_StartDate > Now.Date).Select(Function(a As tbl_RosterAppointment) a.col_EndDate).Max
+                If maxDateAssignmentOfEmployeesToWorkTimesOfEmployees < Now.AddMonths(6) Then maxDateAssignmentOfEmployeesToWorkTimesOfEmployees = Now.AddMonths(6)
             End If
 
             ' The queries are deferred and read through db. Binding them and every

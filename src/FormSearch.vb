@@ -169,7 +169,7 @@ Public Class FormSearch
         Else
             ' The second date editor is only enabled for the Between criterion. A cleared
             ' criterion leaves the enabled state unchanged.
-            LayoutControlItemDate2.Control.Enabled = Convert.ToString(DateCriteriaType.Between).Equals(ComparationDateLookUpEdit.EditValue.ToString)
+            LayoutControlItemDate2.Control.Enabled = (ComparationDateLookUpEdit.AsInteger(0) = DateCriteriaType.Between)
         End If
 
     End Sub
@@ -180,7 +180,7 @@ Public Class FormSearch
             Return
         Else
             ' The same Between rule applies to the second time editor.
-            LayoutControlItemTime2.Control.Enabled = Convert.ToString(DateCriteriaType.Between).Equals(ComparationTimeLookUpEdit.EditValue.ToString)
+            LayoutControlItemTime2.Control.Enabled = (ComparationTimeLookUpEdit.AsInteger(0) = DateCriteriaType.Between)
         End If
 
     End Sub
