@@ -397,7 +397,8 @@ Public Class FormSearch
 
             SetAnimal(animalId)
 
-            If SearchableGridLookUpEditAnimalAndOwner.Properties.DataSource IsNot Nothing Then
+            ' A typed number that is no animal's id leaves m_Animal empty, and there is nothing to load.
+            If m_Animal IsNot Nothing AndAlso SearchableGridLookUpEditAnimalAndOwner.Properties.DataSource IsNot Nothing Then
                 If TypeOf SearchableGridLookUpEditAnimalAndOwner.Properties.DataSource Is BindingSource Then
                     ' A value arriving while the bound list is empty is loaded directly, so the
                     ' editor can show its text.

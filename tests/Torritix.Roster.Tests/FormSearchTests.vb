@@ -65,6 +65,10 @@ Public Class FormSearchTests
 
         Dim lookup = Control("SearchableGridLookUpEditAnimalAndOwner")
         Dim box = CType(UiFixture.Field(lookup, "Box"), TextBox)
+        ' A number that is no animal's id, typed over a letter, finds nothing and is cleared again.
+        box.Text = "x"
+        box.Text = CStr(Integer.MaxValue)
+        box.Text = ""
         For i = 1 To name.Length
             box.Text = name.Substring(0, i)
         Next
