@@ -51,6 +51,14 @@ Public Class FormSearchTests
     End Sub
 
     <Fact>
+    Public Sub BetweenPickedInTheListEnablesTheSecondDateAndTime()
+        For Each pair In {({"ComparationDateLookUpEdit", "Date2DateEdit"}), ({"ComparationTimeLookUpEdit", "Time2TimeEdit"})}
+            Control(pair(0)).EditValue = DateCriteriaType.Between
+            Assert.True(Control(pair(1)).Enabled, pair(1))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub AnAnimalTypedAndPickedLimitsTheSearchToItAndItsOwner()
         Dim subject = "find" & Unique()
         Dim name = "Zq" & Unique()
